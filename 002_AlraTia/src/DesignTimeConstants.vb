@@ -1,0 +1,12 @@
+''' <summary>
+''' Strings used by the VSTO Development Infrastructure.
+''' </summary>
+Friend Module DesignTimeConstants
+    ''' <summary>
+    ''' These are assembly-qualified type names. The Version and PublicKeyToken must match the
+    ''' installed designer assembly, or the type will not resolve.
+    ''' </summary>
+    Public Const RibbonTypeSerializer As String = "Microsoft.VisualStudio.Tools.Office.Ribbon.Serialization.RibbonTypeCodeDomSerializer, Microsoft.VisualStudio.Tools.Office.Designer, Version=10.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a"
+    Public Const RibbonBaseTypeSerializer As String = "System.ComponentModel.Design.Serialization.TypeCodeDomSerializer, System.Design"
+    Public Const RibbonDesigner As String = "Microsoft.VisualStudio.Tools.Office.Ribbon.Design.RibbonDesigner, Microsoft.VisualStudio.Tools.Office.Designer, Version=10.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a"
+End Module
