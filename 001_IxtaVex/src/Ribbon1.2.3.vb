@@ -4,12 +4,13 @@ Imports System.ComponentModel.Design.Serialization
 ''' Ribbon whose button handlers each open a new tool window; no reference to the window is kept
 ''' after the handler returns.
 ''' </summary>
-Public Class Ribbon1
+Partial Public Class Ribbon1
     Inherits Microsoft.Office.Tools.Ribbon.RibbonBase
 
     Public Sub New()
         ' The base ribbon must be built from the add-in's ribbon factory.
         MyBase.New(Globals.Factory.GetRibbonFactory())
+        InitializeComponent()
     End Sub
 
     Private Sub btn查找合并_Click(ByVal sender As Object, ByVal e As Microsoft.Office.Tools.Ribbon.RibbonControlEventArgs)
@@ -29,7 +30,7 @@ Public Class Ribbon1
 
     Private Sub btn添加前后缀_Click(ByVal sender As Object, ByVal e As Microsoft.Office.Tools.Ribbon.RibbonControlEventArgs)
         On Error Resume Next
-        Dim fm As New Z前后缀pl
+        Dim fm As New Z前后缀
         fm.Show()
     End Sub
 
@@ -41,7 +42,7 @@ Public Class Ribbon1
 
     Private Sub btn隔行删除_Click(ByVal sender As Object, ByVal e As Microsoft.Office.Tools.Ribbon.RibbonControlEventArgs)
         On Error Resume Next
-        Dim fm As New Z前后缀pl
+        Dim fm As New Z前后缀
         fm.Show()
     End Sub
 

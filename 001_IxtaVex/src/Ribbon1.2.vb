@@ -303,7 +303,7 @@ Partial Public Class Ribbon1
     End Sub
     Private Sub 打开前后缀(ByVal b As Object, ByVal c As Microsoft.Office.Tools.Ribbon.RibbonControlEventArgs)
         On Error Resume Next
-        Dim a As New Z前后缀pl
+        Dim a As New Z前后缀
         a.Show()
     End Sub
 
@@ -314,7 +314,7 @@ Partial Public Class Ribbon1
     End Sub
     Private Sub 打开前后缀2(ByVal b As Object, ByVal c As Microsoft.Office.Tools.Ribbon.RibbonControlEventArgs)
         On Error Resume Next
-        Dim a As New Z前后缀pl
+        Dim a As New Z前后缀
         a.Show()
     End Sub
 

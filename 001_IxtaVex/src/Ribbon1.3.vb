@@ -1,4 +1,4 @@
-Public Class Ribbon1
+Partial Public Class Ribbon1
     Inherits Microsoft.Office.Tools.Ribbon.RibbonBase
 
 #Region "Windows"

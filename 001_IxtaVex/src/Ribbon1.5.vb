@@ -5,7 +5,7 @@ Imports Microsoft.Office.Core
 ''' equals "Chạy " plus that button's function name. The cell always gets the same partial
 ''' formula, and the function wizard always opens afterwards.
 ''' </summary>
-Public Class Ribbon1
+Partial Public Class Ribbon1
     Inherits Microsoft.Office.Tools.Ribbon.RibbonBase
 
     ''' <summary>

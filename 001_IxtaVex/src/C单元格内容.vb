@@ -1,0 +1,3 @@
+Public Class C单元格内容
+
+End Class

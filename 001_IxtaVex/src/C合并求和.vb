@@ -1,0 +1,3 @@
+Public Class C合并求和
+
+End Class

@@ -1,0 +1,3 @@
+Public Class C合并计数
+
+End Class

@@ -1,0 +1,3 @@
+Public Class C名称加序号
+
+End Class

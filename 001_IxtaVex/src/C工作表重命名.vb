@@ -1,0 +1,3 @@
+Public Class C工作表重命名
+
+End Class

@@ -1,0 +1,3 @@
+Public Class C替换删除字符
+
+End Class

@@ -1,0 +1,3 @@
+Public Class C添加前后缀
+
+End Class

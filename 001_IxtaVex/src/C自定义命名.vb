@@ -1,0 +1,3 @@
+Public Class C自定义命名
+
+End Class

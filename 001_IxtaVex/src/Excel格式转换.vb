@@ -1,0 +1,3 @@
+Public Class Excel格式转换
+
+End Class

@@ -1,0 +1,3 @@
+Public Class FrmH
+
+End Class

@@ -1,0 +1,3 @@
+Public Class G函数失效
+
+End Class

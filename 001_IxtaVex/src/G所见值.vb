@@ -1,0 +1,3 @@
+Public Class G所见值
+
+End Class

@@ -1,0 +1,3 @@
+Public Class G文本转数值
+
+End Class

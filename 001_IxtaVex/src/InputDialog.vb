@@ -1,0 +1,3 @@
+Public Class InputDialog
+
+End Class

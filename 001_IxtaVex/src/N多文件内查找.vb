@@ -1,0 +1,3 @@
+Public Class N多文件内查找
+
+End Class

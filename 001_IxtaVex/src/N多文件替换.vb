@@ -1,0 +1,3 @@
+Public Class N多文件替换
+
+End Class

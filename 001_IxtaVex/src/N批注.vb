@@ -1,0 +1,3 @@
+Public Class N批注
+
+End Class

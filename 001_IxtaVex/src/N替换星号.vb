@@ -1,0 +1,3 @@
+Public Class N替换星号
+
+End Class

@@ -1,0 +1,3 @@
+Public Class N查找替换
+
+End Class

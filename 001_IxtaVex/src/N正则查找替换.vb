@@ -1,0 +1,3 @@
+Public Class N正则查找替换
+
+End Class

@@ -1,0 +1,3 @@
+Public Class SecondaryForm
+
+End Class

@@ -1,0 +1,3 @@
+Public Class TA4图
+
+End Class

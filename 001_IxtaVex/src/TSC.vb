@@ -1,0 +1,3 @@
+Public Class TSC
+
+End Class

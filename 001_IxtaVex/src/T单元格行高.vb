@@ -1,0 +1,3 @@
+Public Class T单元格行高
+
+End Class

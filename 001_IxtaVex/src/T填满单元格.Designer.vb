@@ -1,0 +1,13 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class T填满单元格
+    Inherits System.Windows.Forms.Form
+
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.SuspendLayout()
+        Me.ClientSize = New System.Drawing.Size(300, 160)
+        Me.Name = "T填满单元格"
+        Me.Text = "T填满单元格"
+        Me.ResumeLayout(False)
+    End Sub
+End Class

@@ -1,0 +1,3 @@
+Public Class T填满单元格
+
+End Class

@@ -1,0 +1,3 @@
+Public Class T比例缩放
+
+End Class

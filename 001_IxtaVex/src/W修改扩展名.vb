@@ -1,0 +1,3 @@
+Public Class W修改扩展名
+
+End Class

@@ -1,0 +1,3 @@
+Public Class W前后缀
+
+End Class

@@ -1,0 +1,3 @@
+Public Class W单元格
+
+End Class

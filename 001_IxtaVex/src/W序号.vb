@@ -1,0 +1,3 @@
+Public Class W序号
+
+End Class

@@ -1,0 +1,3 @@
+Public Class W替换
+
+End Class

@@ -1,0 +1,3 @@
+Public Class Z万元后缀
+
+End Class

@@ -1,0 +1,3 @@
+Public Class Z前后缀
+
+End Class

@@ -1,0 +1,3 @@
+Public Class Z文字上下标
+
+End Class

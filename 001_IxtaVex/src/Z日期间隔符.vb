@@ -1,0 +1,3 @@
+Public Class Z日期间隔符
+
+End Class

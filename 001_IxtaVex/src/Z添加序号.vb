@@ -1,0 +1,3 @@
+Public Class Z添加序号
+
+End Class

@@ -1,0 +1,3 @@
+Public Class Z英文字符大小写转换
+
+End Class

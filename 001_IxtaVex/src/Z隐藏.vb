@@ -1,0 +1,3 @@
+Public Class Z隐藏
+
+End Class

@@ -1,0 +1,3 @@
+Public Class Z高亮显示关键字
+
+End Class

@@ -1,0 +1,3 @@
+Public Class fxh
+
+End Class

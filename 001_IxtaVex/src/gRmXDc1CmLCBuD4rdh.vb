@@ -1,0 +1,32 @@
+Namespace gRmXDc1CmLCBuD4rdh
+
+    ''' <summary>
+    ''' State of the navigation pane and of the help buttons of Ribbon1.2: the side the pane docks
+    ''' on, whether sheets are listed, the pane of each workbook and the one shared pane.
+    ''' </summary>
+    Public Module QZHpoNLbr2KlVpkVIj
+        ''' <summary>The action FrmH asks to confirm, and what it confirmed.</summary>
+        Public KmUhEOmdTl, EHlhKTfQgs As String
+        Public mU3ipDoR7c, qiu34JTSSK As String
+        ''' <summary>The pane's side, "'右侧'" or "'左侧'", and "True" when sheets are listed.</summary>
+        Public c7tev2mpB4, qnaepvM2Sd As String
+        ''' <summary>The pane's state "开启"/"关闭", then the trial user and code saved beside it.</summary>
+        Public uuNewewF8P, ngiehIbRIf, FsVedvGxEt, xr8e8OyJJT As String
+        Public Mk4etnAytp As String = "请填试用版代号"
+        ''' <summary>The host's version; above 14 each workbook gets its own pane.</summary>
+        Public kv4wFYC5JT As Integer
+        Public aJtesy7ZKb As New Dictionary(Of String, Microsoft.Office.Tools.CustomTaskPane)
+        ''' <summary>The control of the one shared pane.</summary>
+        Public Yp4eI3UnDK As New PaneControl
+
+        ''' <summary>Keeps the shared pane as the add-in's TaskPane.</summary>
+        Public Sub y9330m5nFC(ByVal pane As Microsoft.Office.Tools.CustomTaskPane)
+            Globals.ThisAddIn.TaskPane = pane
+        End Sub
+
+        Public Function wvh3rJiFFh() As Microsoft.Office.Tools.CustomTaskPane
+            Return Globals.ThisAddIn.TaskPane
+        End Function
+    End Module
+
+End Namespace

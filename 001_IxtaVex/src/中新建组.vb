@@ -1,0 +1,3 @@
+Public Class 中新建组
+
+End Class

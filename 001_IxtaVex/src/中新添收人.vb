@@ -1,0 +1,3 @@
+Public Class 中新添收人
+
+End Class

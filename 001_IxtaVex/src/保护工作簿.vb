@@ -1,0 +1,3 @@
+Public Class 保护工作簿
+
+End Class

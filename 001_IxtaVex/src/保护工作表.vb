@@ -1,0 +1,3 @@
+Public Class 保护工作表
+
+End Class

@@ -1,0 +1,3 @@
+Public Class 保留内容合并
+
+End Class

@@ -1,0 +1,3 @@
+Public Class 克隆工作表
+
+End Class

@@ -1,0 +1,3 @@
+Public Class 分发窗体
+
+End Class

@@ -1,0 +1,3 @@
+Public Class 分类插入行
+
+End Class

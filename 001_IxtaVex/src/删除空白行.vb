@@ -1,0 +1,3 @@
+Public Class 删除空白行
+
+End Class

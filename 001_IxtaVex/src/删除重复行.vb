@@ -1,0 +1,3 @@
+Public Class 删除重复行
+
+End Class

@@ -1,0 +1,3 @@
+Public Class 加载函数
+
+End Class

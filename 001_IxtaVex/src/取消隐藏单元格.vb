@@ -1,0 +1,3 @@
+Public Class 取消隐藏单元格
+
+End Class

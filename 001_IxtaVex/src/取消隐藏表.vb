@@ -1,0 +1,3 @@
+Public Class 取消隐藏表
+
+End Class

@@ -1,0 +1,3 @@
+Public Class 合并单元格
+
+End Class

@@ -1,0 +1,3 @@
+Public Class 合并同名表
+
+End Class

@@ -1,0 +1,3 @@
+Public Class 合并工作簿
+
+End Class

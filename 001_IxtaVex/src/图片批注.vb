@@ -1,0 +1,3 @@
+Public Class 图片批注
+
+End Class

@@ -1,0 +1,3 @@
+Public Class 填充插入行
+
+End Class

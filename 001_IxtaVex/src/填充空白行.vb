@@ -1,0 +1,3 @@
+Public Class 填充空白行
+
+End Class

@@ -1,0 +1,3 @@
+Public Class 填充颜色行
+
+End Class

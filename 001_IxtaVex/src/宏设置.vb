@@ -1,0 +1,3 @@
+Public Class 宏设置
+
+End Class

@@ -1,0 +1,3 @@
+Public Class 导入文本
+
+End Class

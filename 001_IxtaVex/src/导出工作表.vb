@@ -1,0 +1,3 @@
+Public Class 导出工作表
+
+End Class

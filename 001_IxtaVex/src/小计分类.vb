@@ -1,0 +1,3 @@
+Public Class 小计分类
+
+End Class

@@ -1,0 +1,3 @@
+Public Class 小计年月
+
+End Class

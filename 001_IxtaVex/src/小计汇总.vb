@@ -1,0 +1,3 @@
+Public Class 小计汇总
+
+End Class

@@ -1,0 +1,3 @@
+Public Class 小计等距
+
+End Class

@@ -1,0 +1,3 @@
+Public Class 屏幕画笔
+
+End Class

@@ -1,0 +1,3 @@
+Public Class 快速录入
+
+End Class

@@ -1,0 +1,3 @@
+Public Class 快速访问栏
+
+End Class

@@ -1,0 +1,3 @@
+Public Class 批量删除
+
+End Class

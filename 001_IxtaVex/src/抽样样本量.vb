@@ -1,0 +1,3 @@
+Public Class 抽样样本量
+
+End Class

@@ -1,0 +1,3 @@
+Public Class 抽样等距
+
+End Class

@@ -1,0 +1,3 @@
+Public Class 抽样随机
+
+End Class

@@ -1,0 +1,3 @@
+Public Class 拆分单元格
+
+End Class

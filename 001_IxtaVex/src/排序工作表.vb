@@ -1,0 +1,3 @@
+Public Class 排序工作表
+
+End Class

@@ -1,0 +1,3 @@
+Public Class 推荐工具
+
+End Class

@@ -1,0 +1,3 @@
+Public Class 清理
+
+End Class

@@ -1,0 +1,3 @@
+Public Class 清除错误值
+
+End Class

@@ -1,0 +1,3 @@
+Public Class 目录文件路径
+
+End Class

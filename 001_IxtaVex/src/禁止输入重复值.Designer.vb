@@ -1,0 +1,13 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class 禁止输入重复值
+    Inherits System.Windows.Forms.Form
+
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.SuspendLayout()
+        Me.ClientSize = New System.Drawing.Size(300, 160)
+        Me.Name = "禁止输入重复值"
+        Me.Text = "禁止输入重复值"
+        Me.ResumeLayout(False)
+    End Sub
+End Class

@@ -1,0 +1,3 @@
+Public Class 禁止输入重复值
+
+End Class

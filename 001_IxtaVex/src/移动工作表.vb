@@ -1,0 +1,3 @@
+Public Class 移动工作表
+
+End Class

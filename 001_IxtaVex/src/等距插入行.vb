@@ -1,0 +1,3 @@
+Public Class 等距插入行
+
+End Class

@@ -1,0 +1,3 @@
+Public Class 综合设置
+
+End Class

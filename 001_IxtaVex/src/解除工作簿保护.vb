@@ -1,0 +1,3 @@
+Public Class 解除工作簿保护
+
+End Class

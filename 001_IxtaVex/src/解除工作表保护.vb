@@ -1,0 +1,3 @@
+Public Class 解除工作表保护
+
+End Class

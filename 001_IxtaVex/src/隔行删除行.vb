@@ -1,0 +1,3 @@
+Public Class 隔行删除行
+
+End Class

@@ -1,0 +1,3 @@
+Public Class 黏贴可见值
+
+End Class
