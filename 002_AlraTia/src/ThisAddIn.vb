@@ -15,7 +15,7 @@ Partial Public Class ThisAddIn
     ''' Word calls this at load to get the custom ribbon.
     ''' </summary>
     Protected Overrides Function CreateRibbonExtensibilityObject() As IRibbonExtensibility
-        Return New Ribbon1()
+        Return New MyRibbon()
     End Function
 
 End Class

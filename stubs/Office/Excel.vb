@@ -419,11 +419,6 @@ Namespace Interop.Excel
                 Return New Range(Me, 1, 1, 1048576, CInt(ColumnLimit))
             End Get
         End Property
-        Public ReadOnly Property Cells(RowIndex As Object, ColumnIndex As Object) As Range
-            Get
-                Return Cells.Cells(RowIndex, ColumnIndex)
-            End Get
-        End Property
         Public ReadOnly Property Range(Cell1 As Object, Optional Cell2 As Object = Nothing) As Range
             Get
                 Dim r As Range = If(TypeOf Cell1 Is Range, CType(Cell1, Range), Interop.Excel.Range.Parse(Me, CStr(Cell1)))

@@ -1,0 +1,3 @@
+Public Class ATS
+
+End Class

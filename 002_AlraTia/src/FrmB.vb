@@ -1,0 +1,3 @@
+Public Class FrmB
+
+End Class

@@ -1,0 +1,3 @@
+Public Class FrmC
+
+End Class

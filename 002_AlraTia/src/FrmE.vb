@@ -1,0 +1,3 @@
+Public Class FrmE
+
+End Class

@@ -1,0 +1,3 @@
+Public Class FrmMsg
+
+End Class

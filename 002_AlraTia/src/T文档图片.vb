@@ -1,0 +1,3 @@
+Public Class T文档图片
+
+End Class

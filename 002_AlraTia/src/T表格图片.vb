@@ -1,0 +1,3 @@
+Public Class T表格图片
+
+End Class

@@ -1,0 +1,3 @@
+Public Class word格式转换
+
+End Class

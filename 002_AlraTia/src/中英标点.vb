@@ -1,0 +1,3 @@
+Public Class 中英标点
+
+End Class

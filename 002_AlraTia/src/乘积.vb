@@ -1,0 +1,3 @@
+Public Class 乘积
+
+End Class

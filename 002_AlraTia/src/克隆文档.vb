@@ -1,0 +1,3 @@
+Public Class 克隆文档
+
+End Class

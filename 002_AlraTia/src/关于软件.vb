@@ -1,0 +1,3 @@
+Public Class 关于软件
+
+End Class

@@ -1,0 +1,3 @@
+Public Class 删除图片
+
+End Class

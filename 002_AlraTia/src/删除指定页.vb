@@ -1,0 +1,3 @@
+Public Class 删除指定页
+
+End Class

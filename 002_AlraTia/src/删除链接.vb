@@ -1,0 +1,3 @@
+Public Class 删除链接
+
+End Class

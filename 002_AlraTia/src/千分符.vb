@@ -1,0 +1,3 @@
+Public Class 千分符
+
+End Class

@@ -1,0 +1,3 @@
+Public Class 双栏页码
+
+End Class

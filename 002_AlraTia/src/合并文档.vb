@@ -1,0 +1,3 @@
+Public Class 合并文档
+
+End Class

@@ -1,0 +1,3 @@
+Public Class 图片调整
+
+End Class

@@ -1,0 +1,3 @@
+Public Class 导出图片
+
+End Class

@@ -1,0 +1,3 @@
+Public Class 序号
+
+End Class

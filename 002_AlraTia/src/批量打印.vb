@@ -1,0 +1,3 @@
+Public Class 批量打印
+
+End Class

@@ -1,0 +1,3 @@
+Public Class 批量页眉
+
+End Class

@@ -1,0 +1,3 @@
+Public Class 拼音标注
+
+End Class

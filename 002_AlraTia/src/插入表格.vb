@@ -1,0 +1,3 @@
+Public Class 插入表格
+
+End Class

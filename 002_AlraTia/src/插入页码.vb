@@ -1,0 +1,3 @@
+Public Class 插入页码
+
+End Class

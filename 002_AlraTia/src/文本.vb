@@ -1,0 +1,3 @@
+Public Class 文本
+
+End Class

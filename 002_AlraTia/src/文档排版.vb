@@ -1,0 +1,3 @@
+Public Class 文档排版
+
+End Class

@@ -1,0 +1,3 @@
+Public Class 替换
+
+End Class

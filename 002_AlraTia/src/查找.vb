@@ -1,0 +1,3 @@
+Public Class 查找
+
+End Class

@@ -1,0 +1,3 @@
+Public Class 查找替换X
+
+End Class

@@ -1,0 +1,3 @@
+Public Class 求和
+
+End Class

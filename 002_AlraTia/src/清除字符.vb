@@ -1,0 +1,3 @@
+Public Class 清除字符
+
+End Class

@@ -1,0 +1,3 @@
+Public Class 清除横线
+
+End Class

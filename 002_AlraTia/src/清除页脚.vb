@@ -1,0 +1,3 @@
+Public Class 清除页脚
+
+End Class

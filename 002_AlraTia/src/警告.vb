@@ -1,0 +1,3 @@
+Public Class 警告
+
+End Class
