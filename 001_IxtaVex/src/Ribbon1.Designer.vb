@@ -24,16 +24,16 @@ Partial Class Ribbon1
         AddButton(group, "sortraisepower", AddressOf Me.sort_and_power)
         AddButton(group, "Dist2d", AddressOf Me.calculates_the_distance_of_a_point_from_a_given_line)
         group = AddGroup("工具")
-        AddButton(group, "VlookS12", AddressOf Me.打开帮助文档)
-        AddButton(group, "IF", AddressOf Me.打开帮手文档)
-        AddButton(group, "eN2Pp6rx3V5D2Y6neiP19LBL", AddressOf Me.打开记事本窗体)
+        AddButton(group, "帮助文档", AddressOf Me.打开帮助文档)
+        AddButton(group, "帮手文档", AddressOf Me.打开帮手文档)
+        AddButton(group, "记事本", AddressOf Me.打开记事本窗体)
         AddButton(group, "屏幕画笔", AddressOf Me.打开屏幕画笔)
         AddButton(group, "快速录入", AddressOf Me.打开快速录入)
         AddButton(group, "综合设置", AddressOf Me.打开综合设置)
         AddButton(group, "推荐工具", AddressOf Me.打开推荐工具)
         AddButton(group, "清理", AddressOf Me.打开清理)
         Me.ToggleButton1 = Me.Factory.CreateRibbonToggleButton
-        Me.ToggleButton1.Label = "PaneControl"
+        Me.ToggleButton1.Label = "导航窗格"
         Me.ToggleButton1.Name = "ToggleButton1"
         group.Items.Add(Me.ToggleButton1)
         AddHandler Me.ToggleButton1.Click, AddressOf Me.切换导航窗格

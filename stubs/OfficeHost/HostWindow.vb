@@ -5,7 +5,7 @@ Public Class HostWindow
     Inherits Form
 
     Private ReadOnly _session As HostSession
-    Private ReadOnly _ribbon As New TabControl With {.Dock = DockStyle.Top, .Height = 230}
+    Private ReadOnly _ribbon As New TabControl With {.Dock = DockStyle.Top, .Height = 300}
     Private ReadOnly _grid As New DataGridView With {.Dock = DockStyle.Fill, .AllowUserToAddRows = False, .AllowUserToDeleteRows = False}
     Private ReadOnly _sheets As New ToolStrip With {.Dock = DockStyle.Bottom, .GripStyle = ToolStripGripStyle.Hidden}
     Private ReadOnly _text As New TextBox With {.Dock = DockStyle.Fill, .Multiline = True, .ScrollBars = ScrollBars.Both, .HideSelection = False}
@@ -21,8 +21,8 @@ Public Class HostWindow
             Dim page As New TabPage(t.Label)
             Dim flow As New FlowLayoutPanel With {.Dock = DockStyle.Fill, .AutoScroll = True}
             For Each group In t.Groups
-                Dim box As New GroupBox With {.Text = group.Label, .AutoSize = True, .AutoSizeMode = AutoSizeMode.GrowAndShrink}
-                Dim inner As New FlowLayoutPanel With {.Dock = DockStyle.Fill, .AutoSize = True, .MaximumSize = New Size(1150, 0)}
+                Dim box As New GroupBox With {.Text = group.Label}
+                Dim inner As New FlowLayoutPanel With {.Dock = DockStyle.Fill}
                 For Each b In group.Buttons
                     Dim view = b
                     Dim button As Control
@@ -35,6 +35,8 @@ Public Class HostWindow
                     inner.Controls.Add(button)
                 Next
                 box.Controls.Add(inner)
+                Dim width = If(group.Buttons.Count > 12, 1100, If(group.Buttons.Count > 4, 560, 300))
+                box.Size = New Size(width, inner.GetPreferredSize(New Size(width - 10, 0)).Height + 30)
                 flow.Controls.Add(box)
             Next
             page.Controls.Add(flow)
