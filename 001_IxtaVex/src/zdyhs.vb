@@ -511,9 +511,11 @@ Public Class zdyhs
         syriniaDQNL = x1 - x4
     End Function
     Function syriniaXB(ByVal 身份证号 As Excel.Range)          '由二代身份证号得到性别
-        ' Set before On Error, so a failure below returns an empty string.
+        ' An ID without a digit at place 17 (an empty cell too) returns an empty string: an error in
+        ' the If's condition below would resume into its Then part.
         syriniaXB = ""
         On Error Resume Next
+        If Not IsNumeric(Mid(身份证号.Value, 17, 1)) Then Exit Function
         ' The 17th character decides: even gives 女, odd gives 男.
         If hbgape.IsEven(Mid(身份证号.Value, 17, 1)) = True Then syriniaXB = "女" Else If hbgape.IsEven(Mid(身份证号.Value, 17, 1)) = False Then syriniaXB = "男"
     End Function
@@ -844,7 +846,7 @@ Public Class zdyhs
     End Function
     ''' <summary>
     ''' Example for ab12.5cd3: type 0 with segment 1 gives 12.5 and with segment 0 gives 3. Type 1
-    ''' with segment 2 gives cd.
+    ''' with segment 2 gives . (the point is no digit) and with segment 3 gives cd.
     ''' </summary>
     Function syriniaTQZDZF(ByVal 字符所在单元格 As String, Optional ByVal 字符类型_数字0非数字1 As Integer = 0, Optional ByVal 提取第几段字符_0为最后一个 As Integer = 1) '单纯提取数值，或单纯提取非数字字符，方便公式处理
         On Error Resume Next

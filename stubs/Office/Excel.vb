@@ -114,7 +114,7 @@ Namespace Interop.Excel
 
         Public ReadOnly Property Range(Cell1 As Object, Optional Cell2 As Object = Nothing) As Range
             Get
-                Return Sheet.Range(Cell1, Cell2)
+                Return SheetOf(Cell1).Range(Cell1, Cell2)
             End Get
         End Property
 
@@ -588,6 +588,7 @@ Namespace Interop.Excel
             Dim cs = If(ColumnAbsolute, "$", ""), rs = If(RowAbsolute, "$", "")
             Dim a = cs & ColumnName(Column) & rs & Row
             If LastRow <> Row OrElse LastColumn <> Column Then a &= ":" & cs & ColumnName(LastColumn) & rs & LastRow
+            If Row = 1 AndAlso LastRow = 1048576 Then a = cs & ColumnName(Column) & ":" & cs & ColumnName(LastColumn)
             If External Then a = "[" & _sheet.Parent.Name & "]" & _sheet.Name & "!" & a
             Return a
         End Function
@@ -713,6 +714,8 @@ Namespace Interop.Excel
                 Dim d As Double
                 If text = "" Then
                     c.Value = Nothing
+                ElseIf text.StartsWith("'") Then
+                    c.Value = text.Substring(1)
                 ElseIf Double.TryParse(text, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, d) Then
                     c.Value = d
                 Else

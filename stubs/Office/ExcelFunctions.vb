@@ -50,9 +50,70 @@ Namespace Interop.Excel
             Return d + 1
         End Function
 
-        ''' <summary>Arithmetic on numbers, as syriniaXXR builds it.</summary>
+        ''' <summary>Arithmetic on numbers (+ - * / ^ and brackets), in doubles as Excel computes, as
+        ''' syriniaXXR builds it. A text that is no such sum gives Excel's #VALUE! error value.</summary>
         Public Function Evaluate(Name As Object) As Object
-            Return New System.Data.DataTable().Compute(CStr(Name), "")
+            Dim s = CStr(Name).Replace(" ", ""), i = 0
+            Try
+                Dim v = Sum(s, i)
+                If i = s.Length Then Return v
+            Catch ex As Exception
+            End Try
+            Return New System.Runtime.InteropServices.ErrorWrapper(-2146826273)
+        End Function
+
+        Private Function Sum(s As String, ByRef i As Integer) As Double
+            Dim v = Product(s, i)
+            Do While i < s.Length AndAlso (s(i) = "+"c OrElse s(i) = "-"c)
+                i += 1
+                v += If(s(i - 1) = "+"c, 1, -1) * Product(s, i)
+            Loop
+            Return v
+        End Function
+
+        Private Function Product(s As String, ByRef i As Integer) As Double
+            Dim v = Power(s, i)
+            Do While i < s.Length AndAlso (s(i) = "*"c OrElse s(i) = "/"c)
+                i += 1
+                v = If(s(i - 1) = "*"c, v * Power(s, i), v / Power(s, i))
+            Loop
+            Return v
+        End Function
+
+        Private Function Power(s As String, ByRef i As Integer) As Double
+            Dim v As Double
+            If s(i) = "-"c Then
+                i += 1
+                v = -Power(s, i)
+            ElseIf s(i) = "("c Then
+                i += 1
+                v = Sum(s, i)
+                If s(i) <> ")"c Then Throw New FormatException()
+                i += 1
+            Else
+                Dim n = i
+                Do While i < s.Length AndAlso (Char.IsDigit(s(i)) OrElse s(i) = "."c OrElse s(i) = "E"c OrElse (i > n AndAlso s(i - 1) = "E"c))
+                    i += 1
+                Loop
+                v = Double.Parse(s.Substring(n, i - n), Globalization.CultureInfo.InvariantCulture)
+            End If
+            If i < s.Length AndAlso s(i) = "^"c Then
+                i += 1
+                v = v ^ Power(s, i)
+            End If
+            Return v
+        End Function
+
+        ''' <summary>The sheet a reference names ("Sheet2!A1", "'[Book.txt]Sheet2'!A1"), else the active one.</summary>
+        Friend Function SheetOf(Reference As Object) As Worksheet
+            Dim s = TryCast(Reference, String)
+            If s Is Nothing OrElse Not s.Contains("!") Then Return Sheet
+            Dim name = s.Substring(0, s.LastIndexOf("!")).Trim("'"c), book = ActiveWorkbook
+            If name.StartsWith("[") Then
+                book = Workbooks(name.Substring(1, name.IndexOf("]") - 1))
+                name = name.Substring(name.IndexOf("]") + 1)
+            End If
+            Return book.Worksheets(name)
         End Function
 
         Public Function Text(Arg1 As Object, Arg2 As String) As String
@@ -68,7 +129,7 @@ Namespace Interop.Excel
             Return r.Item(CInt(Arg2), CInt(If(Arg3, 1))).Value
         End Function
 
-        ''' <summary>Exact match (type 0) with * and ? wildcards on text; 1-based position.</summary>
+        ''' <summary>Exact match (type 0) with * and ? wildcards on text cells; 1-based position.</summary>
         Public Function Match(Arg1 As Object, Arg2 As Object, Optional Arg3 As Object = 1) As Double
             Dim i = 0
             For Each cell As Range In CType(Arg2, Range)
@@ -89,6 +150,7 @@ Namespace Interop.Excel
         Private Shared Function Matches(value As Object, criteria As Object) As Boolean
             If value Is Nothing Then Return False
             If TypeOf criteria Is String AndAlso (CStr(criteria).Contains("*") OrElse CStr(criteria).Contains("?")) Then
+                If Not TypeOf value Is String Then Return False ' wildcards match text only
                 Dim pattern = "^" & System.Text.RegularExpressions.Regex.Escape(CStr(criteria)).Replace("\*", ".*").Replace("\?", ".") & "$"
                 Return System.Text.RegularExpressions.Regex.IsMatch(Convert.ToString(value), pattern, System.Text.RegularExpressions.RegexOptions.IgnoreCase)
             End If

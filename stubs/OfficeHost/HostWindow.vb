@@ -151,9 +151,9 @@ Public Class HostWindow
         If active.Row <= rows AndAlso active.Column <= cols Then _grid.CurrentCell = _grid.Rows(active.Row - 1).Cells(active.Column - 1)
     End Sub
 
-    ''' <summary>What a cell shows.</summary>
+    ''' <summary>What a cell shows: the result of a call of the add-in's worksheet function (Formulas).</summary>
     Protected Overridable Function CellText(cell As Excel.Range) As String
-        Return CStr(cell.Text)
+        Return If(Formulas.Result(cell), CStr(cell.Text))
     End Function
 
     Private Sub BeginEdit(sender As Object, e As DataGridViewCellCancelEventArgs)
@@ -161,7 +161,9 @@ Public Class HostWindow
     End Sub
 
     Private Sub EndEdit(sender As Object, e As DataGridViewCellEventArgs)
-        _session.Excel.ActiveSheet.Cells(e.RowIndex + 1, e.ColumnIndex + 1).Formula = Convert.ToString(_grid.Rows(e.RowIndex).Cells(e.ColumnIndex).Value)
+        Dim cell As Excel.Range = _session.Excel.ActiveSheet.Cells(e.RowIndex + 1, e.ColumnIndex + 1)
+        cell.Formula = Convert.ToString(_grid.Rows(e.RowIndex).Cells(e.ColumnIndex).Value)
+        _grid.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = CellText(cell) ' a formula shows its result at once
     End Sub
 
     ''' <summary>The grid's selection becomes the sheet's: the block it spans, the current cell active.</summary>
