@@ -1,3 +1,13 @@
 Public Class G函数失效
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+        On Error Resume Next
+        For Each c In Globals.ThisAddIn.Application.Selection
+            If c.HasFormula Then c.Value = c.Value
+        Next
+        Me.Close()
+    End Sub
 
+    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
+        Me.Close()
+    End Sub
 End Class

@@ -5,9 +5,24 @@ Partial Class T填满单元格
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.SuspendLayout()
-        Me.ClientSize = New System.Drawing.Size(300, 160)
+        Me.Label1.Location = New System.Drawing.Point(20, 23)
+        Me.Label1.Text = "填入内容："
+        Me.Text1.Location = New System.Drawing.Point(150, 20)
+        Me.Text1.Name = "Text1"
+        Me.Button1.Location = New System.Drawing.Point(40, 60)
+        Me.Button1.Name = "Button1"
+        Me.Button1.Text = "确定"
+        Me.Button2.Location = New System.Drawing.Point(170, 60)
+        Me.Button2.Name = "Button2"
+        Me.Button2.Text = "退出"
+        Me.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label1, Me.Text1, Me.Button1, Me.Button2})
+        Me.ClientSize = New System.Drawing.Size(290, 100)
         Me.Name = "T填满单元格"
-        Me.Text = "T填满单元格"
+        Me.Text = "填满单元格"
         Me.ResumeLayout(False)
     End Sub
+    Friend WithEvents Label1 As New System.Windows.Forms.Label
+    Friend WithEvents Text1 As New System.Windows.Forms.TextBox
+    Friend WithEvents Button1 As New System.Windows.Forms.Button
+    Friend WithEvents Button2 As New System.Windows.Forms.Button
 End Class

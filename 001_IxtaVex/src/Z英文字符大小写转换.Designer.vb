@@ -5,9 +5,33 @@ Partial Class Z英文字符大小写转换
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.SuspendLayout()
-        Me.ClientSize = New System.Drawing.Size(300, 160)
+        Me.RadioButton1.Location = New System.Drawing.Point(20, 20)
+        Me.RadioButton1.Size = New System.Drawing.Size(80, 24)
+        Me.RadioButton1.Name = "RadioButton1"
+        Me.RadioButton1.Text = "大写"
+        Me.RadioButton2.Location = New System.Drawing.Point(105, 20)
+        Me.RadioButton2.Size = New System.Drawing.Size(80, 24)
+        Me.RadioButton2.Name = "RadioButton2"
+        Me.RadioButton2.Text = "小写"
+        Me.RadioButton3.Location = New System.Drawing.Point(190, 20)
+        Me.RadioButton3.Size = New System.Drawing.Size(95, 24)
+        Me.RadioButton3.Name = "RadioButton3"
+        Me.RadioButton3.Text = "首字母大写"
+        Me.Button1.Location = New System.Drawing.Point(40, 60)
+        Me.Button1.Name = "Button1"
+        Me.Button1.Text = "确定"
+        Me.Button2.Location = New System.Drawing.Point(170, 60)
+        Me.Button2.Name = "Button2"
+        Me.Button2.Text = "退出"
+        Me.Controls.AddRange(New System.Windows.Forms.Control() {Me.RadioButton1, Me.RadioButton2, Me.RadioButton3, Me.Button1, Me.Button2})
+        Me.ClientSize = New System.Drawing.Size(290, 100)
         Me.Name = "Z英文字符大小写转换"
-        Me.Text = "Z英文字符大小写转换"
+        Me.Text = "英文大小写转换"
         Me.ResumeLayout(False)
     End Sub
+    Friend WithEvents RadioButton1 As New System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton2 As New System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton3 As New System.Windows.Forms.RadioButton
+    Friend WithEvents Button1 As New System.Windows.Forms.Button
+    Friend WithEvents Button2 As New System.Windows.Forms.Button
 End Class

@@ -1,3 +1,12 @@
 Public Class 保护工作簿
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+        On Error Resume Next
+        If Text1.Text = "" Then MsgBox("请输入密码！") : Exit Sub
+        Globals.ThisAddIn.Application.ActiveWorkbook.Protect(Text1.Text)
+        If Err.Number <> 0 Then MsgBox("工作簿已受保护！") Else Me.Close()
+    End Sub
 
+    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
+        Me.Close()
+    End Sub
 End Class

@@ -5,9 +5,22 @@ Partial Class 取消隐藏表
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.SuspendLayout()
-        Me.ClientSize = New System.Drawing.Size(300, 160)
+        Me.Label1.Location = New System.Drawing.Point(20, 20)
+        Me.Label1.Size = New System.Drawing.Size(250, 40)
+        Me.Label1.Text = "取消隐藏活动工作簿的所有工作表。"
+        Me.Button1.Location = New System.Drawing.Point(40, 70)
+        Me.Button1.Name = "Button1"
+        Me.Button1.Text = "确定"
+        Me.Button2.Location = New System.Drawing.Point(170, 70)
+        Me.Button2.Name = "Button2"
+        Me.Button2.Text = "退出"
+        Me.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label1, Me.Button1, Me.Button2})
+        Me.ClientSize = New System.Drawing.Size(290, 110)
         Me.Name = "取消隐藏表"
         Me.Text = "取消隐藏表"
         Me.ResumeLayout(False)
     End Sub
+    Friend WithEvents Label1 As New System.Windows.Forms.Label
+    Friend WithEvents Button1 As New System.Windows.Forms.Button
+    Friend WithEvents Button2 As New System.Windows.Forms.Button
 End Class

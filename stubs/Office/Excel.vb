@@ -535,9 +535,9 @@ Namespace Interop.Excel
                 Return CellCount
             End Get
         End Property
-        Friend ReadOnly Property CellCount As Integer
+        Friend ReadOnly Property CellCount As Long
             Get
-                Return (LastRow - Row + 1) * (LastColumn - Column + 1)
+                Return CLng(LastRow - Row + 1) * (LastColumn - Column + 1)
             End Get
         End Property
         Public ReadOnly Property Rows As Range
@@ -596,6 +596,7 @@ Namespace Interop.Excel
         Friend Iterator Function Filled() As IEnumerable(Of Range)
             For Each key In _sheet.CellMap.Keys.OrderBy(Function(k) k).ToList()
                 Dim r = CInt(key \ Worksheet.ColumnLimit), c = CInt(key Mod Worksheet.ColumnLimit)
+                If VisibleOnly AndAlso IsHidden(r, c) Then Continue For
                 If r >= Row AndAlso r <= LastRow AndAlso c >= Column AndAlso c <= LastColumn Then Yield New Range(_sheet, r, c, r, c)
             Next
         End Function
@@ -713,6 +714,8 @@ Namespace Interop.Excel
                 Dim d As Double
                 If text = "" Then
                     c.Value = Nothing
+                ElseIf text.StartsWith("'") OrElse c.NumberFormat = "@" Then
+                    c.Value = If(text.StartsWith("'"), text.Substring(1), text)
                 ElseIf Double.TryParse(text, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, d) Then
                     c.Value = d
                 Else
@@ -735,7 +738,7 @@ Namespace Interop.Excel
                 If c Is Nothing Then Return ""
                 If c.Value Is Nothing Then Return If(c.Formula, "")
                 If c.NumberFormat <> "General" AndAlso c.NumberFormat <> "" AndAlso (IsNumeric(c.Value) OrElse TypeOf c.Value Is Date) Then
-                    Return Microsoft.VisualBasic.Format(c.Value, c.NumberFormat)
+                    Return NumberFormats.Show(c.Value, c.NumberFormat)
                 End If
                 Return Convert.ToString(c.Value)
             End Get
@@ -780,7 +783,8 @@ Namespace Interop.Excel
 
         Public Sub ClearContents()
             For Each r In Filled().ToList()
-                _sheet.CellMap.Remove(r.Row * Worksheet.ColumnLimit + r.Column)
+                r.First().Value = Nothing
+                r.First().Formula = Nothing
             Next
             Application.RaiseChanged()
         End Sub
