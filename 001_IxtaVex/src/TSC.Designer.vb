@@ -7,6 +7,7 @@ Partial Class TSC
         Me.SuspendLayout()
         Me.Label1.Location = New System.Drawing.Point(20, 23)
         Me.Label1.Size = New System.Drawing.Size(150, 23)
+        Me.Label1.Name = "Label1"
         Me.Label1.Text = "RGB："
         Me.Button1.Location = New System.Drawing.Point(40, 60)
         Me.Button1.Name = "Button1"

@@ -131,13 +131,24 @@ Public Class HostWindow
             Next
         End If
         If _grid.RowCount <> rows Then _grid.RowCount = rows
+        Dim zoom = CSng(app.ActiveWindow.Zoom) / 100
+        If _grid.DefaultCellStyle.Font Is Nothing OrElse _grid.DefaultCellStyle.Font.Size <> 9 * zoom Then _grid.DefaultCellStyle.Font = New Font(_grid.Font.FontFamily, 9 * zoom)
+        For c = 1 To cols
+            _grid.Columns(c - 1).Visible = Not CBool(sheet.Columns(c).Hidden)
+        Next
         For r = 1 To rows
             _grid.Rows(r - 1).HeaderCell.Value = CStr(r)
+            Dim height = CDbl(sheet.Rows(r).RowHeight)
+            _grid.Rows(r - 1).Visible = height > 0
+            If height > 0 Then _grid.Rows(r - 1).Height = CInt(height * 4 / 3 * zoom)
             For c = 1 To cols
                 Dim cell = sheet.Cells(r, c)
                 _grid.Rows(r - 1).Cells(c - 1).Value = CellText(cell)
                 Dim bgr = CLng(cell.Interior.Color)
                 _grid.Rows(r - 1).Cells(c - 1).Style.BackColor = Color.FromArgb(CInt(bgr And 255), CInt((bgr >> 8) And 255), CInt((bgr >> 16) And 255))
+                bgr = CLng(cell.Font.Color)
+                _grid.Rows(r - 1).Cells(c - 1).Style.ForeColor = Color.FromArgb(CInt(bgr And 255), CInt((bgr >> 8) And 255), CInt((bgr >> 16) And 255))
+                _grid.Rows(r - 1).Cells(c - 1).ToolTipText = If(cell.Comment Is Nothing, "", If(cell.Comment.Shape.Picture, cell.Comment.Text()))
             Next
         Next
         Dim sel As Excel.Range = app.Selection
@@ -148,7 +159,7 @@ Public Class HostWindow
             Next
         Next
         Dim active = app.ActiveCell
-        If active.Row <= rows AndAlso active.Column <= cols Then _grid.CurrentCell = _grid.Rows(active.Row - 1).Cells(active.Column - 1)
+        If active.Row <= rows AndAlso active.Column <= cols AndAlso _grid.Rows(active.Row - 1).Visible AndAlso _grid.Columns(active.Column - 1).Visible Then _grid.CurrentCell = _grid.Rows(active.Row - 1).Cells(active.Column - 1)
     End Sub
 
     ''' <summary>What a cell shows.</summary>
@@ -157,6 +168,9 @@ Public Class HostWindow
     End Function
 
     Private Sub BeginEdit(sender As Object, e As DataGridViewCellCancelEventArgs)
+        ' A protected sheet's locked cells refuse typing, as in Excel.
+        e.Cancel = _session.Excel.ActiveSheet.ProtectContents AndAlso _session.Excel.ActiveSheet.Cells(e.RowIndex + 1, e.ColumnIndex + 1).Locked
+        If e.Cancel Then Return
         _grid.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = CStr(_session.Excel.ActiveSheet.Cells(e.RowIndex + 1, e.ColumnIndex + 1).Formula)
     End Sub
 
