@@ -714,8 +714,8 @@ Namespace Interop.Excel
                 Dim d As Double
                 If text = "" Then
                     c.Value = Nothing
-                ElseIf text.StartsWith("'") OrElse c.NumberFormat = "@" Then
-                    c.Value = If(text.StartsWith("'"), text.Substring(1), text)
+                ElseIf text.StartsWith("'") Then
+                    c.Value = text.Substring(1)
                 ElseIf Double.TryParse(text, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, d) Then
                     c.Value = d
                 Else

@@ -138,9 +138,6 @@ Public Class HostWindow
         Next
         For r = 1 To rows
             _grid.Rows(r - 1).HeaderCell.Value = CStr(r)
-            Dim height = CDbl(sheet.Rows(r).RowHeight)
-            _grid.Rows(r - 1).Visible = height > 0
-            If height > 0 Then _grid.Rows(r - 1).Height = CInt(height * 4 / 3 * zoom)
             For c = 1 To cols
                 Dim cell = sheet.Cells(r, c)
                 _grid.Rows(r - 1).Cells(c - 1).Value = CellText(cell)
@@ -150,6 +147,7 @@ Public Class HostWindow
                 _grid.Rows(r - 1).Cells(c - 1).Style.ForeColor = Color.FromArgb(CInt(bgr And 255), CInt((bgr >> 8) And 255), CInt((bgr >> 16) And 255))
                 _grid.Rows(r - 1).Cells(c - 1).ToolTipText = If(cell.Comment Is Nothing, "", If(cell.Comment.Shape.Picture, cell.Comment.Text()))
             Next
+            _grid.Rows(r - 1).Visible = Not CBool(sheet.Rows(r).Hidden)
         Next
         Dim sel As Excel.Range = app.Selection
         _grid.ClearSelection()
