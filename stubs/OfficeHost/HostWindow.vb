@@ -47,6 +47,7 @@ Public Class HostWindow
             AddHandler _grid.CellBeginEdit, AddressOf BeginEdit
             AddHandler _grid.CellEndEdit, AddressOf EndEdit
             AddHandler _grid.SelectionChanged, AddressOf SelectCells
+            AddHandler _grid.CellPainting, AddressOf MarkComment
         Else
             Controls.Add(_text)
             AddHandler session.Word.Changed, Sub() _dirty = True
@@ -148,6 +149,8 @@ Public Class HostWindow
                 _grid.Rows(r - 1).Cells(c - 1).ToolTipText = If(cell.Comment Is Nothing, "", If(cell.Comment.Shape.Picture, cell.Comment.Text()))
             Next
             _grid.Rows(r - 1).Visible = Not CBool(sheet.Rows(r).Hidden)
+            ' Rows as tall as the sheet's, scaled so that 13.5 points fit the grid's 9-point text.
+            If _grid.Rows(r - 1).Visible Then _grid.Rows(r - 1).Height = CInt(CDbl(sheet.Rows(r).RowHeight) * 22 / 13.5 * zoom)
         Next
         Dim sel As Excel.Range = app.Selection
         _grid.ClearSelection()
@@ -164,6 +167,15 @@ Public Class HostWindow
     Protected Overridable Function CellText(cell As Excel.Range) As String
         Return CStr(cell.Text)
     End Function
+
+    ''' <summary>A cell with a comment gets Excel's red mark in its top right corner.</summary>
+    Private Sub MarkComment(sender As Object, e As DataGridViewCellPaintingEventArgs)
+        If e.RowIndex < 0 OrElse e.ColumnIndex < 0 OrElse _session.Excel.ActiveSheet.Cells(e.RowIndex + 1, e.ColumnIndex + 1).Comment Is Nothing Then Return
+        e.Paint(e.CellBounds, DataGridViewPaintParts.All)
+        Dim r = e.CellBounds
+        e.Graphics.FillPolygon(Brushes.Red, {New Point(r.Right - 8, r.Top), New Point(r.Right - 1, r.Top), New Point(r.Right - 1, r.Top + 7)})
+        e.Handled = True
+    End Sub
 
     Private Sub BeginEdit(sender As Object, e As DataGridViewCellCancelEventArgs)
         ' A protected sheet's locked cells refuse typing, as in Excel.
