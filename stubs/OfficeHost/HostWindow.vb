@@ -49,6 +49,7 @@ Public Class HostWindow
             AddHandler _grid.CellBeginEdit, AddressOf BeginEdit
             AddHandler _grid.CellEndEdit, AddressOf EndEdit
             AddHandler _grid.SelectionChanged, AddressOf SelectCells
+            AddHandler _grid.CellPainting, AddressOf MarkComment
         Else
             Controls.Add(_text)
             AddHandler session.Word.Changed, Sub() _dirty = True
@@ -133,6 +134,11 @@ Public Class HostWindow
             Next
         End If
         If _grid.RowCount <> rows Then _grid.RowCount = rows
+        Dim zoom = CSng(app.ActiveWindow.Zoom) / 100
+        If _grid.DefaultCellStyle.Font Is Nothing OrElse _grid.DefaultCellStyle.Font.Size <> 9 * zoom Then _grid.DefaultCellStyle.Font = New Font(_grid.Font.FontFamily, 9 * zoom)
+        For c = 1 To cols
+            _grid.Columns(c - 1).Visible = Not CBool(sheet.Columns(c).Hidden)
+        Next
         For r = 1 To rows
             _grid.Rows(r - 1).HeaderCell.Value = CStr(r)
             For c = 1 To cols
@@ -140,7 +146,13 @@ Public Class HostWindow
                 _grid.Rows(r - 1).Cells(c - 1).Value = CellText(cell)
                 Dim bgr = CLng(cell.Interior.Color)
                 _grid.Rows(r - 1).Cells(c - 1).Style.BackColor = Color.FromArgb(CInt(bgr And 255), CInt((bgr >> 8) And 255), CInt((bgr >> 16) And 255))
+                bgr = CLng(cell.Font.Color)
+                _grid.Rows(r - 1).Cells(c - 1).Style.ForeColor = Color.FromArgb(CInt(bgr And 255), CInt((bgr >> 8) And 255), CInt((bgr >> 16) And 255))
+                _grid.Rows(r - 1).Cells(c - 1).ToolTipText = If(cell.Comment Is Nothing, "", If(cell.Comment.Shape.Picture, cell.Comment.Text()))
             Next
+            _grid.Rows(r - 1).Visible = Not CBool(sheet.Rows(r).Hidden)
+            ' Rows as tall as the sheet's, scaled so that 13.5 points fit the grid's 9-point text.
+            If _grid.Rows(r - 1).Visible Then _grid.Rows(r - 1).Height = CInt(CDbl(sheet.Rows(r).RowHeight) * 22 / 13.5 * zoom)
         Next
         Dim sel As Excel.Range = app.Selection
         _grid.ClearSelection()
@@ -150,7 +162,7 @@ Public Class HostWindow
             Next
         Next
         Dim active = app.ActiveCell
-        If active.Row <= rows AndAlso active.Column <= cols Then _grid.CurrentCell = _grid.Rows(active.Row - 1).Cells(active.Column - 1)
+        If active.Row <= rows AndAlso active.Column <= cols AndAlso _grid.Rows(active.Row - 1).Visible AndAlso _grid.Columns(active.Column - 1).Visible Then _grid.CurrentCell = _grid.Rows(active.Row - 1).Cells(active.Column - 1)
     End Sub
 
     ''' <summary>What a cell shows: the result of a call of the add-in's worksheet function (Formulas).</summary>
@@ -158,7 +170,19 @@ Public Class HostWindow
         Return If(Formulas.Result(cell), CStr(cell.Text))
     End Function
 
+    ''' <summary>A cell with a comment gets Excel's red mark in its top right corner.</summary>
+    Private Sub MarkComment(sender As Object, e As DataGridViewCellPaintingEventArgs)
+        If e.RowIndex < 0 OrElse e.ColumnIndex < 0 OrElse _session.Excel.ActiveSheet.Cells(e.RowIndex + 1, e.ColumnIndex + 1).Comment Is Nothing Then Return
+        e.Paint(e.CellBounds, DataGridViewPaintParts.All)
+        Dim r = e.CellBounds
+        e.Graphics.FillPolygon(Brushes.Red, {New Point(r.Right - 8, r.Top), New Point(r.Right - 1, r.Top), New Point(r.Right - 1, r.Top + 7)})
+        e.Handled = True
+    End Sub
+
     Private Sub BeginEdit(sender As Object, e As DataGridViewCellCancelEventArgs)
+        ' A protected sheet's locked cells refuse typing, as in Excel.
+        e.Cancel = _session.Excel.ActiveSheet.ProtectContents AndAlso _session.Excel.ActiveSheet.Cells(e.RowIndex + 1, e.ColumnIndex + 1).Locked
+        If e.Cancel Then Return
         _grid.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = CStr(_session.Excel.ActiveSheet.Cells(e.RowIndex + 1, e.ColumnIndex + 1).Formula)
     End Sub
 
