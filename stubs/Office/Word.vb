@@ -79,7 +79,8 @@ Namespace Interop.Word
         Public Function Open(FileName As Object, ParamArray rest() As Object) As Document
             Dim full = Path.GetFullPath(HostPath.ToLocal(CStr(FileName)))
             If Not File.Exists(full) Then Throw New FileNotFoundException("找不到文件", CStr(FileName))
-            Dim d As New Document(_app, Path.GetFileName(full), File.ReadAllText(full).Replace(vbCrLf, vbCr).Replace(vbLf, vbCr)) With {.FullName = HostPath.ToHost(full)}
+            Dim d As New Document(_app, Path.GetFileName(full), "") With {.FullName = HostPath.ToHost(full)}
+            d.Load(0, File.ReadAllText(full), True)
             Attach(d)
             Return d
         End Function
@@ -98,7 +99,7 @@ Namespace Interop.Word
     End Class
 
     ''' <summary>A document: its text, paragraphs ending in vbCr, and the fields in it.</summary>
-    Public Class Document
+    Partial Public Class Document
         Private ReadOnly _app As Application
         Friend Text As String
         Friend ReadOnly FieldList As New List(Of Field)
@@ -151,7 +152,7 @@ Namespace Interop.Word
         End Sub
         Public Sub SaveAs(FileName As Object, ParamArray rest() As Object)
             Dim full = System.IO.Path.GetFullPath(HostPath.ToLocal(CStr(FileName)))
-            File.WriteAllText(full, Text.Replace(vbCr, vbCrLf), New System.Text.UTF8Encoding(False))
+            File.WriteAllText(full, FileText(If(rest.Length > 0, rest(0), 0)).Replace(vbCr, vbCrLf), New System.Text.UTF8Encoding(False))
             FullName = HostPath.ToHost(full)
             Name = System.IO.Path.GetFileName(full)
             Saved = True
@@ -174,7 +175,7 @@ Namespace Interop.Word
         End Sub
     End Class
 
-    Public Class Range
+    Partial Public Class Range
         Protected ReadOnly Doc As Document
         Public Property Start As Integer
         Public Property [End] As Integer
