@@ -15,7 +15,8 @@ Public Module Ui
         Return f
     End Function
 
-    ''' <summary>Presses 确定 (or another button), answering what shows up modally; returns the message shown.</summary>
+    ''' <summary>Presses 确定 (or another button), answering what shows up modally; returns the message shown.
+    ''' Picker answers it leaves (a refusal comes first) are dropped.</summary>
     Function Press(f As Form, Optional button As String = "Button2") As String
         Dim said = ""
         Dim t As New Timer With {.Interval = 100}
@@ -28,6 +29,7 @@ Public Module Ui
         t.Start()
         CType(f.Controls(button), Button).PerformClick()
         t.Dispose()
+        Excel.Pickers.Answers.Clear()
         Return said
     End Function
 

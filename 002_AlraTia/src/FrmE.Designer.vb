@@ -4,10 +4,26 @@ Partial Class FrmE
 
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.Button1 = New System.Windows.Forms.Button()
+        Me.Button2 = New System.Windows.Forms.Button()
         Me.SuspendLayout()
-        Me.ClientSize = New System.Drawing.Size(300, 160)
+        Me.Label1.Location = New System.Drawing.Point(12, 18)
+        Me.Label1.AutoSize = True
+        Me.Label1.Name = "Label1"
+        Me.Label1.Text = "请选择打印方式"
+        Me.Button1.Location = New System.Drawing.Point(110, 45)
+        Me.Button1.Name = "Button1"
+        Me.Button1.Text = "单面打印"
+        Me.Button2.Location = New System.Drawing.Point(200, 45)
+        Me.Button2.Name = "Button2"
+        Me.Button2.Text = "双面打印"
+        Me.ClientSize = New System.Drawing.Size(300, 83)
+        Me.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label1, Me.Button1, Me.Button2})
         Me.Name = "FrmE"
-        Me.Text = "FrmE"
+        Me.Text = "打印方式"
         Me.ResumeLayout(False)
     End Sub
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Button1, Button2 As System.Windows.Forms.Button
 End Class
