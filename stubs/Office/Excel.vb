@@ -225,6 +225,8 @@ Namespace Interop.Excel
                 If line.StartsWith("[") AndAlso line.EndsWith("]") Then
                     sheet = wb.Worksheets.Add(After:=wb.Worksheets.Last)
                     sheet.Name = line.Substring(1, line.Length - 2)
+                ElseIf sheet IsNot Nothing AndAlso line.StartsWith("图片" & vbTab) Then
+                    sheet.Shapes.AddPicture(line.Substring(3), False, True, 0, 0, 100, 100)
                 ElseIf sheet IsNot Nothing AndAlso line.Contains(vbTab) Then
                     Dim tab = line.IndexOf(vbTab)
                     sheet.Range(line.Substring(0, tab)).Formula = line.Substring(tab + 1).Replace("\n", vbLf)
@@ -250,7 +252,7 @@ Namespace Interop.Excel
         End Function
     End Class
 
-    Public Class Workbook
+    Partial Public Class Workbook
         Private ReadOnly _app As Application
         Private ReadOnly _sheets As Sheets
         Public Sub New(app As Application, name As String)
@@ -299,6 +301,9 @@ Namespace Interop.Excel
                     For Each kv In sh.CellMap.OrderBy(Function(k) k.Key)
                         Dim text = If(kv.Value.Formula, Convert.ToString(kv.Value.Value))
                         If text <> "" Then w.WriteLine(Range.ColumnName(CInt(kv.Key Mod Worksheet.ColumnLimit)) & (kv.Key \ Worksheet.ColumnLimit) & vbTab & text.Replace(vbLf, "\n"))
+                    Next
+                    For Each p As Shape In sh.Shapes
+                        w.WriteLine("图片" & vbTab & p.File)
                     Next
                 Next
             End Using
@@ -375,7 +380,7 @@ Namespace Interop.Excel
         End Function
     End Class
 
-    Public Class Worksheet
+    Partial Public Class Worksheet
         Friend Const ColumnLimit As Long = 16384
         Private ReadOnly _book As Workbook
         Friend ReadOnly CellMap As New Dictionary(Of Long, Cell)
@@ -388,7 +393,6 @@ Namespace Interop.Excel
             SelectionRange = New Range(Me, 1, 1, 1, 1)
             ActiveCellRange = SelectionRange
         End Sub
-        Public Property Name As String
         Public Property Visible As Integer = -1
         Public ReadOnly Property Parent As Workbook
             Get
@@ -461,6 +465,7 @@ Namespace Interop.Excel
             Activate()
         End Sub
         Public Sub Delete()
+            If _book.Worksheets.Count = 1 Then Throw New System.Runtime.InteropServices.COMException("工作簿至少含有一张工作表")
             _book.Worksheets.Remove(Me)
             _book.Application.RaiseChanged()
         End Sub
