@@ -1,11 +1,27 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class Excel格式转换
     Inherits System.Windows.Forms.Form
+    Friend WithEvents Label1 As New System.Windows.Forms.Label
+    Friend WithEvents ComboBox1 As New System.Windows.Forms.ComboBox
+    Friend WithEvents Button1 As New System.Windows.Forms.Button
+    Friend WithEvents Button2 As New System.Windows.Forms.Button
 
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.SuspendLayout()
-        Me.ClientSize = New System.Drawing.Size(300, 160)
+        Me.Label1.Location = New Point(12, 15)
+        Me.Label1.Size = New Size(80, 20)
+        Me.Label1.Text = "保存为："
+        Me.ComboBox1.Location = New Point(95, 12)
+        Me.ComboBox1.Size = New Size(180, 21)
+        Me.Button1.Location = New Point(60, 50)
+        Me.Button1.Text = "确定"
+        Me.Button2.Location = New Point(160, 50)
+        Me.Button2.Text = "退出"
+        Me.ComboBox1.Items.AddRange({"xlsx", "xls", "xlsm", "csv"})
+        Me.ComboBox1.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.Controls.AddRange({Me.Label1, Me.ComboBox1, Me.Button1, Me.Button2})
+        Me.ClientSize = New System.Drawing.Size(300, 90)
         Me.Name = "Excel格式转换"
         Me.Text = "Excel格式转换"
         Me.ResumeLayout(False)

@@ -1,11 +1,22 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class 批量打印双面
     Inherits System.Windows.Forms.Form
+    Friend WithEvents Label1 As New System.Windows.Forms.Label
+    Friend WithEvents Button1 As New System.Windows.Forms.Button
+    Friend WithEvents Button2 As New System.Windows.Forms.Button
 
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.SuspendLayout()
-        Me.ClientSize = New System.Drawing.Size(300, 160)
+        Me.Label1.Location = New Point(12, 15)
+        Me.Label1.Size = New Size(270, 20)
+        Me.Label1.Text = "先打印正面（奇数页），翻面后再打印反面"
+        Me.Button1.Location = New Point(60, 50)
+        Me.Button1.Text = "打印正面"
+        Me.Button2.Location = New Point(160, 50)
+        Me.Button2.Text = "退出"
+        Me.Controls.AddRange({Me.Label1, Me.Button1, Me.Button2})
+        Me.ClientSize = New System.Drawing.Size(300, 90)
         Me.Name = "批量打印双面"
         Me.Text = "批量打印双面"
         Me.ResumeLayout(False)
