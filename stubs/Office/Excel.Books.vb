@@ -14,6 +14,7 @@ Namespace Interop.Excel
             Set(value As String)
                 If value = "" OrElse value.Length > 31 OrElse value.IndexOfAny(":\/?*[]".ToCharArray()) >= 0 OrElse Taken(_book, value, Me) Then Throw New System.Runtime.InteropServices.COMException("工作表名称无效: " & value)
                 _name = value
+                Application.RaiseChanged()
             End Set
         End Property
 
