@@ -1,7 +1,8 @@
 ' Stand-in for Excel (Microsoft.Office.Interop.Excel): in-memory workbooks, sheets and cells
 ' with only the members that the add-ins call. No formula engine: a formula is kept as written.
 ' Workbooks are saved to and opened from a plain text file of this stand-in's own:
-' a line "[sheet name]" starts a sheet, then one line "A1<Tab>content" per filled cell.
+' a line "[sheet name]" starts a sheet, then one line "A1<Tab>content" per filled cell
+' and one line "图片<Tab>image file" per picture.
 Imports System.IO
 
 Namespace Interop.Excel
