@@ -110,6 +110,9 @@ Public Class BookTests
         Press(f)
         Assert.Equal("p.png,书.txt,图片 1.png,图片 2.png", Files(d))
         IxtaVex.手工打开.导出方式 = ""
+        SettingsStore.AppState.Start反馈类型 = "直接导出图片"
+        Assert.NotNull(Win("导出图片", "导出图片W"))
+        SettingsStore.AppState.Start反馈类型 = ""
     End Sub
 
     <Fact>
