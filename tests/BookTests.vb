@@ -307,7 +307,7 @@ Public Class BookTests
     <Fact>
     Public Sub 导入文本SplitsTheLinesByTheDelimiter()
         Dim sh = Book().ActiveSheet, d = Folder()
-        IO.File.WriteAllText(d & "/t.txt", "1,2" & vbCrLf & "甲,乙", Text.Encoding.Default)
+        IO.File.WriteAllText(d & "/t.txt", "1,2" & vbCrLf & "甲,乙", System.Text.Encoding.Default)
         Dim f = Win("导入文本")
         Ctl(f, "ComboBox1").SelectedIndex = 1
         Pick(d, "t.txt")
