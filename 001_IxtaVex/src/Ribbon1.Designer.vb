@@ -33,7 +33,7 @@ Partial Class Ribbon1
         AddButton(group, "推荐工具", AddressOf Me.打开推荐工具)
         AddButton(group, "清理", AddressOf Me.打开清理)
         Me.ToggleButton1 = Me.Factory.CreateRibbonToggleButton
-        Me.ToggleButton1.Label = "PaneControl"
+        Me.ToggleButton1.Label = "切换导航窗格"
         Me.ToggleButton1.Name = "ToggleButton1"
         group.Items.Add(Me.ToggleButton1)
         AddHandler Me.ToggleButton1.Click, AddressOf Me.切换导航窗格

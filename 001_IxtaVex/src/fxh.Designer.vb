@@ -4,10 +4,23 @@ Partial Class fxh
 
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.确定 = New System.Windows.Forms.Button()
         Me.SuspendLayout()
-        Me.ClientSize = New System.Drawing.Size(300, 160)
+        Me.Label1.Location = New System.Drawing.Point(20, 20)
+        Me.Label1.Size = New System.Drawing.Size(260, 50)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Text = "本软件尚未注册，为试用版，部分功能受限。"
+        Me.确定.Location = New System.Drawing.Point(110, 100)
+        Me.确定.Name = "确定"
+        Me.确定.Text = "确定"
+        Me.ClientSize = New System.Drawing.Size(300, 150)
+        Me.Controls.Add(Me.Label1)
+        Me.Controls.Add(Me.确定)
         Me.Name = "fxh"
-        Me.Text = "fxh"
+        Me.Text = "未注册"
         Me.ResumeLayout(False)
     End Sub
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents 确定 As System.Windows.Forms.Button
 End Class
