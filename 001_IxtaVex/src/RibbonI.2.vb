@@ -9,7 +9,7 @@ Partial Public Class RibbonI
         ' Any failing step is skipped and the handler moves on, so a failed open or install still
         ' lets the formula be written.
         On Error Resume Next
-        Global.AddIn.AddInContainer.ThisAddIn.Application.Intersect(Global.AddIn.AddInContainer.ThisAddIn.Application.Selection, Global.AddIn.AddInContainer.ThisAddIn.Application.ActiveSheet.Range).NumberFormatLocal = ""
+        Global.AddIn.AddInContainer.ThisAddIn.Application.Intersect(Global.AddIn.AddInContainer.ThisAddIn.Application.Selection, Global.AddIn.AddInContainer.ThisAddIn.Application.ActiveSheet.UsedRange).NumberFormatLocal = ""
         If Global.SettingsStore.AppState.InstallState <> "W1PkLvfns0hioFMVd" Then
             If Global.SettingsStore.AppState.LaunchCount > 15 Then
                 ' The marker is stored before the wizard opens, so the prompt shows at most once
@@ -66,7 +66,7 @@ Partial Public Class RibbonI
     ''' </summary>
     Private Sub OnFormulaButtonTwoClick(ByVal sender As System.Object, ByVal e As Microsoft.Office.Tools.Ribbon.RibbonControlEventArgs)
         On Error Resume Next
-        Global.AddIn.AddInContainer.ThisAddIn.Application.Intersect(Global.AddIn.AddInContainer.ThisAddIn.Application.Selection, Global.AddIn.AddInContainer.ThisAddIn.Application.ActiveSheet.Range).NumberFormatLocal = ""
+        Global.AddIn.AddInContainer.ThisAddIn.Application.Intersect(Global.AddIn.AddInContainer.ThisAddIn.Application.Selection, Global.AddIn.AddInContainer.ThisAddIn.Application.ActiveSheet.UsedRange).NumberFormatLocal = ""
         If Global.SettingsStore.AppState.InstallState <> "sQYQUoaXbzdljZMiL" Then
             If Global.SettingsStore.AppState.LaunchCount > 15 Then
                 If Global.SettingsStore.AppState.WizardPromptState <> "CJwzpIzITplMFBx6G" Then
@@ -109,7 +109,7 @@ Partial Public Class RibbonI
     ''' </summary>
     Private Sub OnFormulaButtonThreeClick(ByVal sender As System.Object, ByVal e As Microsoft.Office.Tools.Ribbon.RibbonControlEventArgs)
         On Error Resume Next
-        Global.AddIn.AddInContainer.ThisAddIn.Application.Intersect(Global.AddIn.AddInContainer.ThisAddIn.Application.Selection, Global.AddIn.AddInContainer.ThisAddIn.Application.ActiveSheet.Range).NumberFormatLocal = ""
+        Global.AddIn.AddInContainer.ThisAddIn.Application.Intersect(Global.AddIn.AddInContainer.ThisAddIn.Application.Selection, Global.AddIn.AddInContainer.ThisAddIn.Application.ActiveSheet.UsedRange).NumberFormatLocal = ""
         If Global.SettingsStore.AppState.InstallState <> "jjrVfaTGYYGPQTcb" Then
             If Global.SettingsStore.AppState.LaunchCount > 15 Then
                 If Global.SettingsStore.AppState.WizardPromptState <> "tNkfld4k1tUESAQ5x" Then
