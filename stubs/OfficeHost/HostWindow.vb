@@ -76,7 +76,8 @@ Public Class HostWindow
         pane.Control.Dock = DockStyle.Fill
         holder.Controls.Add(pane.Control)
         Controls.Add(holder)
-        holder.BringToFront()
+        ' Docking runs from the back: the ribbon takes the top, then the pane its side, the grid the rest.
+        holder.SendToBack()
         _ribbon.SendToBack()
         Dim place = Sub()
                         holder.Dock = If(pane.DockPosition = Microsoft.Office.Core.MsoCTPDockPosition.msoCTPDockPositionLeft, DockStyle.Left, DockStyle.Right)
