@@ -45,7 +45,7 @@ Public Class PaneTests
     Public Sub SettingsAreSavedToTheRegistryAndReadBack()
         Dim host = ExcelSession()
         Choose("右侧", False)
-        Dim key = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\HBGK88Area")
+        Dim key = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\HBGK88Area\")
         Assert.EndsWith(",Sheet信息及位置:'右侧'", CStr(key.GetValue("session")))
         Assert.Equal("False", IxtaVex.gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.qnaepvM2Sd)
         IxtaVex.gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.c7tev2mpB4 = ""

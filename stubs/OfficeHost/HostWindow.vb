@@ -21,8 +21,9 @@ Public Class HostWindow
             Dim page As New TabPage(t.Label)
             Dim flow As New FlowLayoutPanel With {.Dock = DockStyle.Fill, .AutoScroll = True}
             For Each group In t.Groups
-                Dim box As New GroupBox With {.Text = group.Label, .AutoSize = True, .AutoSizeMode = AutoSizeMode.GrowAndShrink}
-                Dim inner As New FlowLayoutPanel With {.Dock = DockStyle.Fill, .AutoSize = True, .MaximumSize = New Size(1150, 0)}
+                Dim box As New GroupBox With {.Text = group.Label}
+                ' Rows laid out here: Mono's wrapping FlowLayoutPanel sizes a long group short and hides its last buttons.
+                Dim x = 6, y = 18, rowHeight = 0, widest = 0
                 For Each b In group.Buttons
                     Dim view = b
                     Dim button As Control
@@ -32,9 +33,13 @@ Public Class HostWindow
                         button = New Button With {.Text = b.Label, .AutoSize = True}
                     End If
                     AddHandler button.Click, Sub() RunHandler(view)
-                    inner.Controls.Add(button)
+                    Dim wanted = button.GetPreferredSize(System.Drawing.Size.Empty)
+                    If x > 6 AndAlso x + wanted.Width > 1150 Then x = 6 : y += rowHeight + 3 : rowHeight = 0
+                    button.Bounds = New Rectangle(x, y, wanted.Width, wanted.Height)
+                    x += wanted.Width + 3 : rowHeight = Math.Max(rowHeight, wanted.Height) : widest = Math.Max(widest, x)
+                    box.Controls.Add(button)
                 Next
-                box.Controls.Add(inner)
+                box.Size = New Size(widest + 6, y + rowHeight + 8)
                 flow.Controls.Add(box)
             Next
             page.Controls.Add(flow)
