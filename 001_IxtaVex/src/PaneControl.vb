@@ -19,14 +19,14 @@ Public Class PaneControl
     End Sub
 
     ''' <summary>Activates the workbook chosen; its sheets are listed when 综合设置 says so.</summary>
-    Private Sub 工作簿_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 工作簿.SelectedIndexChanged
+    Private Sub 工作簿_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 工作簿.SelectedIndexChanged
         On Error Resume Next
         If 工作簿.SelectedItem Is Nothing Then Exit Sub
         Globals.ThisAddIn.Application.Workbooks(工作簿.SelectedItem).Activate()
         If gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.qnaepvM2Sd = "True" Then FillSheet()
     End Sub
 
-    Private Sub 工作表_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 工作表.SelectedIndexChanged
+    Private Sub 工作表_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 工作表.SelectedIndexChanged
         On Error Resume Next
         If 工作表.SelectedItem Is Nothing Then Exit Sub
         Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets(工作表.SelectedItem).Activate()
