@@ -22,7 +22,8 @@ Public Class HostWindow
             Dim flow As New FlowLayoutPanel With {.Dock = DockStyle.Fill, .AutoScroll = True}
             For Each group In t.Groups
                 Dim box As New GroupBox With {.Text = group.Label}
-                Dim inner As New FlowLayoutPanel With {.Dock = DockStyle.Fill}
+                ' Rows laid out here: Mono's wrapping FlowLayoutPanel sizes a long group short and hides its last buttons.
+                Dim x = 6, y = 18, rowHeight = 0, widest = 0
                 For Each b In group.Buttons
                     Dim view = b
                     Dim button As Control
@@ -32,11 +33,13 @@ Public Class HostWindow
                         button = New Button With {.Text = b.Label, .AutoSize = True}
                     End If
                     AddHandler button.Click, Sub() RunHandler(view)
-                    inner.Controls.Add(button)
+                    Dim wanted = button.GetPreferredSize(System.Drawing.Size.Empty)
+                    If x > 6 AndAlso x + wanted.Width > 1150 Then x = 6 : y += rowHeight + 3 : rowHeight = 0
+                    button.Bounds = New Rectangle(x, y, wanted.Width, wanted.Height)
+                    x += wanted.Width + 3 : rowHeight = Math.Max(rowHeight, wanted.Height) : widest = Math.Max(widest, x)
+                    box.Controls.Add(button)
                 Next
-                box.Controls.Add(inner)
-                Dim width = If(group.Buttons.Count > 12, 1100, If(group.Buttons.Count > 4, 560, 300))
-                box.Size = New Size(width, inner.GetPreferredSize(New Size(width - 10, 0)).Height + 30)
+                box.Size = New Size(widest + 6, y + rowHeight + 8)
                 flow.Controls.Add(box)
             Next
             page.Controls.Add(flow)
@@ -79,7 +82,8 @@ Public Class HostWindow
         pane.Control.Dock = DockStyle.Fill
         holder.Controls.Add(pane.Control)
         Controls.Add(holder)
-        holder.BringToFront()
+        ' Docking runs from the back: the ribbon takes the top, then the pane its side, the grid the rest.
+        holder.SendToBack()
         _ribbon.SendToBack()
         Dim place = Sub()
                         holder.Dock = If(pane.DockPosition = Microsoft.Office.Core.MsoCTPDockPosition.msoCTPDockPositionLeft, DockStyle.Left, DockStyle.Right)
