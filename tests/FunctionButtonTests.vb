@@ -57,7 +57,7 @@ Public Class FunctionButtonTests
     <InlineData("syrinia_RUN", "#NAME?", "插入函数", "SecondaryForm|InputDialog|向导:=syrinia_RUN()|加载函数|General")>
     <InlineData("IF", "#VALUE!", "", "向导:=IF(RC2=0,"""",tqsj(RC,2))|加载函数|General")>
     <InlineData("Destab", "", "", "向导:=Destanza(C2,C3)|0.00")>
-    <InlineData("VlookS12", "", "", "FrmH|向导:=VlookS123()|0.00")>
+    <InlineData("帮助文档", "", "", "FrmH|向导:=VlookS123()|0.00")>
     <InlineData("FXcmd1", "", "", "向导:cw9999999|0.00")>
     <InlineData("SYRINIACheckHIDName", "", "", "向导:=SYRINIACheckHIDName(|0.00")>
     Public Sub FunctionButtonWritesItsFormulaOpensTheWizardAndRefusedLicenceShowsTheLoader(label As String, wizard As String, typed As String, expected As String)
