@@ -23,7 +23,8 @@ Public Module Module1
 
     Public xzsjr, xgsjr As String
     Public fzl, fzlz, sjrzs, fjzs As Long
-    Public arsjr1(), arsjr2(), arsjr3(), arsjr4(), arfj(), arfjm(), arfjx() As String
+    ''' <summary>Recipients (address, name, gender, custom) from index 1 and attachments (path, name, list entry) from 0; 中附件 walks them with For Each before any is filled.</summary>
+    Public arsjr1(10000), arsjr2(10000), arsjr3(10000), arsjr4(10000), arfj(10000), arfjm(10000), arfjx(10000) As String
     Private _分发 As 分发窗体
 
     ''' <summary>The one send window, made again once it was closed.</summary>

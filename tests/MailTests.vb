@@ -1,0 +1,92 @@
+Public Class MailTests
+    Private Shared Function C(f As System.Windows.Forms.Form, name As String) As Object
+        Return f.Controls.Find(name, True)(0)
+    End Function
+    Private Shared Sub Press(f As System.Windows.Forms.Form, name As String)
+        CType(C(f, name), System.Windows.Forms.Button).PerformClick()
+    End Sub
+    Private Shared Function Items(f As System.Windows.Forms.Form, name As String) As String()
+        Return CType(C(f, name), System.Windows.Forms.ListBox).Items.Cast(Of Object).Select(Function(x) CStr(x)).ToArray()
+    End Function
+    Private Shared ReadOnly Forms As System.Windows.Forms.FormCollection = System.Windows.Forms.Application.OpenForms
+    ''' <summary>Runs the action, closing the message box it shows.</summary>
+    Private Shared Sub Answering(act As Action)
+        Dim t As New System.Windows.Forms.Timer With {.Interval = 300}
+        AddHandler t.Tick, Sub() Forms.Cast(Of System.Windows.Forms.Form).Where(Function(x) x.Modal).ToList().ForEach(Sub(x) x.Close())
+        t.Start()
+        act()
+        t.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub AGroupMadeFilledAndSavedIsLoadedOnTheNextStart()
+        ExcelSession()
+        Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\\PRIVITOR").DeleteValue("hbgmsjr", False)
+        Dim ini = AppDomain.CurrentDomain.BaseDirectory & "em\测试组.ini"
+        If IO.File.Exists(ini) Then IO.File.Delete(ini)
+        Dim f As New IxtaVex.中收人
+        f.Show()
+        Press(f, "Command1")
+        Dim g = Forms("中新建组")
+        C(g, "TextBox1").Text = "测试组"
+        Press(g, "Button1")
+        For Each r In {"a@x.cn 张三 男", "b@x.cn 李四 女"}
+            Press(f, "Command2")
+            Dim a = Forms("中新添收人")
+            C(a, "TextBox1").Text = r.Split(" "c)(0)
+            C(a, "TextBox2").Text = r.Split(" "c)(1)
+            C(a, "ComboBox1").Text = r.Split(" "c)(2)
+            Press(a, "Button1")
+        Next
+        CType(C(f, "List1"), System.Windows.Forms.ListBox).SelectedIndex = 1
+        Press(f, "Command3")
+        Dim b = Forms("中新添收人")
+        Assert.Equal("李四", C(b, "TextBox2").Text)
+        C(b, "TextBox2").Text = "李斯"
+        Press(b, "Button1")
+        Answering(Sub() Press(f, "Command5"))
+        f.Dispose()
+        Dim f2 As New IxtaVex.中收人
+        f2.Show()
+        Assert.Equal("测试组", C(f2, "Combo1").Text)
+        Assert.Equal({"a@x.cn", "b@x.cn"}, Items(f2, "List1"))
+        Assert.Equal({"张三", "李斯"}, Items(f2, "List2"))
+        Assert.Equal({"男", "女"}, Items(f2, "List3"))
+        f2.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub RecipientsAreImportedFromTheSelectedCellsSkippingRowsWithoutAddress()
+        Dim host = ExcelSession()
+        Dim sh = host.Excel.ActiveSheet
+        sh.Range("B2").Value = "c@x.cn"
+        sh.Range("C2").Value = "王五"
+        sh.Range("B4").Value = "d@x.cn"
+        sh.Range("E4").Value = "客户"
+        Dim f As New IxtaVex.中收人
+        f.Show()
+        Dim n = Items(f, "List1").Length ' the group saved last is loaded
+        Excel.Pickers.Answers.Enqueue("B2:E4")
+        Press(f, "Command6")
+        Assert.Equal({"c@x.cn", "d@x.cn"}, Items(f, "List1").Skip(n))
+        Assert.Equal({"王五", " "}, Items(f, "List2").Skip(n))
+        Assert.Equal({" ", "客户"}, Items(f, "List4").Skip(n))
+        f.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub TwoAttachmentsAddedOneRemovedAndTheCountGoesOnTheSendWindow()
+        ExcelSession()
+        Dim f As New IxtaVex.中附件
+        f.Show()
+        Excel.Pickers.Answers.Enqueue(New String() {"\tmp\a.txt", "\tmp\b.doc"})
+        Press(f, "Button1")
+        Assert.Equal("b.doc+                                 +\tmp\b.doc", Items(f, "List1")(1))
+        CType(C(f, "List1"), System.Windows.Forms.ListBox).SelectedIndex = 0
+        Press(f, "Button2")
+        Assert.Equal(1, Items(f, "List1").Length)
+        Press(f, "Button3")
+        Assert.Equal("已添加 1个附件(点击增加/修改)", IxtaVex.Module1.分发.Controls("Button7").Text)
+        IxtaVex.Module1.分发.Close()
+    End Sub
+End Class
