@@ -140,7 +140,7 @@ Public Class 中收人
         Dim i As Integer
         Dim lz As Integer
         lz = List1.Items.Count - 1
-        If List1.SelectedItems.Count = List1.Items.Count Then
+        If List1.CheckedItems.Count = List1.Items.Count Then
             List1.Items.Clear()
             List2.Items.Clear()
             List3.Items.Clear()
