@@ -1,23 +1,39 @@
-Public Class MailTests
-    Private Shared Function C(f As System.Windows.Forms.Form, name As String) As Object
+''' <summary>Windows under test: their controls by name, and answers to the modal ones they open.</summary>
+Public Module Screens
+    Public ReadOnly Forms As System.Windows.Forms.FormCollection = System.Windows.Forms.Application.OpenForms
+    Public Function C(f As System.Windows.Forms.Form, name As String) As Object
         Return f.Controls.Find(name, True)(0)
     End Function
-    Private Shared Sub Press(f As System.Windows.Forms.Form, name As String)
+    Public Sub Press(f As System.Windows.Forms.Form, name As String)
         CType(C(f, name), System.Windows.Forms.Button).PerformClick()
     End Sub
-    Private Shared Function Items(f As System.Windows.Forms.Form, name As String) As String()
+    Public Function Items(f As System.Windows.Forms.Form, name As String) As String()
         Return CType(C(f, name), System.Windows.Forms.ListBox).Items.Cast(Of Object).Select(Function(x) CStr(x)).ToArray()
     End Function
-    Private Shared ReadOnly Forms As System.Windows.Forms.FormCollection = System.Windows.Forms.Application.OpenForms
-    ''' <summary>Runs the action, closing the message box it shows.</summary>
-    Private Shared Sub Answering(act As Action)
-        Dim t As New System.Windows.Forms.Timer With {.Interval = 300}
-        AddHandler t.Tick, Sub() Forms.Cast(Of System.Windows.Forms.Form).Where(Function(x) x.Modal).ToList().ForEach(Sub(x) x.Close())
+    ''' <summary>The window of this name opened last.</summary>
+    Public Function Shown(name As String) As System.Windows.Forms.Form
+        Return Forms.Cast(Of System.Windows.Forms.Form).Last(Function(x) x.Name = name)
+    End Function
+    ''' <summary>Runs the action; each modal window it opens is answered with the named button, or
+    ''' closed. Gives what they said (Label1, or the caption of a message box).</summary>
+    Public Function Answering(act As Action, Optional button As String = Nothing) As String
+        Dim said = ""
+        Dim t As New System.Windows.Forms.Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               For Each x In Forms.Cast(Of System.Windows.Forms.Form).Where(Function(y) y.Modal).ToList()
+                                   Dim l = x.Controls.Find("Label1", True)
+                                   said &= If(l.Length > 0, l(0).Text, x.Text) & ";"
+                                   If button IsNot Nothing AndAlso x.Controls.ContainsKey(button) Then Press(x, button) Else x.Close()
+                               Next
+                           End Sub
         t.Start()
         act()
         t.Dispose()
-    End Sub
+        Return said
+    End Function
+End Module
 
+Public Class MailTests
     <Fact>
     Public Sub AGroupMadeFilledAndSavedIsLoadedOnTheNextStart()
         ExcelSession()
@@ -27,12 +43,12 @@ Public Class MailTests
         Dim f As New IxtaVex.中收人
         f.Show()
         Press(f, "Command1")
-        Dim g = Forms("中新建组")
+        Dim g = Shown("中新建组")
         C(g, "TextBox1").Text = "测试组"
         Press(g, "Button1")
         For Each r In {"a@x.cn 张三 男", "b@x.cn 李四 女"}
             Press(f, "Command2")
-            Dim a = Forms("中新添收人")
+            Dim a = Shown("中新添收人")
             C(a, "TextBox1").Text = r.Split(" "c)(0)
             C(a, "TextBox2").Text = r.Split(" "c)(1)
             C(a, "ComboBox1").Text = r.Split(" "c)(2)
@@ -40,7 +56,7 @@ Public Class MailTests
         Next
         CType(C(f, "List1"), System.Windows.Forms.ListBox).SelectedIndex = 1
         Press(f, "Command3")
-        Dim b = Forms("中新添收人")
+        Dim b = Shown("中新添收人")
         Assert.Equal("李四", C(b, "TextBox2").Text)
         C(b, "TextBox2").Text = "李斯"
         Press(b, "Button1")

@@ -403,6 +403,7 @@ Public Class MyRibbon
             End If
             Globals.ThisAddIn.Application.Selection.TypeText("）")
         Else
+            mgbx = ""
             Dim frm As New FrmC
             frm.ShowDialog()
         End If

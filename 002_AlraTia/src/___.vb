@@ -74,6 +74,7 @@ Public Class 前后缀
         On Error Resume Next
         fnb = ""
         fnbl = ""
+        tsyy = ""
         fnqz = Text3.Text
         fnqz1 = Text4.Text
 
@@ -131,13 +132,15 @@ Public Class 前后缀
 
                 FRBR = Len(FRST)
 
-                ' The stem is split only when it is at least zfc characters long. For example,
-                ' stem "report" with zfc 2 gives fnb "re" and fnbl "port".
+                ' The stem is split when it is at least zfc characters long. For example,
+                ' stem "report" with zfc 2 gives fnb "re" and fnbl "port"; a shorter stem is kept whole.
                 If FRBR > zfc Or FRBR = zfc Then
 
                     fnb = Strings.Left(FRST, zfc)
 
                     fnbl = Strings.Right(FRST, FRBR - zfc)
+                Else
+                    fnb = FRST : fnbl = ""
                 End If
 
                 ' Text4 goes after the stem and before the dot, so it acts as the suffix: folder,
@@ -154,7 +157,7 @@ Public Class 前后缀
         If tsyy = "" Then
             Dim VV As ATS
             VV = New ATS
-            cgg = fjsl - 1
+            cgg = fjsl
             CTP = "mm"
             VV.Show()
         End If

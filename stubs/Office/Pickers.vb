@@ -7,13 +7,13 @@ Namespace Interop.Excel
         Public ReadOnly Answers As New Queue(Of Object)
 
         ''' <summary>The files chosen, Windows-style, or Nothing when cancelled.</summary>
-        Public Function PickFiles(title As String, filter As String, multi As Boolean) As String()
+        Public Function PickFiles(title As String, filter As String, multi As Boolean, Optional folder As String = "") As String()
             If Answers.Count > 0 Then
                 Dim a = Answers.Dequeue()
                 If a Is Nothing Then Return Nothing
                 Return If(TypeOf a Is String, New String() {CStr(a)}, CType(a, String()))
             End If
-            Using d As New OpenFileDialog With {.Title = title, .Multiselect = multi, .Filter = filter}
+            Using d As New OpenFileDialog With {.Title = title, .Multiselect = multi, .Filter = filter, .InitialDirectory = HostPath.ToLocal(folder)}
                 If d.ShowDialog() <> DialogResult.OK Then Return Nothing
                 Return d.FileNames.Select(Function(f) HostPath.ToHost(f)).ToArray()
             End Using
@@ -69,7 +69,7 @@ Namespace Interop.Excel
         End Function
     End Class
 
-    Public Class FileDialog
+    Partial Public Class FileDialog
         Private ReadOnly _kind As Core.MsoFileDialogType
         Private _chosen As String() = {}
         Public Sub New(kind As Core.MsoFileDialogType)
@@ -88,7 +88,7 @@ Namespace Interop.Excel
                 Dim folder = PickFolder(Title)
                 _chosen = If(folder Is Nothing, New String() {}, New String() {folder})
             Else
-                _chosen = If(PickFiles(Title, "", AllowMultiSelect), New String() {})
+                _chosen = If(PickFiles(Title, Filters.Text(), AllowMultiSelect, InitialFileName), New String() {})
             End If
             Return If(_chosen.Length > 0, -1, 0)
         End Function

@@ -268,8 +268,12 @@ Namespace Interop.Word
             Dim m = System.Text.RegularExpressions.Regex.Match(CodeText, "^=\s*(-?[\d.]+)\s*\\\*\s*CHINESENUM2")
             If Not m.Success Then Return True
             Dim value = Excel.NumberText.Capitals(CLng(Math.Truncate(Double.Parse(m.Groups(1).Value, Globalization.CultureInfo.InvariantCulture))))
+            Dim s = Start ' its own text is replaced: neither moved nor dropped with it
+            _doc.FieldList.Remove(Me)
             _doc.Replace(Start, [End], value)
-            [End] = Start + value.Length
+            _doc.FieldList.Add(Me)
+            Start = s
+            [End] = s + value.Length
             Return True
         End Function
     End Class
