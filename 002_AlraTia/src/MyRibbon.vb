@@ -278,10 +278,10 @@ Public Class MyRibbon
         Dim strSum() As String
 
         str = Globals.ThisAddIn.Application.Selection.Text
-        ' Paragraph marks and line feeds are removed so that a selection ending at a paragraph
-        ' neither counts towards the length nor reaches the field code.
+        ' Paragraph marks, line feeds and the space a word selection takes along are removed so
+        ' that a selection ending at a paragraph neither counts towards the length nor reaches the field code.
         str = Replace(str, vbCr, "")
-        str = Replace(str, Chr(10), "")
+        str = Trim(Replace(str, Chr(10), ""))
         Dim data As Object
         data = str
         longLen = Len(str)
@@ -296,7 +296,7 @@ Public Class MyRibbon
             If str Like "*.*" Then
                 ' Math.Round rounds half to even by default. A value that rounds to whole units
                 ' loses its decimal point here, so the split below yields a single part.
-                str = CStr(Math.Round(data, 2))
+                str = CStr(Math.Round(CDbl(data), 2))
                 strSum = Split(str, ".")
                 str2 = strSum(0)
                 ' Example: 12.999 rounds to 13 and has no fractional part, so the amount ends with
