@@ -4,7 +4,7 @@ Public Module Screens
     Public Function C(f As System.Windows.Forms.Form, name As String) As Object
         Return f.Controls.Find(name, True)(0)
     End Function
-    Public Sub Press(f As System.Windows.Forms.Form, name As String)
+    Public Sub PressButton(f As System.Windows.Forms.Form, name As String)
         CType(C(f, name), System.Windows.Forms.Button).PerformClick()
     End Sub
     Public Function Items(f As System.Windows.Forms.Form, name As String) As String()
@@ -23,7 +23,7 @@ Public Module Screens
                                For Each x In Forms.Cast(Of System.Windows.Forms.Form).Where(Function(y) y.Modal).ToList()
                                    Dim l = x.Controls.Find("Label1", True)
                                    said &= If(l.Length > 0, l(0).Text, x.Text) & ";"
-                                   If button IsNot Nothing AndAlso x.Controls.ContainsKey(button) Then Press(x, button) Else x.Close()
+                                   If button IsNot Nothing AndAlso x.Controls.ContainsKey(button) Then PressButton(x, button) Else x.Close()
                                Next
                            End Sub
         t.Start()
@@ -42,25 +42,25 @@ Public Class MailTests
         If IO.File.Exists(ini) Then IO.File.Delete(ini)
         Dim f As New IxtaVex.中收人
         f.Show()
-        Press(f, "Command1")
+        PressButton(f, "Command1")
         Dim g = Shown("中新建组")
         C(g, "TextBox1").Text = "测试组"
-        Press(g, "Button1")
+        PressButton(g, "Button1")
         For Each r In {"a@x.cn 张三 男", "b@x.cn 李四 女"}
-            Press(f, "Command2")
+            PressButton(f, "Command2")
             Dim a = Shown("中新添收人")
             C(a, "TextBox1").Text = r.Split(" "c)(0)
             C(a, "TextBox2").Text = r.Split(" "c)(1)
             C(a, "ComboBox1").Text = r.Split(" "c)(2)
-            Press(a, "Button1")
+            PressButton(a, "Button1")
         Next
         CType(C(f, "List1"), System.Windows.Forms.ListBox).SelectedIndex = 1
-        Press(f, "Command3")
+        PressButton(f, "Command3")
         Dim b = Shown("中新添收人")
         Assert.Equal("李四", C(b, "TextBox2").Text)
         C(b, "TextBox2").Text = "李斯"
-        Press(b, "Button1")
-        Answering(Sub() Press(f, "Command5"))
+        PressButton(b, "Button1")
+        Answering(Sub() PressButton(f, "Command5"))
         f.Dispose()
         Dim f2 As New IxtaVex.中收人
         f2.Show()
@@ -83,7 +83,7 @@ Public Class MailTests
         f.Show()
         Dim n = Items(f, "List1").Length ' the group saved last is loaded
         Excel.Pickers.Answers.Enqueue("B2:E4")
-        Press(f, "Command6")
+        PressButton(f, "Command6")
         Assert.Equal({"c@x.cn", "d@x.cn"}, Items(f, "List1").Skip(n))
         Assert.Equal({"王五", " "}, Items(f, "List2").Skip(n))
         Assert.Equal({" ", "客户"}, Items(f, "List4").Skip(n))
@@ -96,12 +96,12 @@ Public Class MailTests
         Dim f As New IxtaVex.中附件
         f.Show()
         Excel.Pickers.Answers.Enqueue(New String() {"\tmp\a.txt", "\tmp\b.doc"})
-        Press(f, "Button1")
+        PressButton(f, "Button1")
         Assert.Equal("b.doc+                                 +\tmp\b.doc", Items(f, "List1")(1))
         CType(C(f, "List1"), System.Windows.Forms.ListBox).SelectedIndex = 0
-        Press(f, "Button2")
+        PressButton(f, "Button2")
         Assert.Equal(1, Items(f, "List1").Length)
-        Press(f, "Button3")
+        PressButton(f, "Button3")
         Assert.Equal("已添加 1个附件(点击增加/修改)", IxtaVex.Module1.分发.Controls("Button7").Text)
         IxtaVex.Module1.分发.Close()
     End Sub

@@ -68,7 +68,7 @@ Public Class WordSelectionTests
         Dim f = Shown("前后缀")
         C(f, "Text3").Text = "前" : C(f, "Text4").Text = "后" : C(f, "Text5").Text = "2" : C(f, "Text6").Text = "-"
         Excel.Pickers.Answers.Enqueue(Files("qhz", "a.txt", "bcd.doc", "efg.txt"))
-        Press(f, "Button2")
+        PressButton(f, "Button2")
         Assert.Equal({"前a-后.txt", "前bc-d后.doc", "前ef-g后.txt"}, Names("qhz"))
         Assert.Equal("完成！共处理了 3 个文件。", C(Shown("ATS"), "Label1").Text)
     End Sub
@@ -80,7 +80,7 @@ Public Class WordSelectionTests
         C(f, "Text3").Text = "x"
         Excel.Pickers.Answers.Enqueue(Files("trial", "1", "2", "3", "4", "5", "6").Select(Function(n) n & ".t").ToArray())
         IO.Directory.GetFiles(IO.Path.Combine(IO.Path.GetTempPath(), "w9", "trial")).ToList().ForEach(Sub(n) IO.File.Move(n, n & ".t"))
-        Press(f, "Button2")
+        PressButton(f, "Button2")
         Assert.Equal({"6.t", "x1.t", "x2.t", "x3.t", "x4.t", "x5.t"}, Names("trial"))
         Assert.Equal("未注册版本只能批量重命名10个文本！", C(Shown("警告"), "Label1").Text)
     End Sub
@@ -105,7 +105,7 @@ Public Class WordSelectionTests
         Dim two = Files("again", "a.txt", "b.txt")
         Excel.Pickers.Answers.Enqueue(two(0))
         Excel.Pickers.Answers.Enqueue(two)
-        Assert.Equal("选择的文件少于两个，是否重新选择？;", Answering(Sub() Press(f, "Button2"), "Button1"))
+        Assert.Equal("选择的文件少于两个，是否重新选择？;", Answering(Sub() PressButton(f, "Button2"), "Button1"))
         Assert.Equal({"ya.txt", "yb.txt"}, Names("again"))
     End Sub
 
@@ -113,10 +113,10 @@ Public Class WordSelectionTests
     Public Sub 替换ReplacesATextInTheNamesAndRefusesAnEmptyOne()
         WordSession().Click("替换")
         Dim f = Shown("替换")
-        Assert.Equal("提示;", Answering(Sub() Press(f, "Button1")).Replace("AlraTia", "提示"))
+        Assert.Equal("提示;", Answering(Sub() PressButton(f, "Button1")).Replace("AlraTia", "提示"))
         C(f, "Text1").Text = "旧" : C(f, "Text2").Text = "新"
         Excel.Pickers.Answers.Enqueue(Files("thx", "旧1.txt", "旧旧.doc", "别.txt"))
-        Press(f, "Button1")
+        PressButton(f, "Button1")
         Assert.Equal({"新1.txt", "新新.doc", "别.txt"}.OrderBy(Function(x) x, StringComparer.Ordinal), Names("thx"))
         Assert.Equal("完成！共处理了 2 个文件。", C(Shown("ATS"), "Label1").Text)
     End Sub
@@ -126,10 +126,10 @@ Public Class WordSelectionTests
         WordSession().Click("序号")
         Dim f = Shown("序号")
         C(f, "Text2").Text = "*"
-        Assert.Equal("文件名不能包含下列任何字符：\ : / ? * < >;", Answering(Sub() Press(f, "Button1")))
+        Assert.Equal("文件名不能包含下列任何字符：\ : / ? * < >;", Answering(Sub() PressButton(f, "Button1")))
         C(f, "Text1").Text = "9" : C(f, "Text2").Text = "_"
         Excel.Pickers.Answers.Enqueue(Files("xh", "a.txt", "b.txt"))
-        Press(f, "Button1")
+        PressButton(f, "Button1")
         Assert.Equal({"10_b.txt", "9_a.txt"}, Names("xh"))
     End Sub
 
@@ -139,7 +139,7 @@ Public Class WordSelectionTests
         Dim f = Shown("文本")
         C(f, "Text1").Text = "甲" & vbCrLf & "乙"
         Excel.Pickers.Answers.Enqueue(Files("wb", "a.txt", "b.doc", "c.txt"))
-        Press(f, "Button1")
+        PressButton(f, "Button1")
         Assert.Equal({"c.txt", "乙.doc", "甲.txt"}, Names("wb"))
     End Sub
 
