@@ -1,5 +1,3 @@
-Imports System.Windows.Forms
-
 Public Class FunctionButtonTests
 
     ''' <summary>Answers the windows open now: the wizard and InputDialog get their text, then

@@ -1,5 +1,3 @@
-Imports System.Windows.Forms
-
 Public Class PaneTests
 
     Private Shared Function Pane() As Microsoft.Office.Tools.CustomTaskPane

@@ -3,7 +3,6 @@
 ' Workbooks are saved to and opened from a plain text file of this stand-in's own:
 ' a line "[sheet name]" starts a sheet, then one line "A1<Tab>content" per filled cell
 ' and one line "图片<Tab>image file" per picture.
-Imports System.IO
 
 Namespace Interop.Excel
 

@@ -9,8 +9,6 @@
 ' - In the file, a picture is written {图片:file|width|height}, a hyperlink {链接:address|text};
 '   first lines {页眉}text and {页脚}text hold the header and footer, {无横线} says that the
 '   header has no line under it. SaveAs with FileFormat 2 (text) writes the text alone.
-Imports System.IO
-Imports System.Text.RegularExpressions
 
 Namespace Interop.Word
 

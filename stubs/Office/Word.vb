@@ -1,7 +1,6 @@
 ' Stand-in for Word (Microsoft.Office.Interop.Word): in-memory documents whose text is one
 ' string, with only the members that the add-in calls. A document is saved to and opened from
 ' a plain UTF-8 text file (pictures, links, header and footer marked as Word.Document.vb says).
-Imports System.IO
 
 Namespace Interop.Word
 

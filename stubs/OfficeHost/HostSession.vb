@@ -1,7 +1,6 @@
 ' Part of OfficeHost: loads an add-in as its Office host does and keeps its ribbon buttons.
 ' Excel: the VSTO ribbons the add-in makes. Word: the XML that GetCustomUI gives, its
 ' callbacks called by name.
-Imports System.Xml.Linq
 
 Public Class HostSession
     Implements IServiceProvider
