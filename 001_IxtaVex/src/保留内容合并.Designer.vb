@@ -4,10 +4,35 @@ Partial Class 保留内容合并
 
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.分隔符 = New System.Windows.Forms.TextBox()
+        Me.确定 = New System.Windows.Forms.Button()
+        Me.退出 = New System.Windows.Forms.Button()
         Me.SuspendLayout()
+        Me.Label1.Location = New System.Drawing.Point(20, 23)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Text = "分隔符："
+        Me.Label1.AutoSize = True
+        Me.Controls.Add(Me.Label1)
+        Me.分隔符.Location = New System.Drawing.Point(150, 20)
+        Me.分隔符.Name = "分隔符"
+        Me.Controls.Add(Me.分隔符)
+        Me.确定.Location = New System.Drawing.Point(50, 110)
+        Me.确定.Name = "确定"
+        Me.确定.Text = "确定"
+        Me.Controls.Add(Me.确定)
+        Me.退出.Location = New System.Drawing.Point(170, 110)
+        Me.退出.Name = "退出"
+        Me.退出.Text = "退出"
+        Me.Controls.Add(Me.退出)
         Me.ClientSize = New System.Drawing.Size(300, 160)
         Me.Name = "保留内容合并"
         Me.Text = "保留内容合并"
         Me.ResumeLayout(False)
+        Me.PerformLayout()
     End Sub
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents 分隔符 As System.Windows.Forms.TextBox
+    Friend WithEvents 确定 As System.Windows.Forms.Button
+    Friend WithEvents 退出 As System.Windows.Forms.Button
 End Class

@@ -1,3 +1,15 @@
 Public Class 删除空白行
 
+    Private Sub 确定_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 确定.Click
+        On Error Resume Next
+        Dim r = 选区()
+        If r Is Nothing Then Exit Sub
+        For i As Integer = r.Rows.Count To 1 Step -1
+            If Replace(行文(r.Rows(i)), vbTab, "") = "" Then r.Rows(i).EntireRow.Delete()
+        Next
+    End Sub
+
+    Private Sub 退出_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 退出.Click
+        Me.Close()
+    End Sub
 End Class

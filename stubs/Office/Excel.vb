@@ -375,7 +375,7 @@ Namespace Interop.Excel
         End Function
     End Class
 
-    Public Class Worksheet
+    Partial Public Class Worksheet
         Friend Const ColumnLimit As Long = 16384
         Private ReadOnly _book As Workbook
         Friend ReadOnly CellMap As New Dictionary(Of Long, Cell)
@@ -466,7 +466,7 @@ Namespace Interop.Excel
         End Sub
     End Class
 
-    Public Class Range
+    Partial Public Class Range
         Implements IEnumerable
         Private ReadOnly _sheet As Worksheet
         Public ReadOnly Row As Integer, Column As Integer
