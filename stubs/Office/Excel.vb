@@ -427,10 +427,11 @@ Namespace Interop.Excel
                 Return New Range(Me, Math.Min(r.Row, r2.Row), Math.Min(r.Column, r2.Column), Math.Max(r.LastRow, r2.LastRow), Math.Max(r.LastColumn, r2.LastColumn))
             End Get
         End Property
-        ''' <summary>From A1 to the last filled cell, as Excel's used range starts at the first one.</summary>
+        ''' <summary>From A1 to the last filled or merged cell, as Excel's used range starts at the first one.</summary>
         Public ReadOnly Property UsedRange As Range
             Get
                 Dim used = CellMap.Where(Function(k) k.Value.Value IsNot Nothing OrElse k.Value.Formula IsNot Nothing).Select(Function(k) k.Key).ToList()
+                used.AddRange(Merged.SelectMany(Function(m) {m.Row * ColumnLimit + m.Column, m.LastRow * ColumnLimit + m.LastColumn}))
                 If used.Count = 0 Then Return New Range(Me, 1, 1, 1, 1)
                 Dim r1 = used.Min(Function(k) k \ ColumnLimit), r2 = used.Max(Function(k) k \ ColumnLimit)
                 Dim c1 = used.Min(Function(k) k Mod ColumnLimit), c2 = used.Max(Function(k) k Mod ColumnLimit)
