@@ -12,7 +12,7 @@ Partial Class 保留内容合并
         Me.Label1.Location = New System.Drawing.Point(20, 23)
         Me.Label1.Name = "Label1"
         Me.Label1.Text = "分隔符："
-        Me.Label1.AutoSize = True
+        Me.Label1.Size = New System.Drawing.Size(130, 20)
         Me.Controls.Add(Me.Label1)
         Me.分隔符.Location = New System.Drawing.Point(150, 20)
         Me.分隔符.Name = "分隔符"
@@ -29,7 +29,6 @@ Partial Class 保留内容合并
         Me.Name = "保留内容合并"
         Me.Text = "保留内容合并"
         Me.ResumeLayout(False)
-        Me.PerformLayout()
     End Sub
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents 分隔符 As System.Windows.Forms.TextBox

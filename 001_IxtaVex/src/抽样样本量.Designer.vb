@@ -12,7 +12,7 @@ Partial Class 抽样样本量
         Me.Label1.Location = New System.Drawing.Point(20, 23)
         Me.Label1.Name = "Label1"
         Me.Label1.Text = "样本量："
-        Me.Label1.AutoSize = True
+        Me.Label1.Size = New System.Drawing.Size(130, 20)
         Me.Controls.Add(Me.Label1)
         Me.行数.Location = New System.Drawing.Point(150, 20)
         Me.行数.Name = "行数"
@@ -30,7 +30,6 @@ Partial Class 抽样样本量
         Me.Name = "抽样样本量"
         Me.Text = "抽样样本量"
         Me.ResumeLayout(False)
-        Me.PerformLayout()
     End Sub
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents 行数 As System.Windows.Forms.TextBox

@@ -14,7 +14,7 @@ Partial Class 等距插入行
         Me.Label1.Location = New System.Drawing.Point(20, 23)
         Me.Label1.Name = "Label1"
         Me.Label1.Text = "每隔几行："
-        Me.Label1.AutoSize = True
+        Me.Label1.Size = New System.Drawing.Size(130, 20)
         Me.Controls.Add(Me.Label1)
         Me.间隔.Location = New System.Drawing.Point(150, 20)
         Me.间隔.Name = "间隔"
@@ -23,7 +23,7 @@ Partial Class 等距插入行
         Me.Label2.Location = New System.Drawing.Point(20, 58)
         Me.Label2.Name = "Label2"
         Me.Label2.Text = "插入几行："
-        Me.Label2.AutoSize = True
+        Me.Label2.Size = New System.Drawing.Size(130, 20)
         Me.Controls.Add(Me.Label2)
         Me.行数.Location = New System.Drawing.Point(150, 55)
         Me.行数.Name = "行数"
@@ -41,7 +41,6 @@ Partial Class 等距插入行
         Me.Name = "等距插入行"
         Me.Text = "等距插入行"
         Me.ResumeLayout(False)
-        Me.PerformLayout()
     End Sub
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents 间隔 As System.Windows.Forms.TextBox

@@ -12,7 +12,7 @@ Partial Class 隔行删除行
         Me.Label1.Location = New System.Drawing.Point(20, 23)
         Me.Label1.Name = "Label1"
         Me.Label1.Text = "每隔几行删除一行："
-        Me.Label1.AutoSize = True
+        Me.Label1.Size = New System.Drawing.Size(130, 20)
         Me.Controls.Add(Me.Label1)
         Me.间隔.Location = New System.Drawing.Point(150, 20)
         Me.间隔.Name = "间隔"
@@ -30,7 +30,6 @@ Partial Class 隔行删除行
         Me.Name = "隔行删除行"
         Me.Text = "隔行删除行"
         Me.ResumeLayout(False)
-        Me.PerformLayout()
     End Sub
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents 间隔 As System.Windows.Forms.TextBox
