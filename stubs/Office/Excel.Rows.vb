@@ -6,7 +6,7 @@ Namespace Interop.Excel
         Friend Merged As New List(Of Range)
 
         ''' <summary>n &gt; 0 inserts n empty rows before row at; n &lt; 0 deletes -n rows from row at.
-        ''' Cells and merged blocks below move; a block that loses all its rows goes.</summary>
+        ''' Cells, merged blocks, hidden rows and row heights below move; a block that loses all its rows goes.</summary>
         Friend Sub ShiftRows(at As Integer, n As Integer)
             Dim last = at - n - 1
             Dim map = Function(r As Integer, top As Boolean) As Integer
@@ -23,6 +23,14 @@ Namespace Interop.Excel
                 CellMap(map(r, True) * ColumnLimit + kv.Key Mod ColumnLimit) = kv.Value
             Next
             Merged = Merged.Select(Function(m) New Range(Me, map(m.Row, True), m.Column, map(m.LastRow, False), m.LastColumn)).Where(Function(m) m.LastRow >= m.Row AndAlso m.CellCount > 1).ToList()
+            Dim hidden = HiddenRows.Where(Function(r) n > 0 OrElse r < at OrElse r > last).Select(Function(r) map(r, True)).ToList()
+            HiddenRows.Clear()
+            HiddenRows.UnionWith(hidden)
+            Dim heights = RowHeights.Where(Function(h) n > 0 OrElse h.Key < at OrElse h.Key > last).ToList()
+            RowHeights.Clear()
+            For Each h In heights
+                RowHeights(map(h.Key, True)) = h.Value
+            Next
             Application.RaiseChanged()
         End Sub
     End Class
