@@ -158,6 +158,9 @@ Public Class HostWindow
             ' Rows as tall as the sheet's, scaled so that 13.5 points fit the grid's 9-point text.
             If _grid.Rows(r - 1).Visible Then _grid.Rows(r - 1).Height = CInt(CDbl(sheet.Rows(r).RowHeight) * 22 / 13.5 * zoom)
         Next
+        ' The current cell first: setting it clears the grid's selection.
+        Dim active = app.ActiveCell
+        If active.Row <= rows AndAlso active.Column <= cols AndAlso _grid.Rows(active.Row - 1).Visible AndAlso _grid.Columns(active.Column - 1).Visible Then _grid.CurrentCell = _grid.Rows(active.Row - 1).Cells(active.Column - 1)
         Dim sel As Excel.Range = app.Selection
         _grid.ClearSelection()
         For r = sel.Row To Math.Min(sel.Row + sel.Rows.Count - 1, rows)
@@ -165,8 +168,6 @@ Public Class HostWindow
                 _grid.Rows(r - 1).Cells(c - 1).Selected = True
             Next
         Next
-        Dim active = app.ActiveCell
-        If active.Row <= rows AndAlso active.Column <= cols AndAlso _grid.Rows(active.Row - 1).Visible AndAlso _grid.Columns(active.Column - 1).Visible Then _grid.CurrentCell = _grid.Rows(active.Row - 1).Cells(active.Column - 1)
     End Sub
 
     ''' <summary>What a cell shows: the result of a call of the add-in's worksheet function (Formulas).</summary>
