@@ -64,13 +64,13 @@ Public Class FunctionButtonTests
 
     <Fact>
     Public Sub WindowsSetWhatTheyAreAnswered()
-        ExcelSession()
+        Dim host = ExcelSession()
         Dim loader As New IxtaVex.加载函数
         IxtaVex.mao.LoadResult = "" : IxtaVex.PublicMangeVariable.ifLoadMacro = ""
         loader.Show() : Answer("", "", New List(Of Object))
         Assert.Equal("加载项", IxtaVex.mao.LoadResult)
         Assert.Equal("True", IxtaVex.PublicMangeVariable.ifLoadMacro)
-        Assert.True(Excel.Application.ActiveInstance.AddIns("ExcelF").Installed)
+        Assert.True(host.Excel.AddIns("ExcelF").Installed)
         Dim tips As New IxtaVex.SecondaryForm
         tips.Show() : Press(tips, "不再显示")
         Assert.Equal("False", SettingsStore.AppState.ShowSecondaryForm)

@@ -43,13 +43,11 @@ Namespace Interop.Excel
     End Class
 
     Public Class Application
-        Public Shared ActiveInstance As Application
         Private ReadOnly _workbooks As Workbooks
         Private ReadOnly _addIns As New AddIns()
 
         Public Sub New()
             _workbooks = New Workbooks(Me)
-            If ActiveInstance Is Nothing Then ActiveInstance = Me
         End Sub
 
         Public Property Caption As String = "Excel"

@@ -5,12 +5,10 @@
 Namespace Interop.Word
 
     Public Class Application
-        Public Shared ActiveInstance As Application
         Private ReadOnly _documents As Documents
 
         Public Sub New()
             _documents = New Documents(Me)
-            If ActiveInstance Is Nothing Then ActiveInstance = Me
         End Sub
 
         Public Property Caption As String = "Word"
