@@ -49,7 +49,7 @@ Namespace Interop.Word
 
         ''' <summary>Logs the job with the stand-in printer: the pages asked for, else all.</summary>
         Public Sub PrintOut(Optional Background As Object = Nothing, Optional Append As Object = Nothing, Optional Range As Object = Nothing, Optional OutputFileName As Object = Nothing, Optional From As Object = Nothing, Optional [To] As Object = Nothing, Optional Item As Object = Nothing, Optional Copies As Object = Nothing, Optional Pages As Object = Nothing, Optional PageType As Object = Nothing, Optional PrintToFile As Object = Nothing, Optional Collate As Object = Nothing, Optional FileName As Object = Nothing, Optional ActivePrinterMacGX As Object = Nothing, Optional ManualDuplexPrint As Object = False)
-            WordPrinter.Log(If(FullName, Name), If(Pages, "1-" & Text.Split(ChrW(12)).Length), If(CBool(ManualDuplexPrint), 2, 1))
+            Printer.Log(If(FullName, Name), If(Pages, "1-" & Text.Split(ChrW(12)).Length), If(CBool(ManualDuplexPrint), 2, 1))
         End Sub
 
         ''' <summary>Inserts file text at a position: markup becomes pictures and hyperlinks;
