@@ -138,4 +138,12 @@ Public Class RowTests
     <Fact> Public Sub CountPerMergedArea()
         Assert.Equal("2,,y", Col(Run("C合并计数", "x,1|,2|y,3", merge:="A1:A2"), 1, 3))
     End Sub
+    <Fact> Public Sub RefusesOneCellACountThatIsNoWholeNumberAndASampleLargerThanTheRows()
+        Assert.Equal("提示;", Answering(Sub() Run("删除空白行", "a")))
+        Dim sh As Excel.Worksheet = Nothing
+        Assert.Equal("提示;", Answering(Sub() sh = Run("隔行删除行", "1|2|3", "间隔=1.5")))
+        Assert.Equal("1,2,3", Col(sh, 1, 3))
+        Assert.Equal("提示;", Answering(Sub() Run("抽样等距", "1|2|3", "间隔=x")))
+        Assert.Equal("提示;", Answering(Sub() Run("抽样样本量", "1|2", "行数=3")))
+    End Sub
 End Class
