@@ -10,4 +10,8 @@ Public Class 快速访问栏
         On Error Resume Next
         Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets(ListBox1.Text).Activate()
     End Sub
+
+    Private Sub 退出_Click(sender As Object, e As EventArgs) Handles 退出.Click
+        Me.Close()
+    End Sub
 End Class
