@@ -298,6 +298,10 @@ Namespace Interop.Excel
                     w.WriteLine("[" & sh.Name & "]")
                     For Each kv In sh.CellMap.OrderBy(Function(k) k.Key)
                         Dim text = If(kv.Value.Formula, Convert.ToString(kv.Value.Value))
+                        Dim typed As New Cell
+                        Range.Typed(typed, text)
+                        ' Text that would be read back as a number or a formula keeps its '.
+                        If kv.Value.Formula Is Nothing AndAlso TypeOf kv.Value.Value Is String AndAlso Not TypeOf typed.Value Is String Then text = "'" & text
                         If text <> "" Then w.WriteLine(Range.ColumnName(CInt(kv.Key Mod Worksheet.ColumnLimit)) & (kv.Key \ Worksheet.ColumnLimit) & vbTab & text.Replace(vbLf, "\n"))
                     Next
                     For Each p As Shape In sh.Shapes
