@@ -12,7 +12,7 @@ Partial Class Ribbon1
         Me.Tab1.Label = "SYRINIA 函数"
         Me.Tab1.Name = "Tab1"
         Dim group As Microsoft.Office.Tools.Ribbon.RibbonGroup
-        group = AddGroup("D-Ray 函数")
+        group = AddGroup(Me.Tab1, "D-Ray 函数")
         AddButton(group, "Destab", AddressOf Me.distanceBetweenTwoCells)
         AddButton(group, "Disp3D", AddressOf Me.three_dimentional_distance)
         AddButton(group, "Disp3Dist11", AddressOf Me.gpsDistanceFunction)
@@ -23,7 +23,7 @@ Partial Class Ribbon1
         AddButton(group, "deleteCharacters", AddressOf Me.delete_the_last_n_characters)
         AddButton(group, "sortraisepower", AddressOf Me.sort_and_power)
         AddButton(group, "Dist2d", AddressOf Me.calculates_the_distance_of_a_point_from_a_given_line)
-        group = AddGroup("工具")
+        group = AddGroup(Me.Tab1, "工具")
         AddButton(group, "帮助文档", AddressOf Me.打开帮助文档)
         AddButton(group, "帮手文档", AddressOf Me.打开帮手文档)
         AddButton(group, "记事本", AddressOf Me.打开记事本窗体)
@@ -43,7 +43,7 @@ Partial Class Ribbon1
         AddButton(group, "隔行删除行", AddressOf Me.打开隔行删除行)
         AddButton(group, "Z前后缀", AddressOf Me.打开前后缀2)
         AddButton(group, "目录文件路径", AddressOf Me.打开目录文件路径)
-        group = AddGroup("窗口")
+        group = AddGroup(Me.Tab1, "窗口")
         AddButton(group, "目录文件路径", AddressOf Me.Button1_Click)
         AddButton(group, "小计年月", AddressOf Me.Button987_Click)
         AddButton(group, "N替换星号", AddressOf Me.Button365_Click)
@@ -57,7 +57,7 @@ Partial Class Ribbon1
         AddButton(group, "小计年月", AddressOf Me.ShowSubtotalByMonth)
         AddButton(group, "N替换星号", AddressOf Me.ShowReplaceAsterisk)
         AddButton(group, "抽样随机", AddressOf Me.ShowRandomSampling)
-        group = AddGroup("财务函数")
+        group = AddGroup(Me.Tab1, "财务函数")
         AddButton(group, "FXcmd1", AddressOf Me.FXcmd1_Click)
         AddButton(group, "UIcmd1", AddressOf Me.UIcmd1_Click)
         AddButton(group, "PFBcmd1", AddressOf Me.PFBcmd1_Click)
@@ -68,7 +68,7 @@ Partial Class Ribbon1
         AddButton(group, "Rowcmd1", AddressOf Me.Rowcmd1_Click)
         AddButton(group, "Currencycmd1", AddressOf Me.Currencycmd1_Click)
         AddButton(group, "PercentMargincmd1", AddressOf Me.PercentMargincmd1_Click)
-        group = AddGroup("SYRINIA 函数")
+        group = AddGroup(Me.Tab1, "SYRINIA 函数")
         AddButton(group, "SYRINIACheckHIDName", AddressOf Me.btnCheckHIDName_Click)
         AddButton(group, "SYRINIACheckHIDPass", AddressOf Me.btnCheckHIDPass_Click)
         AddButton(group, "HBGHIDMapping", AddressOf Me.btnHIDMapping_Click)
@@ -82,20 +82,6 @@ Partial Class Ribbon1
         Me.Name = "Ribbon1"
         Me.RibbonType = "Microsoft.Excel.Workbook"
         Me.Tabs.Add(Me.Tab1)
-    End Sub
-
-    Private Function AddGroup(ByVal label As String) As Microsoft.Office.Tools.Ribbon.RibbonGroup
-        Dim group As Microsoft.Office.Tools.Ribbon.RibbonGroup = Me.Factory.CreateRibbonGroup
-        group.Label = label
-        Me.Tab1.Groups.Add(group)
-        Return group
-    End Function
-
-    Private Sub AddButton(ByVal group As Microsoft.Office.Tools.Ribbon.RibbonGroup, ByVal label As String, ByVal handler As Microsoft.Office.Tools.Ribbon.RibbonControlEventHandler)
-        Dim button As Microsoft.Office.Tools.Ribbon.RibbonButton = Me.Factory.CreateRibbonButton
-        button.Label = label
-        AddHandler button.Click, handler
-        group.Items.Add(button)
     End Sub
 
 End Class

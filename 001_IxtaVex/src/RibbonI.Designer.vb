@@ -47,30 +47,30 @@ Partial Class RibbonI
         Me.Tab1.Label = "SYRINIA 工具"
         Me.Tab1.Name = "Tab1"
         Dim group As Microsoft.Office.Tools.Ribbon.RibbonGroup
-        group = AddGroup("批注")
+        group = AddGroup(Me.Tab1, "批注")
         AddButton(group, "批注", AddressOf Me.ShowCommentTool)
-        group = AddGroup("填充")
+        group = AddGroup(Me.Tab1, "填充")
         AddButton(group, "填充空白行", AddressOf Me.ShowFillBlankRowsTool)
         AddButton(group, "删除空白行", AddressOf Me.ShowDeleteBlankRowsTool)
         AddButton(group, "删除重复行", AddressOf Me.ShowDeleteDuplicateRowsTool)
         AddButton(group, "BringWindowToFront2", AddressOf Me.BringWindowToFront2)
-        group = AddGroup("插入")
+        group = AddGroup(Me.Tab1, "插入")
         AddButton(group, "等距插入行", AddressOf Me.ShowEqualSpacingInsertTool)
         AddButton(group, "分类插入行", AddressOf Me.ShowGroupInsertRowsTool)
         AddButton(group, "填充插入行", AddressOf Me.ShowFillInsertRowsTool)
         AddButton(group, "填充颜色行", AddressOf Me.ShowFillColorRowsTool)
-        group = AddGroup("导出")
+        group = AddGroup(Me.Tab1, "导出")
         AddButton(group, "导出工作表", AddressOf Me.ShowExportSheetsTool)
         AddButton(group, "导出图片", AddressOf Me.ShowExportPicturesTool)
-        group = AddGroup("合并")
+        group = AddGroup(Me.Tab1, "合并")
         AddButton(group, "合并工作簿", AddressOf Me.ShowMergeWorkbooksTool)
         AddButton(group, "合并工作表", AddressOf Me.ShowMergeSheetsTool)
         AddButton(group, "合并同名表", AddressOf Me.ShowMergeSameNameSheetsTool)
-        group = AddGroup("排序")
+        group = AddGroup(Me.Tab1, "排序")
         AddButton(group, "排序工作表", AddressOf Me.ShowSortSheetTool)
         AddButton(group, "移动工作表", AddressOf Me.ShowMoveSheetTool)
         AddButton(group, "克隆工作表", AddressOf Me.ShowCloneSheetTool)
-        group = AddGroup("替换")
+        group = AddGroup(Me.Tab1, "替换")
         AddButton(group, "前后缀", AddressOf Me.ShowAddPrefixSuffixTool)
         AddButton(group, "替换删除字符", AddressOf Me.ShowReplaceDeleteCharsTool)
         AddButton(group, "名称加序号", AddressOf Me.ShowNameWithSequenceTool)
@@ -79,23 +79,23 @@ Partial Class RibbonI
         AddButton(group, "工作表重命名", AddressOf Me.ShowRenameSheetTool)
         AddButton(group, "前后缀", AddressOf Me.ShowPrefixSuffixTool)
         AddButton(group, "替换", AddressOf Me.ShowReplaceTool)
-        group = AddGroup("特殊")
+        group = AddGroup(Me.Tab1, "特殊")
         AddButton(group, "TA4图", AddressOf Me.ShowChartTool)
         AddButton(group, "比例缩放", AddressOf Me.ShowScaleTool)
         AddButton(group, "单元格行高", AddressOf Me.ShowCellRowHeightTool)
         AddButton(group, "填满单元格", AddressOf Me.ShowFillCellsTool)
         AddButton(group, "图片批注", AddressOf Me.ShowPictureCommentTool)
         AddButton(group, "TSC", AddressOf Me.ShowTscTool)
-        group = AddGroup("新整理")
+        group = AddGroup(Me.Tab1, "新整理")
         AddButton(group, "移动合并", AddressOf Me.ShowMergeCellsTool)
         AddButton(group, "拆分单元格", AddressOf Me.ShowSplitCellsTool)
         AddButton(group, "向下合并行", AddressOf Me.ShowMergeBlankDownTool)
         AddButton(group, "保留内容合并", AddressOf Me.ShowKeepContentMergeTool)
-        group = AddGroup("小计")
+        group = AddGroup(Me.Tab1, "小计")
         AddButton(group, "小计+分类", AddressOf Me.ShowSubtotalGroupTool)
         AddButton(group, "小计+等距", AddressOf Me.ShowSubtotalEqualSpacingTool)
         AddButton(group, "小计+汇总", AddressOf Me.ShowSubtotalSummaryTool)
-        group = AddGroup("函数")
+        group = AddGroup(Me.Tab1, "函数")
         AddButton(group, "IxtaVexVSTO用户自创函数.test", AddressOf Me.OnFormulaToolClick)
         AddButton(group, "IxtaVexVSTO用户自创函数.test", AddressOf Me.OnAlternateToolClick)
         AddButton(group, "IxtaVex加载表单", AddressOf Me.OnWizardButtonClick)
@@ -142,7 +142,7 @@ Partial Class RibbonI
         AddButton(group, "Main", AddressOf Me.InsertFormulaExtraClick)
         AddButton(group, "OnPrimaryButtonClick", AddressOf Me.OnPrimaryButtonClick)
         AddButton(group, "OnSecondaryButtonClick2", AddressOf Me.OnSecondaryButtonClick2)
-        group = AddGroup("批量工具")
+        group = AddGroup(Me.Tab1, "批量工具")
         AddButton(group, "FrmE", AddressOf Me.进入批量合并)
         AddButton(group, "批量删除", AddressOf Me.批量删除_Click)
         AddButton(group, "取消隐藏单元格", AddressOf Me.取消隐藏单元格_Click)
@@ -231,20 +231,6 @@ Partial Class RibbonI
         Me.Name = "RibbonI"
         Me.RibbonType = "Microsoft.Excel.Workbook"
         Me.Tabs.Add(Me.Tab1)
-    End Sub
-
-    Private Function AddGroup(ByVal label As String) As Microsoft.Office.Tools.Ribbon.RibbonGroup
-        Dim group As Microsoft.Office.Tools.Ribbon.RibbonGroup = Me.Factory.CreateRibbonGroup
-        group.Label = label
-        Me.Tab1.Groups.Add(group)
-        Return group
-    End Function
-
-    Private Sub AddButton(ByVal group As Microsoft.Office.Tools.Ribbon.RibbonGroup, ByVal label As String, ByVal handler As Microsoft.Office.Tools.Ribbon.RibbonControlEventHandler)
-        Dim button As Microsoft.Office.Tools.Ribbon.RibbonButton = Me.Factory.CreateRibbonButton
-        button.Label = label
-        AddHandler button.Click, handler
-        group.Items.Add(button)
     End Sub
 
     Friend WithEvents Timer1 As System.Windows.Forms.Timer
