@@ -173,12 +173,14 @@ Public Class CellTests
     End Sub
 
     <Fact>
-    Public Sub FormulasBecomeTheirValues()
-        Dim sh = Fill("=1+1", "x")
-        Dim before = sh.Range("A1").Value
+    Public Sub FormulasBecomeTheResultsTheyShow()
+        Dim sh As Excel.Worksheet = host.Excel.ActiveSheet
+        sh.Range("F5").Formula = "1234" : sh.Range("F6").Formula = "56"
+        sh.Range("F1").Formula = "=syriniaDXR(F5)" : sh.Range("F2").Formula = "=syriniaDXR(F6)"
+        sh.Range("F1:F2").Select()
         Run("G函数失效", "Button1")
-        Assert.False(sh.Range("A1").HasFormula)
-        Assert.Equal({before, "x"}, {sh.Range("A1").Value, sh.Range("A2").Value})
+        Assert.False(sh.Range("F1").HasFormula Or sh.Range("F2").HasFormula)
+        Assert.Equal({"壹仟贰佰叁拾肆元整", "伍拾陆元整"}, {sh.Range("F1").Value, sh.Range("F2").Value})
     End Sub
 
     <Fact>

@@ -45,12 +45,12 @@ Public Class FunctionButtonTests
     <InlineData("Application.Run", "远山示例科技通过青禾信息公司授权", "", "向导:=VBA.Application.Run(""编程连接器.xla!AddConnector"",""没有资源请联系：010-55500000"")|加载函数|General")>
     <InlineData("SYRINIA", "SYRINIA!N3nn5ce", "", "向导:=T()|加载函数|General")>
     <InlineData("SUM求和", "", "", "向导:=SUM(A3:A14)|General")>
-    <InlineData("hbgpxpz", "", "", "向导:=hbgpxpz(一等,类型,数量)|加载函数|General")>
+    <InlineData("hbgpxpz", "", "", "向导:=hbgpxpz(一等,类型,数量)|General")>
     <InlineData("YUIOPQ_TAB", "横板格式", "", "向导:=YUIOPQ_TAB()|加载函数|General")>
     <InlineData("OnPrimaryButtonClick", "", "", "向导:|加载函数|0.00")>
     <InlineData("IxtaVexVSTO用户自创函数.test", "IxtaVexVSTO用户自创函数.test(10)", "", "向导:=hgfz()|加载函数|General")>
     <InlineData("IxtaVex加载表单", "加载表单", "", "向导:=加载文件()|加载函数|General")>
-    <InlineData("OnSecondaryButtonClick", "#NAME?", "x", "InputDialog|向导:=新版()|加载函数|General")>
+    <InlineData("OnSecondaryButtonClick", "", "x", "InputDialog|向导:=新版()|加载函数|General")>
     <InlineData("OnFormulaButtonClick2", "", "x", "InputDialog|向导:|加载函数|0.00")>
     <InlineData("syrinia_RUN", "#NAME?", "插入函数", "SecondaryForm|InputDialog|向导:=syrinia_RUN()|加载函数|General")>
     <InlineData("IF", "#VALUE!", "", "向导:=IF(RC2=0,"""",tqsj(RC,2))|加载函数|General")>
@@ -60,6 +60,15 @@ Public Class FunctionButtonTests
     <InlineData("SYRINIACheckHIDName", "", "", "向导:=SYRINIACheckHIDName(|0.00")>
     Public Sub FunctionButtonWritesItsFormulaOpensTheWizardAndRefusedLicenceShowsTheLoader(label As String, wizard As String, typed As String, expected As String)
         Assert.Equal(expected, String.Join("|", ClickAnswering(label, wizard, typed)))
+    End Sub
+
+    <Fact>
+    Public Sub FirstFormatClickWritesIntoTheSelectedCellOfTheUsersWorkbook()
+        SettingsStore.AppState.LoadState = "" ' as on a session's first click, which opens the library
+        Dim host = ExcelSession(), books = host.Excel.Workbooks.Count + 1
+        Assert.Equal("向导:=新版()|加载函数|General", String.Join("|", ClickAnswering("OnFormatButtonClick", "", "")))
+        Assert.Equal(books, host.Excel.Workbooks.Count)
+        Assert.Equal("=新版()", host.Excel.ActiveSheet.Range("B2").Formula)
     End Sub
 
     <Fact>

@@ -1,4 +1,4 @@
-' IxtaVex's worksheet functions (zdyhs) as OfficeHost computes a cell that calls one (Formulas).
+' IxtaVex's worksheet functions (zdyhs) as a cell that calls one shows them in OfficeHost (Formulas).
 Public Class FunctionTests
     Private _sheet As Excel.Worksheet
 
@@ -18,7 +18,7 @@ Public Class FunctionTests
     End Sub
 
     Private Function Shown(address As String) As String
-        Return Formulas.Result(_sheet.Range(address))
+        Return CStr(_sheet.Range(address).Text)
     End Function
 
     <Fact>

@@ -1,5 +1,6 @@
 ' Stand-in for Excel (Microsoft.Office.Interop.Excel): in-memory workbooks, sheets and cells
-' with only the members that the add-ins call. No formula engine: a formula is kept as written.
+' with only the members that the add-ins call. No formula engine: a formula is kept as written and
+' reads as the result that the host works out for it (Application.FormulaResults), where it can.
 ' Workbooks are saved to and opened from a plain text file of this stand-in's own:
 ' a line "[sheet name]" starts a sheet, then one line "A1<Tab>content" per filled cell
 ' and one line "图片<Tab>image file" per picture.
@@ -217,6 +218,7 @@ Namespace Interop.Excel
         Public Function Open(Filename As String, ParamArray rest() As Object) As Workbook
             Dim full = Path.GetFullPath(HostPath.ToLocal(Filename))
             If Not File.Exists(full) Then Throw New FileNotFoundException("找不到文件", Filename)
+            If File.ReadAllBytes(full).Contains(0) Then Throw New InvalidDataException("不是工作簿: " & Filename)
             Dim wb As New Workbook(_app, Path.GetFileName(full)) With {.FullName = HostPath.ToHost(full)}
             Dim sheet As Worksheet = Nothing
             For Each line In File.ReadAllLines(full)
@@ -651,14 +653,12 @@ Namespace Interop.Excel
         Public Property Value(Optional RangeValueDataType As Object = Nothing) As Object
             Get
                 If CellCount = 1 Then
-                    Dim c = First()
-                    Return If(c Is Nothing, Nothing, c.Value)
+                    Return ValueAt(Row, Column)
                 End If
                 Dim result = Array.CreateInstance(GetType(Object), New Integer() {LastRow - Row + 1, LastColumn - Column + 1}, New Integer() {1, 1})
                 For i = Row To LastRow
                     For j = Column To LastColumn
-                        Dim c = _sheet.GetCell(i, j)
-                        result.SetValue(If(c Is Nothing, Nothing, c.Value), i - Row + 1, j - Column + 1)
+                        result.SetValue(ValueAt(i, j), i - Row + 1, j - Column + 1)
                     Next
                 Next
                 Return result
@@ -682,6 +682,13 @@ Namespace Interop.Excel
                 End If
             End Set
         End Property
+
+        ''' <summary>A cell's value; a formula's result as the host works it out, or Nothing.</summary>
+        Private Function ValueAt(i As Integer, j As Integer) As Object
+            Dim c = _sheet.GetCell(i, j)
+            If c Is Nothing OrElse c.Formula Is Nothing Then Return If(c Is Nothing, Nothing, c.Value)
+            Return If(Application.FormulaResults Is Nothing, Nothing, Application.FormulaResults(New Range(_sheet, i, j, i, j)))
+        End Function
 
         Public Property Value2 As Object
             Get
@@ -740,16 +747,17 @@ Namespace Interop.Excel
             End Get
         End Property
 
-        ''' <summary>The text the cell shows: a formula not computed shows as written.</summary>
+        ''' <summary>The text the cell shows: a formula whose result is not known shows as written.</summary>
         Public ReadOnly Property Text As Object
             Get
-                Dim c = First()
+                Dim c = First(), v = ValueAt(Row, Column)
                 If c Is Nothing Then Return ""
-                If c.Value Is Nothing Then Return If(c.Formula, "")
-                If c.NumberFormat <> "General" AndAlso c.NumberFormat <> "" AndAlso (IsNumeric(c.Value) OrElse TypeOf c.Value Is Date) Then
-                    Return NumberFormats.Show(c.Value, c.NumberFormat)
+                If v Is Nothing Then Return If(c.Formula, "")
+                If TypeOf v Is Boolean Then Return CStr(v).ToUpperInvariant()
+                If c.NumberFormat <> "General" AndAlso c.NumberFormat <> "" AndAlso (IsNumeric(v) OrElse TypeOf v Is Date) Then
+                    Return NumberFormats.Show(v, c.NumberFormat)
                 End If
-                Return Convert.ToString(c.Value)
+                Return Convert.ToString(v)
             End Get
         End Property
 

@@ -6,6 +6,10 @@ Namespace Interop.Excel
         Private ReadOnly _functions As New WorksheetFunction()
         Private ReadOnly _comAddIns As New List(Of Core.COMAddIn)
 
+        ''' <summary>Set by the host: what a formula cell reads as (Range.Value, Range.Text), or Nothing
+        ''' where that is not known.</summary>
+        Public Property FormulaResults As Func(Of Range, Object)
+
         Public ReadOnly Property WorksheetFunction As WorksheetFunction
             Get
                 Return _functions

@@ -1,16 +1,22 @@
-' Part of OfficeHost: a cell formula that is one call of a worksheet function of IxtaVex's
-' automation add-in (zdyhs), such as =syriniaDXR(A1) or =syriniaNLOOK(A2,D2:F9,2), is computed
-' as Excel calls such a function: a reference goes as a Range to a Range or Variant parameter,
-' else as the cell's value; literals as numbers, texts and TRUE/FALSE. Other formulas stay as written.
+' Part of OfficeHost: what a formula cell reads as, handed to the Excel stand-in when the host
+' starts (Application.FormulaResults). A formula that is one call of a worksheet function of
+' IxtaVex's automation add-in (zdyhs), such as =syriniaDXR(A1) or =syriniaNLOOK(A2,D2:F9,2), is
+' computed as Excel calls such a function: a reference goes as a Range to a Range or Variant
+' parameter, else as the cell's value; literals as numbers, texts and TRUE/FALSE. Arithmetic of
+' numbers and cells gives its value; a function that neither Excel (of those the add-ins write)
+' nor zdyhs has gives #NAME?. Other formulas are not known here and read as written.
 Public Module Formulas
     Private _functions As IxtaVex.zdyhs
+    Private ReadOnly ExcelFunctions As String() = {"AVERAGE", "COUNTIF", "HYPERLINK", "IF", "MIN", "SUM"}
 
-    ''' <summary>The text the cell shows for such a formula; Nothing for any other cell.</summary>
-    Public Function Result(cell As Excel.Range) As String
-        Dim m = Text.RegularExpressions.Regex.Match(CStr(cell.Formula), "^=\s*(\w+)\s*\((.*)\)\s*$")
-        If Not cell.HasFormula OrElse Not m.Success Then Return Nothing
-        Dim method = GetType(IxtaVex.zdyhs).GetMethod(m.Groups(1).Value, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
-        If method Is Nothing Then Return Nothing
+    ''' <summary>The cell's result: a zdyhs call's value (#VALUE! when it fails), a sum's number,
+    ''' #NAME?; Nothing for any other cell.</summary>
+    Public Function Result(cell As Excel.Range) As Object
+        If Not cell.HasFormula Then Return Nothing
+        Dim formula = CStr(cell.Formula)
+        Dim m = Text.RegularExpressions.Regex.Match(formula, "^=\s*(\w+)\s*\((.*)\)\s*$")
+        Dim method = If(m.Success, Added(m.Groups(1).Value), Nothing)
+        If method Is Nothing Then Return Reckoned(cell, formula)
         If _functions Is Nothing Then _functions = New IxtaVex.zdyhs()
         Dim params = method.GetParameters(), args As New List(Of Object)
         Try
@@ -20,10 +26,30 @@ Public Module Formulas
             Next
             Dim value = CallByName(_functions, method.Name, CallType.Method, args.ToArray())
             If TypeOf value Is Runtime.InteropServices.ErrorWrapper Then Return "#VALUE!"
-            Return If(TypeOf value Is Boolean, CStr(value).ToUpperInvariant(), CStr(If(value, 0)))
+            Return If(value, 0)
         Catch ex As Exception
             Return "#VALUE!"
         End Try
+    End Function
+
+    ''' <summary>The zdyhs function of that name, or Nothing.</summary>
+    Private Function Added(name As String) As Reflection.MethodInfo
+        Return GetType(IxtaVex.zdyhs).GetMethod(name, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
+    End Function
+
+    ''' <summary>A formula that is no zdyhs call: the value of its arithmetic, #NAME? for a function
+    ''' nobody has, else Nothing.</summary>
+    Private Function Reckoned(cell As Excel.Range, formula As String) As Object
+        Try
+            Dim sum = Text.RegularExpressions.Regex.Replace(formula.Substring(1), "\$?\b[A-Za-z]{1,3}\$?\d+\b", Function(r) Convert.ToString(If(cell.Worksheet.Range(r.Value).Value, 0), Globalization.CultureInfo.InvariantCulture))
+            Dim value = cell.Application.Evaluate(sum)
+            If Not TypeOf value Is Runtime.InteropServices.ErrorWrapper Then Return value
+        Catch ex As Exception
+        End Try
+        For Each name As Text.RegularExpressions.Match In Text.RegularExpressions.Regex.Matches(Text.RegularExpressions.Regex.Replace(formula, """[^""]*""", ""), "([\w.]+)\s*\(")
+            If Not ExcelFunctions.Contains(name.Groups(1).Value.ToUpperInvariant()) AndAlso Added(name.Groups(1).Value) Is Nothing Then Return "#NAME?"
+        Next
+        Return Nothing
     End Function
 
     ''' <summary>The arguments' texts, split at the commas outside quotes and brackets.</summary>

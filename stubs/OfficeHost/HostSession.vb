@@ -18,7 +18,7 @@ Public Class HostSession
     End Function
 
     Public Shared Function StartExcel(Optional workbook As String = Nothing) As HostSession
-        Dim s As New HostSession With {.Excel = New Excel.Application()}
+        Dim s As New HostSession With {.Excel = New Excel.Application() With {.FormulaResults = AddressOf Formulas.Result}}
         If String.IsNullOrEmpty(workbook) Then s.Excel.Workbooks.Add() Else s.Excel.Workbooks.Open(workbook)
         Dim factory As New Microsoft.Office.Tools.Excel.ApplicationFactory()
         s.AddIn = New IxtaVex.ThisAddIn(factory, s)

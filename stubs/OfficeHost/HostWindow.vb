@@ -170,9 +170,9 @@ Public Class HostWindow
         Next
     End Sub
 
-    ''' <summary>What a cell shows: the result of a call of the add-in's worksheet function (Formulas).</summary>
+    ''' <summary>What a cell shows: its Text, a formula's result where Formulas knows it.</summary>
     Protected Overridable Function CellText(cell As Excel.Range) As String
-        Return If(Formulas.Result(cell), CStr(cell.Text))
+        Return CStr(cell.Text)
     End Function
 
     ''' <summary>A cell with a comment gets Excel's red mark in its top right corner.</summary>
@@ -201,7 +201,7 @@ Public Class HostWindow
     Private Sub SelectCells(sender As Object, e As EventArgs)
         If _drawing OrElse _grid.SelectedCells.Count = 0 OrElse _grid.CurrentCell Is Nothing Then Return
         Dim cells = _grid.SelectedCells.Cast(Of DataGridViewCell)().ToList()
-        Dim sheet As Excel.Worksheet = _session.Excel.ActiveSheet
+        Dim sheet As Excel.Worksheet = _session.Excel.ActiveSheet, dirty = _dirty
         _drawing = True
         Try
             sheet.Range(sheet.Cells(cells.Min(Function(c) c.RowIndex) + 1, cells.Min(Function(c) c.ColumnIndex) + 1), sheet.Cells(cells.Max(Function(c) c.RowIndex) + 1, cells.Max(Function(c) c.ColumnIndex) + 1)).Select()
@@ -209,7 +209,7 @@ Public Class HostWindow
         Finally
             _drawing = False
         End Try
-        _dirty = False
+        _dirty = dirty ' selecting changes nothing to draw; an edit just ended still does
     End Sub
 
     Private Sub RedrawText()
