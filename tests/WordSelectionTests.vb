@@ -134,6 +134,17 @@ Public Class WordSelectionTests
     End Sub
 
     <Fact>
+    Public Sub 序号RenamesFiveFilesInAnUnregisteredCopy()
+        WordSession().Click("序号")
+        Dim f = Shown("序号")
+        C(f, "Text1").Text = "1" : C(f, "Text2").Text = "-"
+        Excel.Pickers.Answers.Enqueue(Files("trial3", "a.t", "b.t", "c.t", "d.t", "e.t", "f.t"))
+        PressButton(f, "Button1")
+        Assert.Equal({"1-a.t", "2-b.t", "3-c.t", "4-d.t", "5-e.t", "f.t"}, Names("trial3"))
+        Assert.Equal("未注册版本只能批量重命名10个文本！", C(Shown("警告"), "Label1").Text)
+    End Sub
+
+    <Fact>
     Public Sub 文本NamesTheFilesOnePerLine()
         WordSession().Click("文本")
         Dim f = Shown("文本")

@@ -13,7 +13,8 @@ Module Module1
 
     ''' <summary>
     ''' The files chosen in Word's file picker for 替换, 序号 and 文本: with fewer than two, FrmMsg
-    ''' asks to choose again; Nothing when the user gives up.
+    ''' asks to choose again; Nothing when the user gives up. Unregistered (the test of 前后缀),
+    ''' only the first five, with tsyy set and 警告 shown.
     ''' </summary>
     Public Function 选择文件() As Object
         Dim F2 = Globals.ThisAddIn.Application.FileDialog(Microsoft.Office.Core.MsoFileDialogType.msoFileDialogOpen)
@@ -27,8 +28,29 @@ Module Module1
             If mgtc <> "Y" Then Return Nothing
             F2.Show()
         Loop
-        Return F2.SelectedItems
+        tsyy = ""
+        If upzc = "UP" Then
+            If Dir(pfnw) = "" Then mcw = "lclback"
+        ElseIf Len(cbkg) <> 30 Then
+            mcw = "lclback"
+        End If
+        If mcw = "lcyback" Or F2.SelectedItems.Count <= 5 Then Return F2.SelectedItems
+        tsyy = "未注册版本只能批量重命名10个文本！"
+        Dim f As New 警告
+        f.Show()
+        Dim wz As New List(Of Object)
+        For i = 1 To 5
+            wz.Add(F2.SelectedItems(i))
+        Next
+        Return wz
     End Function
+
+    ''' <summary>ATS says how many files were renamed, unless tsyy holds a warning.</summary>
+    Public Sub 完成()
+        If tsyy <> "" Then Exit Sub
+        Dim a As New ATS
+        a.Show()
+    End Sub
 
     ''' <summary>True (and FrmB shown) when a name part holds one of \ : / ? * &lt; &gt;.</summary>
     Public Function 非法文件名(t As String) As Boolean

@@ -17,8 +17,7 @@ Public Class 序号
             改名(fln, n & Text2.Text & 主名(fln))
             n = n + 1
         Next
-        Dim a As New ATS
-        a.Show()
+        完成()
         Me.Close()
     End Sub
 

@@ -17,8 +17,7 @@ Public Class 文本
             If Trim(mz(i)) <> "" Then 改名(fln, Trim(mz(i)))
             i = i + 1
         Next
-        Dim a As New ATS
-        a.Show()
+        完成()
         Me.Close()
     End Sub
 

@@ -13,8 +13,7 @@ Public Class 替换
         For Each fln As String In fs
             If InStr(主名(fln), Text1.Text) > 0 Then 改名(fln, Replace(主名(fln), Text1.Text, Text2.Text))
         Next
-        Dim a As New ATS
-        a.Show()
+        完成()
         Me.Close()
     End Sub
 
