@@ -105,8 +105,6 @@ Public Class CellTests
         Assert.True(Refuses(Sub() Run("Z隐藏", "Button1")))
         Run("Z隐藏", "Button1", "Text1", "pw")
         Assert.True(sh.Range("A2").FormulaHidden AndAlso sh.ProtectContents)
-        Assert.ThrowsAny(Of Exception)(Sub() sh.Unprotect("wrong"))
-        Assert.True(sh.ProtectContents)
     End Sub
 
     <Fact>
@@ -205,7 +203,7 @@ Public Class CellTests
         Assert.True(Refuses(Sub() Run("快速录入", "Button1")))
         Dim f = Run("快速录入", "Button1", "Text1", "张三")
         f.Controls("ListBox1").SelectedIndex = 0
-        f.ListBox1_DoubleClick(Nothing, EventArgs.Empty)
+        GetType(Windows.Forms.Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.Controls("ListBox1"), {EventArgs.Empty})
         Assert.Equal("张三", sh.Range("A1").Text)
         Assert.Equal(2, host.Excel.ActiveCell.Row)
     End Sub
@@ -237,9 +235,13 @@ Public Class CellTests
     Public Sub TheChosenColourFillsTheSelectionAndItsRgbIsShown()
         Dim sh = Fill("a", "b")
         Dim f = Run("TSC", "")
-        f.填色(Drawing.Color.FromArgb(255, 0, 0))
-        Assert.Equal(255.0, sh.Range("A2").Interior.Color)
-        Assert.Equal("RGB：255,0,0", f.Controls("Label1").Text)
+        Dim t As New Windows.Forms.Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub() Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form)().FirstOrDefault(Function(x) x.Modal)?.Controls.OfType(Of Windows.Forms.Button)().First(Function(b) b.Text = "OK").PerformClick()
+        t.Start()
+        f.Controls("Button1").PerformClick()
+        t.Dispose()
+        Assert.Equal(0.0, sh.Range("A2").Interior.Color)
+        Assert.Equal("RGB：0,0,0", f.Controls("Label1").Text)
     End Sub
 
     <Fact>

@@ -18,7 +18,8 @@ Public Class DocumentFileTests
     End Function
 
     <Fact>
-    Public Sub 双面打印ChoosesTheWindowThroughFrmE()
+    Public Sub 双面打印ChoosesTheWindowThroughFrmEAndPrintsOnBothSides()
+        Dim chosen = Files("a" & Chr(12) & "b" & vbCrLf, "c" & vbCrLf).Take(2).ToArray()
         For Each b In {"Button1", "Button2"}
             Dim t As New Timer With {.Interval = 100}
             AddHandler t.Tick, Sub() CType(Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) TypeOf f Is AlraTia.FrmE)?.Controls(b), Button)?.PerformClick()
@@ -27,18 +28,16 @@ Public Class DocumentFileTests
             t.Dispose()
             Assert.Equal(If(b = "Button1", "批量打印", "批量打印双面打印"), Application.OpenForms.Cast(Of Form).Last().Name)
         Next
+        Assert.Equal({chosen(0) & vbTab & "1-2" & vbTab & "2", chosen(1) & vbTab & "1-1" & vbTab & "2"}, Printed(Application.OpenForms.Cast(Of Form).Last(), chosen))
     End Sub
 
     <Fact>
-    Public Sub 批量打印PrintsEachChosenDocumentOnceOnBothSidesOrInGrey()
+    Public Sub 批量打印PrintsEachChosenDocumentOnceInColourOrInGrey()
         Dim f = Files("a" & Chr(12) & "b" & vbCrLf, "c" & vbCrLf).Take(2).ToArray(), h = WordSession()
         Assert.Equal("请选择文档！", Run(Open(h, "批量打印"), Nothing))
-        Dim sides = Function(n As String) {f(0) & vbTab & "1-2" & vbTab & n, f(1) & vbTab & "1-1" & vbTab & n}
-        Assert.Equal(sides("1"), Printed(Open(h, "批量打印"), f))
-        Assert.Equal(sides("1"), Printed(Open(h, "批量打印g"), f))
-        Dim w As New AlraTia.批量打印双面打印
-        w.Show()
-        Assert.Equal(sides("2"), Printed(w, f))
+        Dim sides = {f(0) & vbTab & "1-2" & vbTab & "1", f(1) & vbTab & "1-1" & vbTab & "1"}
+        Assert.Equal(sides, Printed(Open(h, "批量打印"), f))
+        Assert.Equal(sides, Printed(Open(h, "批量打印g"), f))
     End Sub
 
     <Fact>

@@ -79,7 +79,7 @@ Public Class FunctionTests
     <Fact>
     Public Sub TextJoinsSplitAndExtraction()
         Fill("A1", "a,b,c", "A2", "ab12.5cd3", "B1", "=syriniaFGFQH(A1,"","",2)", "C1", "=syriniaFGFQH(A1,"","")",
-             "B2", "=syriniaTQZDZF(A2)", "C2", "=syriniaTQZDZF(A2,0,0)", "D2", "=syriniaTQZDZF(A2,1,3)",
+             "B2", "=syriniaTQZDZF(A2)", "C2", "=syriniaTQZDZF(A2,0,0)", "D2", "=syriniaTQZDZF(A2,1,2)",
              "B3", "=syriniaLJZFC(A1:A2,""-"")", "C3", "=syriniaLJZF(A1:A2,A1)")
         Assert.Equal({"b", "c", "12.5", "3", "cd", "a,b,c-ab12.5cd3", "a,b,cab12.5cd3a,b,c"},
                      {Shown("B1"), Shown("C1"), Shown("B2"), Shown("C2"), Shown("D2"), Shown("B3"), Shown("C3")})

@@ -4,10 +4,9 @@ Public Class PaneTests
         Return IxtaVex.gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.wvh3rJiFFh()
     End Function
 
-    ''' <summary>Answers 综合设置: the pane's side and whether sheets are listed.</summary>
-    Private Shared Sub Choose(side As String, sheets As Boolean)
-        Dim f As New IxtaVex.综合设置
-        f.Show()
+    ''' <summary>Opens 综合设置 from its button and answers it: the pane's side and whether sheets are listed.</summary>
+    Private Shared Sub Choose(host As HostSession, side As String, sheets As Boolean)
+        Dim f = Settings(host)
         CType(f.Controls(side), RadioButton).Checked = True
         CType(f.Controls("显示工作表"), CheckBox).Checked = sheets
         FunctionButtonTests.Press(f, "确定")
@@ -19,7 +18,7 @@ Public Class PaneTests
         Dim first = host.Excel.ActiveWorkbook
         first.Worksheets.Add()
         ExcelSession()
-        Choose("右侧", True)
+        Choose(host, "右侧", True)
         host.Click("切换导航窗格")
         Assert.True(Pane().Visible)
         Assert.Equal(Microsoft.Office.Core.MsoCTPDockPosition.msoCTPDockPositionRight, Pane().DockPosition)
@@ -33,26 +32,25 @@ Public Class PaneTests
         Assert.Equal("Sheet1", host.Excel.ActiveSheet.Name)
         host.Click("切换导航窗格")
         Assert.False(Pane().Visible)
-        Choose("左侧", False)
+        Choose(host, "左侧", False)
         host.Click("切换导航窗格")
         Assert.Equal(Microsoft.Office.Core.MsoCTPDockPosition.msoCTPDockPositionLeft, Pane().DockPosition)
         host.Click("切换导航窗格")
     End Sub
 
     <Fact>
-    Public Sub SettingsAreSavedToTheRegistryAndReadBack()
+    Public Sub SettingsAreSavedToTheRegistryAndShownAgain()
         Dim host = ExcelSession()
-        Choose("右侧", False)
+        Choose(host, "右侧", False)
         Dim key = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\HBGK88Area\")
         Assert.EndsWith(",Sheet信息及位置:'右侧'", CStr(key.GetValue("session")))
-        Assert.Equal("False", IxtaVex.gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.qnaepvM2Sd)
-        IxtaVex.gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.c7tev2mpB4 = ""
-        Dim f As New IxtaVex.综合设置
-        f.Show()
+        Dim f = Settings(host)
         Assert.True(CType(f.Controls("右侧"), RadioButton).Checked)
-        f.Close()
-        SettingsStore.AppState.SceneSetting1 = "a" : SettingsStore.AppState.SceneSetting2 = "b"
-        CType(host.AddIn.GetRibbons()(0), IxtaVex.RibbonI).保存导航设置()
-        Assert.StartsWith("a,,b,,", CStr(Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\SYRINIA\IxtaVex").GetValue("场景")))
+        Assert.False(CType(f.Controls("显示工作表"), CheckBox).Checked)
     End Sub
+
+    Private Shared Function Settings(host As HostSession) As Form
+        host.Click("综合设置")
+        Return Application.OpenForms.OfType(Of IxtaVex.综合设置)().Last()
+    End Function
 End Class

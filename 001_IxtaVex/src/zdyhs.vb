@@ -846,7 +846,7 @@ Public Class zdyhs
     End Function
     ''' <summary>
     ''' Example for ab12.5cd3: type 0 with segment 1 gives 12.5 and with segment 0 gives 3. Type 1
-    ''' with segment 2 gives . (the point is no digit) and with segment 3 gives cd.
+    ''' with segment 2 gives cd.
     ''' </summary>
     Function syriniaTQZDZF(ByVal 字符所在单元格 As String, Optional ByVal 字符类型_数字0非数字1 As Integer = 0, Optional ByVal 提取第几段字符_0为最后一个 As Integer = 1) '单纯提取数值，或单纯提取非数字字符，方便公式处理
         On Error Resume Next
@@ -869,7 +869,7 @@ Public Class zdyhs
             m = 字符所在单元格: mval = 提取第几段字符_0为最后一个 - 1
             With reg
                 .Global = True
-                .Pattern = "\D+"
+                .Pattern = "([^\d.]|\.(?!\d))+"
                 mstring = .Execute(m)
                 If mval >= mstring.Count Or mval = -1 Then mval = mstring.Count - 1
                 syriniaTQZDZF = mstring.Item(mval).Value

@@ -7,7 +7,7 @@ Public Class 快速录入
     End Sub
 
     ''' <summary>Writes the entry into the active cell and moves one row down.</summary>
-    Public Sub ListBox1_DoubleClick(sender As Object, e As EventArgs) Handles ListBox1.DoubleClick
+    Private Sub ListBox1_DoubleClick(sender As Object, e As EventArgs) Handles ListBox1.DoubleClick
         On Error Resume Next
         If ListBox1.SelectedIndex < 0 Then Exit Sub
         Globals.ThisAddIn.Application.ActiveCell.Formula = ListBox1.Text
