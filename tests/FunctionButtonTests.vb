@@ -67,7 +67,7 @@ Public Class FunctionButtonTests
     Public Sub MacroSettingsChooseTheCountFormula()
         For Each choice In {"SQLITE", "其他"}
             ExcelSession().Click("宏设置")
-            Dim macro = Application.OpenForms.OfType(Of IxtaVex.宏设置)().Last()
+            Dim macro = Shown("宏设置")
             CType(macro.Controls(choice), RadioButton).Checked = True
             Press(macro, "确定")
             Assert.Equal(If(choice = "SQLITE", "向导:=计数SQLITE(|General", "向导:=SQLCOUNT(|General"), String.Join("|", ClickAnswering("SQLCOUNT", "", "")))

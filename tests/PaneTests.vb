@@ -51,6 +51,6 @@ Public Class PaneTests
 
     Private Shared Function Settings(host As HostSession) As Form
         host.Click("综合设置")
-        Return Application.OpenForms.OfType(Of IxtaVex.综合设置)().Last()
+        Return Shown("综合设置")
     End Function
 End Class

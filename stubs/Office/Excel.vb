@@ -686,8 +686,9 @@ Namespace Interop.Excel
         ''' <summary>A cell's value; a formula's result as the host works it out, or Nothing.</summary>
         Private Function ValueAt(i As Integer, j As Integer) As Object
             Dim c = _sheet.GetCell(i, j)
-            If c Is Nothing OrElse c.Formula Is Nothing Then Return If(c Is Nothing, Nothing, c.Value)
-            Return If(Application.FormulaResults Is Nothing, Nothing, Application.FormulaResults(New Range(_sheet, i, j, i, j)))
+            If c Is Nothing Then Return Nothing
+            If c.Formula Is Nothing OrElse Application.FormulaResults Is Nothing Then Return c.Value
+            Return Application.FormulaResults(New Range(_sheet, i, j, i, j))
         End Function
 
         Public Property Value2 As Object

@@ -15,7 +15,7 @@ Public Module Formulas
         If Not cell.HasFormula Then Return Nothing
         Dim formula = CStr(cell.Formula)
         Dim m = Text.RegularExpressions.Regex.Match(formula, "^=\s*(\w+)\s*\((.*)\)\s*$")
-        Dim method = If(m.Success, Added(m.Groups(1).Value), Nothing)
+        Dim method = If(m.Success, AddInFunction(m.Groups(1).Value), Nothing)
         If method Is Nothing Then Return Reckoned(cell, formula)
         If _functions Is Nothing Then _functions = New IxtaVex.zdyhs()
         Dim params = method.GetParameters(), args As New List(Of Object)
@@ -33,7 +33,7 @@ Public Module Formulas
     End Function
 
     ''' <summary>The zdyhs function of that name, or Nothing.</summary>
-    Private Function Added(name As String) As Reflection.MethodInfo
+    Private Function AddInFunction(name As String) As Reflection.MethodInfo
         Return GetType(IxtaVex.zdyhs).GetMethod(name, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
     End Function
 
@@ -47,7 +47,7 @@ Public Module Formulas
         Catch ex As Exception
         End Try
         For Each name As Text.RegularExpressions.Match In Text.RegularExpressions.Regex.Matches(Text.RegularExpressions.Regex.Replace(formula, """[^""]*""", ""), "([\w.]+)\s*\(")
-            If Not ExcelFunctions.Contains(name.Groups(1).Value.ToUpperInvariant()) AndAlso Added(name.Groups(1).Value) Is Nothing Then Return "#NAME?"
+            If Not ExcelFunctions.Contains(name.Groups(1).Value.ToUpperInvariant()) AndAlso AddInFunction(name.Groups(1).Value) Is Nothing Then Return "#NAME?"
         Next
         Return Nothing
     End Function

@@ -147,7 +147,7 @@ Public Class HostWindow
             _grid.Rows(r - 1).HeaderCell.Value = CStr(r)
             For c = 1 To cols
                 Dim cell = sheet.Cells(r, c)
-                _grid.Rows(r - 1).Cells(c - 1).Value = CellText(cell)
+                _grid.Rows(r - 1).Cells(c - 1).Value = CStr(cell.Text)
                 Dim bgr = CLng(cell.Interior.Color)
                 _grid.Rows(r - 1).Cells(c - 1).Style.BackColor = Color.FromArgb(CInt(bgr And 255), CInt((bgr >> 8) And 255), CInt((bgr >> 16) And 255))
                 bgr = CLng(cell.Font.Color)
@@ -170,11 +170,6 @@ Public Class HostWindow
         Next
     End Sub
 
-    ''' <summary>What a cell shows: its Text, a formula's result where Formulas knows it.</summary>
-    Protected Overridable Function CellText(cell As Excel.Range) As String
-        Return CStr(cell.Text)
-    End Function
-
     ''' <summary>A cell with a comment gets Excel's red mark in its top right corner.</summary>
     Private Sub MarkComment(sender As Object, e As DataGridViewCellPaintingEventArgs)
         If e.RowIndex < 0 OrElse e.ColumnIndex < 0 OrElse _session.Excel.ActiveSheet.Cells(e.RowIndex + 1, e.ColumnIndex + 1).Comment Is Nothing Then Return
@@ -194,7 +189,7 @@ Public Class HostWindow
     Private Sub EndEdit(sender As Object, e As DataGridViewCellEventArgs)
         Dim cell As Excel.Range = _session.Excel.ActiveSheet.Cells(e.RowIndex + 1, e.ColumnIndex + 1)
         cell.Formula = Convert.ToString(_grid.Rows(e.RowIndex).Cells(e.ColumnIndex).Value)
-        _grid.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = CellText(cell) ' a formula shows its result at once
+        _grid.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = CStr(cell.Text) ' a formula shows its result at once
     End Sub
 
     ''' <summary>The grid's selection becomes the sheet's: the block it spans, the current cell active.</summary>
