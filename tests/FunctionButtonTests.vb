@@ -14,12 +14,13 @@ Public Class FunctionButtonTests
         Next
     End Sub
 
-    ''' <summary>Clicks with B2 selected (a number formatted "0.00"), answering windows from a timer.</summary>
+    ''' <summary>Clicks with C7 selected (a number formatted "0.00"), answering windows from a timer;
+    ''' logs the cell's format and what it reads as.</summary>
     Friend Shared Function ClickAnswering(label As String, wizard As String, typed As String) As List(Of String)
         Dim host = ExcelSession()
-        host.Excel.ActiveSheet.Range("B2").Value = 5
-        host.Excel.ActiveSheet.Range("B2").NumberFormat = "0.00"
-        host.Excel.ActiveSheet.Range("B2").Select()
+        host.Excel.ActiveSheet.Range("C7").Value = 5
+        host.Excel.ActiveSheet.Range("C7").NumberFormat = "0.00"
+        host.Excel.ActiveSheet.Range("C7").Select()
         Dim log As New List(Of Object)
         Excel.FunctionWizard.Answer = Nothing
         Using t As New Timer With {.Interval = 100}
@@ -30,6 +31,7 @@ Public Class FunctionButtonTests
         Answer(wizard, typed, log)
         Excel.FunctionWizard.Answer = True
         log.Add(CStr(host.Excel.ActiveCell.NumberFormat))
+        log.Add(CStr(host.Excel.ActiveCell.Text))
         Return log.OfType(Of String)().ToList()
     End Function
 
@@ -38,12 +40,12 @@ Public Class FunctionButtonTests
     End Sub
 
     <Theory>
-    <InlineData("SUM", "SUM", "", "向导:=SUM()|加载函数|General")>
-    <InlineData("SQLCOUNT", "0", "", "向导:=SQLCOUNT(|加载函数|向导:=SQLLOADMacro()|General")>
-    <InlineData("YWDYWP8W2QD74", "公式", "", "向导:=YWDYWP8W2QD74(""Y1"")|加载函数|向导:=ExcelF.CQRMEUPUITK2TV995(Y1,Y2,Y3:Y4,Y5,Y6,Y7)|General")>
-    <InlineData("OnSecondaryButtonClick", "", "x", "InputDialog|向导:=新版()|加载函数|General")>
-    <InlineData("帮助文档", "", "", "FrmH|向导:=VlookS123()|0.00")>
-    <InlineData("Destab", "", "", "向导:=Destanza(C2,C3)|0.00")>
+    <InlineData("SUM", "SUM", "", "向导:=SUM()|加载函数|General|SUM")>
+    <InlineData("SQLCOUNT", "0", "", "向导:=SQLCOUNT(|加载函数|向导:=SQLLOADMacro()|General|0")>
+    <InlineData("YWDYWP8W2QD74", "公式", "", "向导:=YWDYWP8W2QD74(""Y1"")|加载函数|向导:=ExcelF.CQRMEUPUITK2TV995(Y1,Y2,Y3:Y4,Y5,Y6,Y7)|General|公式")>
+    <InlineData("OnSecondaryButtonClick", "", "x", "InputDialog|向导:=新版()|加载函数|General|#NAME?")>
+    <InlineData("帮助文档", "", "", "FrmH|向导:=VlookS123()|0.00|#NAME?")>
+    <InlineData("D-Ray 函数/IF", "", "", "向导:=SE(C1="""";"""";""""""""&C1&""""""""&"";""&""""""""&C2&""""""""&"";""&""""""""&C3&""""""""&"";""&""""""""&C4&""""""""&"";""&""""""""&C5&""""""""&"";""&""""""""&C6&""""""""&"";""&""""""""&C7&""""""""&"";""&""""""""&C8&""""""""&"";""&""""""""&C9&"""""""")|0.00|0.00")>
     Public Sub FunctionButtonWritesItsFormulaOpensTheWizardAndRefusedLicenceShowsTheLoader(label As String, wizard As String, typed As String, expected As String)
         Assert.Equal(expected, String.Join("|", ClickAnswering(label, wizard, typed)))
     End Sub
@@ -52,15 +54,15 @@ Public Class FunctionButtonTests
     Public Sub FirstFormatClickWritesIntoTheSelectedCellOfTheUsersWorkbook()
         SettingsStore.AppState.LoadState = "" ' as on a session's first click, which opens the library
         Dim host = ExcelSession(), books = host.Excel.Workbooks.Count + 1
-        Assert.Equal("向导:=新版()|加载函数|General", String.Join("|", ClickAnswering("OnFormatButtonClick", "", "")))
+        Assert.Equal("向导:=新版()|加载函数|General|#NAME?", String.Join("|", ClickAnswering("OnFormatButtonClick", "", "")))
         Assert.Equal(books, host.Excel.Workbooks.Count)
-        Assert.Equal("=新版()", host.Excel.ActiveSheet.Range("B2").Formula)
+        Assert.Equal("=新版()", host.Excel.ActiveSheet.Range("C7").Formula)
     End Sub
 
     <Fact>
     Public Sub TypedChoiceWritesTheFormulaAndTipsStayAwayAfter不再显示()
-        Assert.Equal("SecondaryForm|InputDialog|向导:=syrinia_RUN()|加载函数|General", String.Join("|", ClickAnswering("syrinia_RUN", "", "插入函数")))
-        Assert.Equal("InputDialog|向导:=syrinia_RUN()|加载函数|General", String.Join("|", ClickAnswering("syrinia_RUN", "", "插入函数")))
+        Assert.Equal("SecondaryForm|InputDialog|向导:=syrinia_RUN()|加载函数|General|#NAME?", String.Join("|", ClickAnswering("syrinia_RUN", "", "插入函数")))
+        Assert.Equal("InputDialog|向导:=syrinia_RUN()|加载函数|General|#NAME?", String.Join("|", ClickAnswering("syrinia_RUN", "", "插入函数")))
     End Sub
 
     <Fact>
@@ -70,7 +72,7 @@ Public Class FunctionButtonTests
             Dim macro = Shown("宏设置")
             CType(macro.Controls(choice), RadioButton).Checked = True
             Press(macro, "确定")
-            Assert.Equal(If(choice = "SQLITE", "向导:=计数SQLITE(|General", "向导:=SQLCOUNT(|General"), String.Join("|", ClickAnswering("SQLCOUNT", "", "")))
+            Assert.Equal(If(choice = "SQLITE", "向导:=计数SQLITE(|General|#NAME?", "向导:=SQLCOUNT(|General|#NAME?"), String.Join("|", ClickAnswering("SQLCOUNT", "", "")))
         Next
     End Sub
 End Class

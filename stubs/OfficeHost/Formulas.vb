@@ -4,14 +4,32 @@
 ' computed as Excel calls such a function: a reference goes as a Range to a Range or Variant
 ' parameter, else as the cell's value; literals as numbers, texts and TRUE/FALSE. Arithmetic of
 ' numbers and cells gives its value; a function that neither Excel (of those the add-ins write)
-' nor zdyhs has gives #NAME?. Other formulas are not known here and read as written.
+' nor zdyhs has gives #NAME?; every formula on a circle of references
+' reads 0. Other formulas are not known here and read as written.
 Public Module Formulas
     Private _functions As IxtaVex.zdyhs
     Private ReadOnly ExcelFunctions As String() = {"AVERAGE", "COUNTIF", "HYPERLINK", "IF", "MIN", "SUM"}
 
-    ''' <summary>The cell's result: a zdyhs call's value (#VALUE! when it fails), a sum's number,
-    ''' #NAME?; Nothing for any other cell.</summary>
+    Private ReadOnly Working As New HashSet(Of (Object, String))
+    Private _circular As Boolean
+
+    ''' <summary>The cell's result; 0 while its references lead back to a cell being worked out,
+    ''' as Excel shows a circular reference.</summary>
     Public Function Result(cell As Excel.Range) As Object
+        Dim key = (cell.Worksheet, CStr(cell.Address))
+        If Not Working.Add(key) Then _circular = True : Return 0
+        Try
+            Dim value = Worked(cell)
+            Return If(_circular, 0, value)
+        Finally
+            Working.Remove(key)
+            If Working.Count = 0 Then _circular = False
+        End Try
+    End Function
+
+    ''' <summary>The cell's own result: a zdyhs call's value (#VALUE! when it fails), a sum's number,
+    ''' #NAME?; Nothing for any other cell.</summary>
+    Private Function Worked(cell As Excel.Range) As Object
         If Not cell.HasFormula Then Return Nothing
         Dim formula = CStr(cell.Formula)
         Dim m = Text.RegularExpressions.Regex.Match(formula, "^=\s*(\w+)\s*\((.*)\)\s*$")

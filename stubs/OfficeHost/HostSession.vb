@@ -69,8 +69,9 @@ Public Class HostSession
     End Function
 
     ''' <summary>Clicks the first button with this label, as a user does.</summary>
+    ''' <summary>Clicks the first button of that label, or "group/label".</summary>
     Public Sub Click(label As String)
-        Dim b = Tabs.SelectMany(Function(t) t.Groups).SelectMany(Function(g) g.Buttons).First(Function(x) x.Label = label)
+        Dim b = Tabs.SelectMany(Function(t) t.Groups).SelectMany(Function(g) g.Buttons.Where(Function(x) label = x.Label OrElse label = g.Label & "/" & x.Label)).First()
         b.Click()
     End Sub
 End Class
