@@ -4,8 +4,8 @@
 ' computed as Excel calls such a function: a reference goes as a Range to a Range or Variant
 ' parameter, else as the cell's value; literals as numbers, texts and TRUE/FALSE. Arithmetic of
 ' numbers and cells gives its value; a function that neither Excel (of those the add-ins write)
-' nor zdyhs has gives #NAME?; every formula on a circle of references
-' reads 0. Other formulas are not known here and read as written.
+' nor zdyhs has gives #NAME?; every formula on a circle of references reads 0. Other formulas
+' are not known here and read as written.
 Public Module Formulas
     Private _functions As IxtaVex.zdyhs
     Private ReadOnly ExcelFunctions As String() = {"AVERAGE", "COUNTIF", "HYPERLINK", "IF", "MIN", "SUM"}

@@ -68,8 +68,7 @@ Public Class HostSession
         Return s
     End Function
 
-    ''' <summary>Clicks the first button with this label, as a user does.</summary>
-    ''' <summary>Clicks the first button of that label, or "group/label".</summary>
+    ''' <summary>Clicks the first button with this label (or "group/label"), as a user does.</summary>
     Public Sub Click(label As String)
         Dim b = Tabs.SelectMany(Function(t) t.Groups).SelectMany(Function(g) g.Buttons.Where(Function(x) label = x.Label OrElse label = g.Label & "/" & x.Label)).First()
         b.Click()
