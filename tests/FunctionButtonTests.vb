@@ -45,9 +45,27 @@ Public Class FunctionButtonTests
     <InlineData("YWDYWP8W2QD74", "公式", "", "向导:=YWDYWP8W2QD74(""Y1"")|加载函数|向导:=ExcelF.CQRMEUPUITK2TV995(Y1,Y2,Y3:Y4,Y5,Y6,Y7)|General|公式")>
     <InlineData("OnSecondaryButtonClick", "", "x", "InputDialog|向导:=新版()|加载函数|General|#NAME?")>
     <InlineData("帮助文档", "", "", "FrmH|向导:=VlookS123()|0.00|#NAME?")>
-    <InlineData("D-Ray 函数/IF", "", "", "向导:=SE(C1="""";"""";""""""""&C1&""""""""&"";""&""""""""&C2&""""""""&"";""&""""""""&C3&""""""""&"";""&""""""""&C4&""""""""&"";""&""""""""&C5&""""""""&"";""&""""""""&C6&""""""""&"";""&""""""""&C7&""""""""&"";""&""""""""&C8&""""""""&"";""&""""""""&C9&"""""""")|0.00|0.00")>
+    <InlineData("D-Ray 函数/IF", "", "", "向导:=IF(C1="""","""",""""""""&C1&""""""""&"";""&""""""""&C2&""""""""&"";""&""""""""&C3&""""""""&"";""&""""""""&C4&""""""""&"";""&""""""""&C5&""""""""&"";""&""""""""&C6&""""""""&"";""&""""""""&C7&""""""""&"";""&""""""""&C8&""""""""&"";""&""""""""&C9&"""""""")|0.00|0.00")>
+    <InlineData("MULTILINE", "", "", "向导:=TESTOMULTIPLO(A1:A14,1.4)|0.00|#NAME?")>
+    <InlineData("记事本", "", "", "FrmH|向导:=eN2Pp6rx3V5D2Y6neiP19LBL()|0.00|#NAME?")>
+    <InlineData("函数/IF", "", "", "向导:=IF($B7=0,"""",tqsj(C7,2))|General|0")>
     Public Sub FunctionButtonWritesItsFormulaOpensTheWizardAndRefusedLicenceShowsTheLoader(label As String, wizard As String, typed As String, expected As String)
         Assert.Equal(expected, String.Join("|", ClickAnswering(label, wizard, typed)))
+    End Sub
+
+    <Theory>
+    <InlineData("Disp3D", "=Disp3D(A2,B2,C2,A5,B5,C5)")>
+    <InlineData("Disp3Dist11", "=Disp3Dist11(A2,A5)")>
+    <InlineData("displayintervals", "=displayintervals(C3,C4,C6,C7,C10)")>
+    <InlineData("MULTILINE", "=MULTILINE(A1:A14,1.4)")>
+    <InlineData("D-Ray 函数/IF", "=IF(C1="""","""",""""""""&C1&""""""""&"";""&""""""""&C2&""""""""&"";""&""""""""&C3&""""""""&"";""&""""""""&C4&""""""""&"";""&""""""""&C5&""""""""&"";""&""""""""&C6&""""""""&"";""&""""""""&C7&""""""""&"";""&""""""""&C8&""""""""&"";""&""""""""&C9&"""""""")")>
+    Public Sub EnglishFunctionButtonsWriteFormulasThatExcelTakes(label As String, formula As String)
+        IxtaVex.LanguageModule.SelectedLanguage = "English"
+        Try
+            Assert.Equal("向导:" & formula, ClickAnswering(label, "", "")(0))
+        Finally
+            IxtaVex.LanguageModule.SelectedLanguage = Nothing
+        End Try
     End Sub
 
     <Fact>

@@ -78,7 +78,7 @@ Partial Public Class Ribbon1
         a.ShowDialog()
         If gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.EHlhKTfQgs = "插入函数(公式)" Then
             Globals.ThisAddIn.Application.AddIns.Add("MemoNotepadexcel.xlam").Installed = True
-            Globals.ThisAddIn.Application.ActiveCell.Formula = "eN2Pp6rx3V5D2Y6neiP19LBL()"
+            Globals.ThisAddIn.Application.ActiveCell.Formula = "=eN2Pp6rx3V5D2Y6neiP19LBL()"
 
         Else
             Globals.ThisAddIn.Application.ActiveCell.Formula = "="

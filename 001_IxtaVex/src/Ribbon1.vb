@@ -33,7 +33,7 @@ Partial Public Class Ribbon1
         On Error Resume Next
         If (LanguageModule.SelectedLanguage = "English") Then
             Globals.ThisAddIn.Application.AddIns.Add("D–Ray calculates and displays the distance.xla").Installed = True
-            Globals.ThisAddIn.Application.ActiveCell.Formula = "=Disp3D(A2;B2;C2;A5;B5;C5)"
+            Globals.ThisAddIn.Application.ActiveCell.Formula = "=Disp3D(A2,B2,C2,A5,B5,C5)"
         Else
             Globals.ThisAddIn.Application.ActiveCell.Formula = "=Distanza(A2,B2,C2,A5,B5,C5)"
         End If
@@ -44,7 +44,7 @@ Partial Public Class Ribbon1
         On Error Resume Next
         If (LanguageModule.SelectedLanguage = "English") Then
             Globals.ThisAddIn.Application.AddIns.Add("D -Ray calculates and displays the distance.xla").Installed = True
-            Globals.ThisAddIn.Application.ActiveCell.Formula = "=Disp3Dist11(A2;A5)"
+            Globals.ThisAddIn.Application.ActiveCell.Formula = "=Disp3Dist11(A2,A5)"
         Else
             Globals.ThisAddIn.Application.ActiveCell.Formula = "=Distar3Dist11(A2,A5)"
         End If
@@ -55,7 +55,7 @@ Partial Public Class Ribbon1
         On Error Resume Next
         If (LanguageModule.SelectedLanguage = "English") Then
             Globals.ThisAddIn.Application.AddIns.Add("D -Ray slices a range into intervals and prints the interval.xla").Installed = True
-            Globals.ThisAddIn.Application.ActiveCell.Formula = "=displayintervals(C3;C4;C6;C7;C10)"
+            Globals.ThisAddIn.Application.ActiveCell.Formula = "=displayintervals(C3,C4,C6,C7,C10)"
         Else
             Globals.ThisAddIn.Application.ActiveCell.Formula = "=VisualizzaIntervalli(C3,C4,C6,C7,C10)"
         End If
@@ -80,9 +80,9 @@ Partial Public Class Ribbon1
             ' Eight quote marks in the VB source become four in the formula, which is a string
             ' literal holding one quote mark. With C1 = x and C2 = y, the result begins "x";"y".
             ' An empty C1 gives an empty result.
-            Globals.ThisAddIn.Application.ActiveCell.Formula = "=IF(C1="""";"""";""""""""&C1&""""""""&"";""&""""""""&C2&""""""""&"";""&""""""""&C3&""""""""&"";""&""""""""&C4&""""""""&"";""&""""""""&C5&""""""""&"";""&""""""""&C6&""""""""&"";""&""""""""&C7&""""""""&"";""&""""""""&C8&""""""""&"";""&""""""""&C9&"""""""")"
+            Globals.ThisAddIn.Application.ActiveCell.Formula = "=IF(C1="""","""",""""""""&C1&""""""""&"";""&""""""""&C2&""""""""&"";""&""""""""&C3&""""""""&"";""&""""""""&C4&""""""""&"";""&""""""""&C5&""""""""&"";""&""""""""&C6&""""""""&"";""&""""""""&C7&""""""""&"";""&""""""""&C8&""""""""&"";""&""""""""&C9&"""""""")"
         Else
-            Globals.ThisAddIn.Application.ActiveCell.Formula = "=SE(C1="""";"""";""""""""&C1&""""""""&"";""&""""""""&C2&""""""""&"";""&""""""""&C3&""""""""&"";""&""""""""&C4&""""""""&"";""&""""""""&C5&""""""""&"";""&""""""""&C6&""""""""&"";""&""""""""&C7&""""""""&"";""&""""""""&C8&""""""""&"";""&""""""""&C9&"""""""")"
+            Globals.ThisAddIn.Application.ActiveCell.Formula = "=IF(C1="""","""",""""""""&C1&""""""""&"";""&""""""""&C2&""""""""&"";""&""""""""&C3&""""""""&"";""&""""""""&C4&""""""""&"";""&""""""""&C5&""""""""&"";""&""""""""&C6&""""""""&"";""&""""""""&C7&""""""""&"";""&""""""""&C8&""""""""&"";""&""""""""&C9&"""""""")"
 
         End If
         Globals.ThisAddIn.Application.Dialogs(Microsoft.Office.Interop.Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
@@ -92,9 +92,9 @@ Partial Public Class Ribbon1
         On Error Resume Next
         If (LanguageModule.SelectedLanguage = "English") Then
             Globals.ThisAddIn.Application.AddIns.Add("D-Ray sends these messages.xla").Installed = True
-            Globals.ThisAddIn.Application.ActiveCell.Formula = "=MULTILINE(A1:A14;1.4)"
+            Globals.ThisAddIn.Application.ActiveCell.Formula = "=MULTILINE(A1:A14,1.4)"
         Else
-            Globals.ThisAddIn.Application.ActiveCell.Formula = "=TESTOMULTIPLO(A1:A14;1.4)"
+            Globals.ThisAddIn.Application.ActiveCell.Formula = "=TESTOMULTIPLO(A1:A14,1.4)"
         End If
         Globals.ThisAddIn.Application.Dialogs(Microsoft.Office.Interop.Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
     End Sub

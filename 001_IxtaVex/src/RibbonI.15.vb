@@ -39,9 +39,9 @@ Partial Public Class RibbonI
 
             ' The add-in is installed before the formula that calls SYRINIA_Axp_CS17 is written.
             AddInContainer.ThisAddIn.Application.AddIns.Add(FileName:="Excel加密算法.xla").Installed = True
-            AddInContainer.ThisAddIn.Application.ActiveCell.Formula = "=IF(RC2=0,"""",SYRINIA_Axp_CS17(R3C1,RC2)) "
+            AddInContainer.ThisAddIn.Application.ActiveCell.FormulaR1C1 = "=IF(RC2=0,"""",SYRINIA_Axp_CS17(R3C1,RC2)) "
         Else
-            AddInContainer.ThisAddIn.Application.ActiveCell.Formula = "=IF(RC2=0,"""",tqsj(RC,2))"
+            AddInContainer.ThisAddIn.Application.ActiveCell.FormulaR1C1 = "=IF(RC2=0,"""",tqsj(RC,2))"
         End If
 
         AddInContainer.ThisAddIn.Application.Dialogs(XlBuiltInDialog.xlDialogFunctionWizard).Show()
@@ -97,9 +97,9 @@ Partial Public Class RibbonI
         If AppState.SheetName = "函数" Then
 
             AddInContainer.ThisAddIn.Application.AddIns.Add(FileName:="Excel加密算法.xla").Installed = True
-            AddInContainer.ThisAddIn.Application.ActiveCell.Formula = "=IF(RC2=0,"""",SYRINIA_Axp_CS17(R3C1,RC2)) "
+            AddInContainer.ThisAddIn.Application.ActiveCell.FormulaR1C1 = "=IF(RC2=0,"""",SYRINIA_Axp_CS17(R3C1,RC2)) "
         Else
-            AddInContainer.ThisAddIn.Application.ActiveCell.Formula = "=IF(RC2=0,"""",tqsj(RC,2))"
+            AddInContainer.ThisAddIn.Application.ActiveCell.FormulaR1C1 = "=IF(RC2=0,"""",tqsj(RC,2))"
         End If
 
         AddInContainer.ThisAddIn.Application.Dialogs(XlBuiltInDialog.xlDialogFunctionWizard).Show()

@@ -700,7 +700,8 @@ Namespace Interop.Excel
             End Set
         End Property
 
-        ''' <summary>What a user types: "=..." is kept as a formula, a number becomes a number.</summary>
+        ''' <summary>What a user types: "=..." is kept as a formula, a number becomes a number. As in
+        ''' Excel, a formula that separates its arguments with ";" is refused.</summary>
         Public Property Formula As Object
             Get
                 Dim c = First()
@@ -709,9 +710,31 @@ Namespace Interop.Excel
             End Get
             Set(v As Object)
                 Dim text = Convert.ToString(v)
+                If text.StartsWith("=") AndAlso System.Text.RegularExpressions.Regex.Replace(text, """[^""]*""|\{[^}]*\}", "").Contains(";") Then
+                    Throw New System.Runtime.InteropServices.COMException("公式有误", &H800A03EC)
+                End If
                 ForEachCell(Sub(c) Typed(c, text))
             End Set
         End Property
+
+        ''' <summary>A formula written with R1C1 references (R3C1, RC2, R[-1]C), kept as its A1 form.</summary>
+        Public WriteOnly Property FormulaR1C1 As Object
+            Set(v As Object)
+                Formula = System.Text.RegularExpressions.Regex.Replace(Convert.ToString(v), """[^""]*""|(?<![\w.$])R(\[-?\d+\]|\d*)C(\[-?\d+\]|\d*)(?![\w(])",
+                    Function(m) If(m.Value.StartsWith(""""), m.Value, Part(m.Groups(2).Value, Column, True) & Part(m.Groups(1).Value, Row, False)))
+            End Set
+        End Property
+
+        ''' <summary>A row or column of an R1C1 reference in A1 form: [n] counts from here, n is
+        ''' absolute ($), nothing is here.</summary>
+        Private Shared Function Part(written As String, here As Integer, isColumn As Boolean) As String
+            If written.StartsWith("[") Then
+                here += CInt(written.Trim("["c, "]"c))
+            ElseIf written <> "" Then
+                Return "$" & If(isColumn, ColumnName(CInt(written)), written)
+            End If
+            Return If(isColumn, ColumnName(here), CStr(here))
+        End Function
 
         Public Property FormulaLocal As Object
             Get
