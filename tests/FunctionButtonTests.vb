@@ -69,6 +69,20 @@ Public Class FunctionButtonTests
     End Sub
 
     <Fact>
+    Public Sub GuideWorkbooksOpenOnceEach()
+        SettingsStore.AppState.AddInOpened = "" : SettingsStore.AppState.WendnagaiHaoma = ""
+        Dim books = {"jishusuan.xlam", "chuangkoushu.xlam", "李明.xlsx"}
+        For Each b In books
+            IO.File.WriteAllText(AppDomain.CurrentDomain.BaseDirectory & b, "[Sheet1]" & vbLf)
+        Next
+        For Each label In {"AddNumber", "GetformData", "GetformData", "SUM求和", "MIN最小值", "Avhg平均值"}
+            ClickAnswering(label, "", "")
+        Next
+        Dim open = ExcelSession().Excel.Workbooks.Cast(Of Excel.Workbook)().Select(Function(w) w.Name).ToList()
+        Assert.Equal({1, 1, 1}, books.Select(Function(b) open.Where(Function(n) n.EndsWith(b)).Count()))
+    End Sub
+
+    <Fact>
     Public Sub FirstFormatClickWritesIntoTheSelectedCellOfTheUsersWorkbook()
         SettingsStore.AppState.LoadState = "" ' as on a session's first click, which opens the library
         Dim host = ExcelSession(), books = host.Excel.Workbooks.Count + 1

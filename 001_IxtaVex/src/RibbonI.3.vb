@@ -26,11 +26,11 @@ Partial Public Class RibbonI
                 End If
             End If
         End If
-        If SettingsStore.AppState.AddInOpened <> "ok" Then
-            ' The flag is set before Open, so a failed open is not retried. The same flag is
-            ' shared by all three wizard buttons, so this step opens only the first button's
-            ' workbook.
-            SettingsStore.AppState.AddInOpened = "ok"
+        If InStr(SettingsStore.AppState.AddInOpened, "jishusuan.xlam") = 0 Then
+            ' The flag is set before Open, so a failed open is not retried. The three wizard
+            ' buttons share the flag, each adding its own workbook's name, so each workbook
+            ' opens once.
+            SettingsStore.AppState.AddInOpened &= "jishusuan.xlam"
             AddIn.AddInContainer.ThisAddIn.Application.Workbooks.Open(AppDomain.CurrentDomain.BaseDirectory & "jishusuan.xlam")
         End If
         If SettingsStore.AppState.FileType = "xlsx" Then
@@ -73,8 +73,8 @@ Partial Public Class RibbonI
                 End If
             End If
         End If
-        If SettingsStore.AppState.AddInOpened <> "ok" Then
-            SettingsStore.AppState.AddInOpened = "ok"
+        If InStr(SettingsStore.AppState.AddInOpened, "NetExcelFunc.xlam") = 0 Then
+            SettingsStore.AppState.AddInOpened &= "NetExcelFunc.xlam"
             AddIn.AddInContainer.ThisAddIn.Application.Workbooks.Open(AppDomain.CurrentDomain.BaseDirectory & "NetExcelFunc.xlam")
         End If
         If SettingsStore.AppState.FileType = "xlsx" Then
@@ -125,8 +125,8 @@ Partial Public Class RibbonI
                 End If
             End If
         End If
-        If SettingsStore.AppState.AddInOpened <> "ok" Then
-            SettingsStore.AppState.AddInOpened = "ok"
+        If InStr(SettingsStore.AppState.AddInOpened, "chuangkoushu.xlam") = 0 Then
+            SettingsStore.AppState.AddInOpened &= "chuangkoushu.xlam"
             AddIn.AddInContainer.ThisAddIn.Application.Workbooks.Open(AppDomain.CurrentDomain.BaseDirectory & "chuangkoushu.xlam")
         End If
         If SettingsStore.AppState.FileType = "xlsx" Then

@@ -30,9 +30,8 @@ Partial Public Class RibbonI
                 End If
             End If
         End If
-        ' Any non-empty value becomes "wei", which is still non-empty, so from then on the
-        ' workbook opens on every click.
-        If AppState.WendnagaiHaoma <> "" Then
+        ' The flag becomes "wei" before Open, so the workbook opens on the first click only.
+        If AppState.WendnagaiHaoma <> "wei" Then
             AppState.WendnagaiHaoma = "wei"
             AddInContainer.ThisAddIn.Application.Workbooks.Open(AppDomain.CurrentDomain.BaseDirectory + "李明.xlsx")
         End If
@@ -79,7 +78,7 @@ Partial Public Class RibbonI
                 End If
             End If
         End If
-        If AppState.WendnagaiHaoma <> "" Then
+        If AppState.WendnagaiHaoma <> "wei" Then
             AppState.WendnagaiHaoma = "wei"
             AddInContainer.ThisAddIn.Application.Workbooks.Open(AppDomain.CurrentDomain.BaseDirectory + "李明.xlsx")
         End If
@@ -120,7 +119,7 @@ Partial Public Class RibbonI
                 End If
             End If
         End If
-        If AppState.WendnagaiHaoma <> "" Then
+        If AppState.WendnagaiHaoma <> "wei" Then
             AppState.WendnagaiHaoma = "wei"
             AddInContainer.ThisAddIn.Application.Workbooks.Open(AppDomain.CurrentDomain.BaseDirectory + "李明.xlsx")
         End If
