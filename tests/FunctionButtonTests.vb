@@ -83,6 +83,12 @@ Public Class FunctionButtonTests
     End Sub
 
     <Fact>
+    Public Sub CatalogueThatFailedToLoadIsTriedAgain()
+        ClickAnswering("IxtaVexVSTO用户自创函数.test", "", "")
+        Assert.NotEqual("已工作", SettingsStore.AppState.局数)
+    End Sub
+
+    <Fact>
     Public Sub FirstFormatClickWritesIntoTheSelectedCellOfTheUsersWorkbook()
         SettingsStore.AppState.LoadState = "" ' as on a session's first click, which opens the library
         Dim host = ExcelSession(), books = host.Excel.Workbooks.Count + 1

@@ -36,6 +36,7 @@ Partial Public Class RibbonI
 
 
         If AppState.局数 <> "已工作" Then
+            Err.Clear()
             Dim path As String = AppDomain.CurrentDomain.BaseDirectory
             Dim mConnectionString As String
             ' The caption test runs before the version test, so a Professional caption always
@@ -74,8 +75,9 @@ Partial Public Class RibbonI
                 AppState.shuju.Add(shujuzhong, Pb)
             Next
             myconnection.Close()
-            ' Set only after the table is read, so later clicks skip the database.
-            AppState.局数 = "已工作"
+            ' Set only when the table was read without an error, so later clicks skip the
+            ' database and a failed load is tried again.
+            If Err.Number = 0 Then AppState.局数 = "已工作"
         End If
 
         If AppState.SecondaryFormMode = "Forms.MultiPage1.1" Then

@@ -40,6 +40,7 @@ Partial Public Class RibbonI
 
         If SettingsStore.AppState.Database = "已更新" Then
         Else
+            Err.Clear()
             Dim folder As String = AppDomain.CurrentDomain.BaseDirectory
             Dim constring As String
             ' Jet is used for captions starting "Microsoft Office Excel". Otherwise ACE 12.0 is
@@ -76,6 +77,7 @@ Partial Public Class RibbonI
                 addition = CStr(DS1.Tables(0).Rows(i).Item(3))
                 ' Column index 4 is not read.
                 core = CStr(DS1.Tables(0).Rows(i).Item(5))
+                If Err.Number <> 0 Then Exit For
                 SettingsStore.AppState.Functionname(i) = funcName
                 SettingsStore.AppState.Samefun(i) = sameFunc
                 SettingsStore.AppState.Kindss(i) = kind
@@ -83,8 +85,8 @@ Partial Public Class RibbonI
                 SettingsStore.AppState.Haixin(i) = core
             Next
             cn1.Close()
-            ' Also reached when a step above failed, so the load is attempted only once.
-            SettingsStore.AppState.Database = "已更新"
+            ' Set only when every step above worked, so a failed load is tried again.
+            If Err.Number = 0 Then SettingsStore.AppState.Database = "已更新"
         End If
 
         If SettingsStore.AppState.FunctionType = "XLL" Then
@@ -137,6 +139,7 @@ Partial Public Class RibbonI
         End If
         If SettingsStore.AppState.Database = "已更新" Then
         Else
+            Err.Clear()
             Dim folder As String = AppDomain.CurrentDomain.BaseDirectory
             Dim constring As String
             If AddIn.AddInContainer.ThisAddIn.Application.Caption Like "Microsoft Office Excel*" Then
@@ -168,6 +171,7 @@ Partial Public Class RibbonI
                 kind = CStr(DS1.Tables(0).Rows(i).Item(2))
                 addition = CStr(DS1.Tables(0).Rows(i).Item(3))
                 core = CStr(DS1.Tables(0).Rows(i).Item(5))
+                If Err.Number <> 0 Then Exit For
                 SettingsStore.AppState.Functionname(i) = funcName
                 SettingsStore.AppState.Samefun(i) = sameFunc
                 SettingsStore.AppState.Kindss(i) = kind
@@ -175,7 +179,7 @@ Partial Public Class RibbonI
                 SettingsStore.AppState.Haixin(i) = core
             Next
             cn1.Close()
-            SettingsStore.AppState.Database = "已更新"
+            If Err.Number = 0 Then SettingsStore.AppState.Database = "已更新"
         End If
         If SettingsStore.AppState.FunctionType = "XLL" Then
             AddIn.AddInContainer.ThisAddIn.Application.AddIns.Add("SYRINIA.xla").Installed = True
