@@ -308,12 +308,13 @@ Public Class CellTests
     End Sub
 
     <Fact>
-    Public Sub FormulasToValuesClearsTheVisibleCellsAndFractionsShow()
-        Dim sh = Fill("2.75", "2", "3")
+    Public Sub VisibleFormulasBecomeValuesAndFractionsShow()
+        Dim sh = Fill("2.75", "=A1*3", "=A1*2")
         sh.Rows(2).Hidden = True
         host.Click("分数显示")
         Assert.Equal("2 3/4", sh.Range("A1").Text)
         host.Click("公式转为数值")
-        Assert.Equal({"", "2", ""}, Texts(sh, "A1", "A2", "A3"))
+        Assert.Equal({"2 3/4", "8 1/4", "5 1/2"}, Texts(sh, "A1", "A2", "A3"))
+        Assert.Equal({False, True, False}, {sh.Range("A1").HasFormula, sh.Range("A2").HasFormula, sh.Range("A3").HasFormula})
     End Sub
 End Class

@@ -841,7 +841,7 @@ Namespace Interop.Excel
             Else
                 For i = Row To LastRow
                     For j = Column To LastColumn
-                        list.Add(New Range(_sheet, i, j, i, j))
+                        If Not (VisibleOnly AndAlso IsHidden(i, j)) Then list.Add(New Range(_sheet, i, j, i, j))
                     Next
                 Next
             End If
