@@ -23,16 +23,16 @@ Public Class FunctionTests
 
     <Fact>
     Public Sub MoneyWordsBothWays()
-        Fill("A1", "1234", "B1", "=syriniaDXR(A1)", "A2", "100010", "B2", "=syriniaDXR(A2)", "A3", "壹拾伍万元", "B3", "=syriniaXXR(A3)", "B4", "=syriniaXXR(""壹佰亿零贰万元整"")")
-        Assert.Equal({"壹仟贰佰叁拾肆元整", "壹拾万零壹拾元整", "150000", "10000020000"}, {Shown("B1"), Shown("B2"), Shown("B3"), Shown("B4")})
+        Fill("A1", "1234", "B1", "=syriniaDXR(A1)", "A2", "100010", "B2", "=syriniaDXR(A2)", "A3", "壹拾伍万元", "B3", "=syriniaXXR(A3)", "B4", "=syriniaXXR(""壹佰亿零贰万元整"")", "A5", "1234.56", "B5", "=syriniaDXR(A5)")
+        Assert.Equal({"壹仟贰佰叁拾肆元整", "壹拾万零壹拾元整", "150000", "10000020000", "壹仟贰佰叁拾肆元伍角陆分"}, {Shown("B1"), Shown("B2"), Shown("B3"), Shown("B4"), Shown("B5")})
     End Sub
 
     <Fact>
     Public Sub ColourSumAndCount()
-        Fill("A1", "10", "A2", "20", "A3", "30", "B1", "=syriniaYSQH(A1,A1:A3)", "B2", "=syriniaYSJS(A2,A1:A3)")
+        Fill("A1", "10", "A2", "20", "A3", "30", "B1", "=syriniaYSQH(A1,A1:A3)", "B2", "=syriniaYSJS(A2,A1:A3)", "A4", "1.5", "A5", "1.5", "B3", "=syriniaYSQH(A4,A4:A5)")
         _sheet.Range("A1").Interior.Color = 255
         _sheet.Range("A3").Interior.Color = 255
-        Assert.Equal({"40", "1"}, {Shown("B1"), Shown("B2")})
+        Assert.Equal({"40", "1", "3"}, {Shown("B1"), Shown("B2"), Shown("B3")})
     End Sub
 
     <Fact>
@@ -71,9 +71,11 @@ Public Class FunctionTests
              "A1", "B0", "B1", "=syriniaNLOOK(A1,G1:I3,2)", "C1", "=syriniaNLOOK(A1,$G:$I,3)", "A2", "Z9", "B2", "=syriniaNLOOK(A2,G1:I3,2)",
              "A3", "A01", "A4", "A01", "B3", "=syriniaDLOOK(A3,G1:I3,2)", "B4", "=syriniaDLOOK(A4,G1:I3,3)",
              "A5", "B02", "B5", "李四", "C5", "=syriniaTLOOK(A5:B5,G1:I3,3)", "B6", "=syriniaDGLOOK(A3,G1:I3,2,2)", "C6", "=syriniaDGLOOK(A3,G1:I3,2,3)",
-             "A51", "B02", "B51", "=syriniaNLOOK(A51,G1:I3,2)")
-        Assert.Equal({"李四", "销售", "0", "张三", "人事", "销售", "王五", "", "【未注册】只能查找50个数据"},
-                     {Shown("B1"), Shown("C1"), Shown("B2"), Shown("B3"), Shown("B4"), Shown("C5"), Shown("B6"), Shown("C6"), Shown("B51")})
+             "A51", "B02", "B51", "=syriniaNLOOK(A51,G1:I3,2)", "D1", "=syriniaDLOOK(A1,G1:I3,2,1)")
+        Assert.Equal({"李四", "销售", "0", "张三", "人事", "销售", "王五", "", "【未注册】只能查找50个数据", "李四"},
+                     {Shown("B1"), Shown("C1"), Shown("B2"), Shown("B3"), Shown("B4"), Shown("C5"), Shown("B6"), Shown("C6"), Shown("B51"), Shown("D1")})
+        _sheet.Parent.Worksheets.Add()
+        Assert.Equal("人事", Shown("B4"))
     End Sub
 
     <Fact>

@@ -14,12 +14,20 @@ Public Class zdyhs
     ''' object.
     ''' </summary>
     Public hbgape As New Excel.Application
-    '下面的操作可通过COM调用
-    Function syriniaDXR(ByVal 数字内容 As Integer)                         '实现数字转大写人民币
+    ''' <summary>
+    ''' The Excel started for hbgape ends with this object.
+    ''' </summary>
+    Protected Overrides Sub Finalize()
         On Error Resume Next
-        Dim x1 As Integer '数字金额(元)的整数部分
-        Dim x2 As Integer '数字金额(元)角的整数
-        Dim x3 As Integer '数字金额(元)分的整数
+        hbgape.Quit()
+        MyBase.Finalize()
+    End Sub
+    '下面的操作可通过COM调用
+    Function syriniaDXR(ByVal 数字内容 As Double)                         '实现数字转大写人民币
+        On Error Resume Next
+        Dim x1 As Long '数字金额(元)的整数部分
+        Dim x2 As Double '数字金额(元)角的整数
+        Dim x3 As Double '数字金额(元)分的整数
         Dim x4 As String '数字金额(元)的中文大写金额
         Dim x5 As String '数字金额的中文元
         Dim x6 As String '数字金额的中文角
@@ -124,9 +132,8 @@ Public Class zdyhs
     ''' fill, so colours from conditional formatting are not seen.
     ''' </summary>
     Function syriniaYSQH(ByVal 颜色单元格 As Excel.Range, ByVal 求和区域 As Excel.Range)    '相同颜色求和
-        Dim x0 As Long, x1 As Excel.Range
+        Dim x0 As Double, x1 As Excel.Range
         For Each x1 In 求和区域.Cells
-            ' x0 is Long, so each running total is stored as a whole number.
             If x1.Interior.Color = 颜色单元格.Interior.Color Then x0 = x0 + x1.Value
         Next
         syriniaYSQH = x0
@@ -540,20 +547,21 @@ Public Class zdyhs
     Function syriniaCSDZ(ByVal 身份证号 As Excel.Range)                    '由二代身份证号得到出生地点
         On Error Resume Next
         Dim sfxxmc As String, h As Integer = 0
-        ' The file is read once. sfxxpd is then set to A, and later calls reuse sfa and sfb.
+        ' The file is read once. sfxxpd is then set to A, and later calls reuse sfa and sfb; a
+        ' file that could not be read is tried again on the next call.
         If sfxxpd <> "A" Then
             sfxxmc = AppDomain.CurrentDomain.BaseDirectory & "SFZ.inf" '身份证信息部件
             Dim readtext As String = My.Computer.FileSystem.ReadAllText(sfxxmc, System.Text.Encoding.Default)
             ' Entries are separated by +syrinia+ and come in pairs: a code, then a place name.
             Dim textSplit() As String = Split(readtext, "+syrinia+")
             For x As Integer = 0 To UBound(textSplit) - 1 Step 2
-                If textSplit(h) <> "" Then
+                If textSplit(x) <> "" Then
                     sfa(h) = textSplit(x)
                     sfb(h) = textSplit(x + 1)
                     h = h + 1
                 End If
             Next
-            sfxxpd = "A"
+            If readtext <> "" Then sfxxpd = "A"
         End If
         Dim index1 As Integer, index2 As String
         index2 = Left(身份证号.Value, 6)
@@ -631,17 +639,17 @@ Public Class zdyhs
         Dim h2 As Long, z1 As String, r1 As String, r2 As String
         Dim 查找值 As String, Address1 As String, r11 As String, r22 As String, paddress As String
         Dim str5 As String, strs As String, s1address() As String, re1Address As String, re2Address As String, hh As String, hl As String
-        ' By the code, 1 compares the whole value, and any other value, the default 0 included,
-        ' matches cells that contain it. Like still treats *, ?, # and [ inside the value as
-        ' pattern characters.
-        If _0精确匹配1模糊匹配 = 1 Then
+        ' As the parameter's name says, 0 (the default) compares the whole value, and any other
+        ' value matches cells that contain it. Like still treats *, ?, # and [ inside the value
+        ' as pattern characters.
+        If _0精确匹配1模糊匹配 = 0 Then
             查找值 = 查找值的单元格.Value                                      '精确匹配
         Else
             查找值 = "*" & 查找值的单元格.Value & "*"                          '模糊匹配
         End If
         paddress = 查找值的单元格.Address
         strs = Split(paddress, "$")(1) & "1" '得到A1格式的地址
-        Dim yb As Excel.Range = Globals.ThisAddIn.Application.Range(strs & ":" & paddress) '创建A1：$A$n
+        Dim yb As Excel.Range = 查找值的单元格.Parent.Range(strs & ":" & paddress) '创建A1：$A$n
         总数 = Globals.ThisAddIn.Application.WorksheetFunction.CountIf(yb, 查找值的单元格.Value)
         h2 = 返回第几列的值
         z1 = Globals.ThisAddIn.Application.ActiveWorkbook.Name

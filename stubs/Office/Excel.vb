@@ -58,6 +58,13 @@ Namespace Interop.Excel
         Public Property Visible As Boolean = True
         Public Property ActiveWorkbook As Workbook
 
+        ''' <summary>Ends this Excel: its workbooks close without saving.</summary>
+        Public Sub Quit()
+            For Each wb In _workbooks.Cast(Of Workbook)().ToList()
+                wb.Close(False)
+            Next
+        End Sub
+
         ''' <summary>Raised when the host must redraw: a cell, the sheet or the workbook changed.</summary>
         Public Event Changed As EventHandler
 
