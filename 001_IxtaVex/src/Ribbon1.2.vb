@@ -133,6 +133,7 @@ Partial Public Class Ribbon1
         ' "开启,试用版者:X,试用版代号:Y,Sheet信息及位置:'右侧'".
         Dim 设置值 As String = gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.uuNewewF8P & ",试用版者:" & gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.ngiehIbRIf & ",试用版代号:" & gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.Mk4etnAytp & ",Sheet信息及位置:" & gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.c7tev2mpB4
         设置键.SetValue("session", 设置值)
+        设置键.Close()
     End Sub
     Private Sub 切换导航窗格(ByVal b As Object, ByVal c As Microsoft.Office.Tools.Ribbon.RibbonControlEventArgs)
 

@@ -150,5 +150,6 @@ Partial Public Class RibbonI
         ' layout.
         xuan = AppState.SceneSetting1 & "," & "," & AppState.SceneSetting2 & "," & "," & AppState.SceneSetting3 & "," & "," & AppState.SceneSetting4 & "," & AppState.SceneSetting5
         subKey.SetValue("场景", xuan)
+        subKey.Close()
     End Sub
 End Class

@@ -19,12 +19,12 @@ Partial Public Class RibbonI
         ' this stays empty, so no Esc is sent.
         SettingsStore.AppState.Query编辑内容 = ""
         SettingsStore.AppState.Query编辑内容 = AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Formula
-        ' This guard matters because an empty clipboard would make the pattern "**", which matches
-        ' any cell text and would always send Esc.
+        ' This guard matters because an empty clipboard is found in any cell text and would
+        ' always send Esc.
         If SettingsStore.AppState.Query粘贴板 <> "" Then
-            ' Like treats the clipboard text as a pattern, not a literal, so any ?, *, # or [ in
-            ' the clipboard acts as a wildcard or character class in this test.
-            If SettingsStore.AppState.Query编辑内容 Like "*" & SettingsStore.AppState.Query粘贴板 & "*" Then
+            ' The clipboard text is looked for as it is, so ?, *, # or [ in it match only
+            ' themselves.
+            If InStr(SettingsStore.AppState.Query编辑内容, SettingsStore.AppState.Query粘贴板) > 0 Then
                 ' Esc leaves cell edit mode and drops what was typed. It is sent only when the
                 ' cell already holds the clipboard text, because Excel does not run ribbon
                 ' commands properly while a cell is being edited.
@@ -194,7 +194,7 @@ Partial Public Class RibbonI
         SettingsStore.AppState.Query编辑内容 = ""
         SettingsStore.AppState.Query编辑内容 = AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Formula
         If SettingsStore.AppState.Query粘贴板 <> "" Then
-            If SettingsStore.AppState.Query编辑内容 Like "*" & SettingsStore.AppState.Query粘贴板 & "*" Then
+            If InStr(SettingsStore.AppState.Query编辑内容, SettingsStore.AppState.Query粘贴板) > 0 Then
                 System.Windows.Forms.SendKeys.Send("{ESC}")
                 System.Windows.Forms.Application.DoEvents()
             End If
@@ -213,7 +213,7 @@ Partial Public Class RibbonI
         SettingsStore.AppState.Query编辑内容 = ""
         SettingsStore.AppState.Query编辑内容 = AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Formula
         If SettingsStore.AppState.Query粘贴板 <> "" Then
-            If SettingsStore.AppState.Query编辑内容 Like "*" & SettingsStore.AppState.Query粘贴板 & "*" Then
+            If InStr(SettingsStore.AppState.Query编辑内容, SettingsStore.AppState.Query粘贴板) > 0 Then
                 System.Windows.Forms.SendKeys.Send("{ESC}")
                 System.Windows.Forms.Application.DoEvents()
             End If
@@ -233,7 +233,7 @@ Partial Public Class RibbonI
         SettingsStore.AppState.Query编辑内容 = ""
         SettingsStore.AppState.Query编辑内容 = AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Formula
         If SettingsStore.AppState.Query粘贴板 <> "" Then
-            If SettingsStore.AppState.Query编辑内容 Like "*" & SettingsStore.AppState.Query粘贴板 & "*" Then
+            If InStr(SettingsStore.AppState.Query编辑内容, SettingsStore.AppState.Query粘贴板) > 0 Then
                 System.Windows.Forms.SendKeys.Send("{ESC}")
                 System.Windows.Forms.Application.DoEvents()
             End If
@@ -252,7 +252,7 @@ Partial Public Class RibbonI
         SettingsStore.AppState.Query编辑内容 = ""
         SettingsStore.AppState.Query编辑内容 = AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Formula
         If SettingsStore.AppState.Query粘贴板 <> "" Then
-            If SettingsStore.AppState.Query编辑内容 Like "*" & SettingsStore.AppState.Query粘贴板 & "*" Then
+            If InStr(SettingsStore.AppState.Query编辑内容, SettingsStore.AppState.Query粘贴板) > 0 Then
                 System.Windows.Forms.SendKeys.Send("{ESC}")
                 System.Windows.Forms.Application.DoEvents()
             End If
@@ -280,7 +280,7 @@ Partial Public Class RibbonI
         SettingsStore.AppState.Query编辑内容 = ""
         SettingsStore.AppState.Query编辑内容 = AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Formula
         If SettingsStore.AppState.Query粘贴板 <> "" Then
-            If SettingsStore.AppState.Query编辑内容 Like "*" & SettingsStore.AppState.Query粘贴板 & "*" Then
+            If InStr(SettingsStore.AppState.Query编辑内容, SettingsStore.AppState.Query粘贴板) > 0 Then
                 System.Windows.Forms.SendKeys.Send("{ESC}")
                 System.Windows.Forms.Application.DoEvents()
             End If
@@ -299,7 +299,7 @@ Partial Public Class RibbonI
         SettingsStore.AppState.Query编辑内容 = ""
         SettingsStore.AppState.Query编辑内容 = AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Formula
         If SettingsStore.AppState.Query粘贴板 <> "" Then
-            If SettingsStore.AppState.Query编辑内容 Like "*" & SettingsStore.AppState.Query粘贴板 & "*" Then
+            If InStr(SettingsStore.AppState.Query编辑内容, SettingsStore.AppState.Query粘贴板) > 0 Then
                 System.Windows.Forms.SendKeys.Send("{ESC}")
                 System.Windows.Forms.Application.DoEvents()
             End If
@@ -318,7 +318,7 @@ Partial Public Class RibbonI
         SettingsStore.AppState.Query编辑内容 = ""
         SettingsStore.AppState.Query编辑内容 = AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Formula
         If SettingsStore.AppState.Query粘贴板 <> "" Then
-            If SettingsStore.AppState.Query编辑内容 Like "*" & SettingsStore.AppState.Query粘贴板 & "*" Then
+            If InStr(SettingsStore.AppState.Query编辑内容, SettingsStore.AppState.Query粘贴板) > 0 Then
                 System.Windows.Forms.SendKeys.Send("{ESC}")
                 System.Windows.Forms.Application.DoEvents()
             End If
