@@ -320,16 +320,18 @@ Public Class MyRibbon
                     Globals.ThisAddIn.Application.Selection.TypeText("亿")
                     ' A field evaluates "0500" as 500 and drops the leading zero, so a group that
                     ' starts with 0 is preceded by a typed 零. Example: 10500 gives 壹万, then 零,
-                    ' then the field for 500.
-                    If Left(strWan, 1) = "0" Then
+                    ' then the field for 500. A group of four zeros gets neither (its field would
+                    ' print 零), nor its 万, and the 元 group after such a 万 group takes the 零:
+                    ' 10000.5 gives 壹万元伍角 and 100001000 gives 壹亿零壹仟元.
+                    If Left(strWan, 1) = "0" And strWan <> "0000" Then
                         Globals.ThisAddIn.Application.Selection.TypeText("零")
                     End If
-                    Globals.ThisAddIn.Application.Selection.Fields.Add(Globals.ThisAddIn.Application.Selection.Range, , "= " & strWan & " \* CHINESENUM2")
-                    Globals.ThisAddIn.Application.Selection.TypeText("万")
-                    If Left(strYuan, 1) = "0" Then
+                    If strWan <> "0000" Then Globals.ThisAddIn.Application.Selection.Fields.Add(Globals.ThisAddIn.Application.Selection.Range, , "= " & strWan & " \* CHINESENUM2")
+                    If strWan <> "0000" Then Globals.ThisAddIn.Application.Selection.TypeText("万")
+                    If (Left(strYuan, 1) = "0" Or strWan = "0000") And strYuan <> "0000" Then
                         Globals.ThisAddIn.Application.Selection.TypeText("零")
                     End If
-                    Globals.ThisAddIn.Application.Selection.Fields.Add(Globals.ThisAddIn.Application.Selection.Range, , "= " & strYuan & " \* CHINESENUM2")
+                    If strYuan <> "0000" Then Globals.ThisAddIn.Application.Selection.Fields.Add(Globals.ThisAddIn.Application.Selection.Range, , "= " & strYuan & " \* CHINESENUM2")
                     Globals.ThisAddIn.Application.Selection.TypeText("元")
                 Else
 
@@ -338,10 +340,10 @@ Public Class MyRibbon
                         strWan = Left(str2, longData - 4)
                         Globals.ThisAddIn.Application.Selection.Fields.Add(Globals.ThisAddIn.Application.Selection.Range, , "= " & strWan & " \* CHINESENUM2")
                         Globals.ThisAddIn.Application.Selection.TypeText("万")
-                        If Left(strYuan, 1) = "0" Then
+                        If Left(strYuan, 1) = "0" And strYuan <> "0000" Then
                             Globals.ThisAddIn.Application.Selection.TypeText("零")
                         End If
-                        Globals.ThisAddIn.Application.Selection.Fields.Add(Globals.ThisAddIn.Application.Selection.Range, , "= " & strYuan & " \* CHINESENUM2")
+                        If strYuan <> "0000" Then Globals.ThisAddIn.Application.Selection.Fields.Add(Globals.ThisAddIn.Application.Selection.Range, , "= " & strYuan & " \* CHINESENUM2")
                         Globals.ThisAddIn.Application.Selection.TypeText("元")
                     Else
                         Globals.ThisAddIn.Application.Selection.Fields.Add(Globals.ThisAddIn.Application.Selection.Range, , "= " & str2 & " \* CHINESENUM2")
