@@ -22,8 +22,9 @@ Public Class WordSelectionTests
     <Theory>
     <InlineData("10500.5", "（壹万零伍佰元伍角）")>
     <InlineData("12.05", "（壹拾贰元零伍分）")>
-    <InlineData("10500", "（壹万伍佰元整）")>
+    <InlineData("10500", "（壹万零伍佰元整）")>
     <InlineData("10000.5", "（壹万元伍角）")>
+    <InlineData("100001000", "（壹亿零壹仟元整）")>
     <InlineData("12.999 ", "（壹拾叁元整）")>
     Public Sub 数字大写WritesTheAmountInCapitalsAfterTheNumber(number As String, capitals As String)
         Dim host = WordSession()

@@ -381,9 +381,15 @@ Public Class MyRibbon
 
                     Globals.ThisAddIn.Application.Selection.Fields.Add(Globals.ThisAddIn.Application.Selection.Range, , "= " & strYi & " \* CHINESENUM2")
                     Globals.ThisAddIn.Application.Selection.TypeText("亿")
-                    Globals.ThisAddIn.Application.Selection.Fields.Add(Globals.ThisAddIn.Application.Selection.Range, , "= " & strWan & " \* CHINESENUM2")
-                    Globals.ThisAddIn.Application.Selection.TypeText("万")
-                    Globals.ThisAddIn.Application.Selection.Fields.Add(Globals.ThisAddIn.Application.Selection.Range, , "= " & strYuan & " \* CHINESENUM2")
+                    If Left(strWan, 1) = "0" And strWan <> "0000" Then
+                        Globals.ThisAddIn.Application.Selection.TypeText("零")
+                    End If
+                    If strWan <> "0000" Then Globals.ThisAddIn.Application.Selection.Fields.Add(Globals.ThisAddIn.Application.Selection.Range, , "= " & strWan & " \* CHINESENUM2")
+                    If strWan <> "0000" Then Globals.ThisAddIn.Application.Selection.TypeText("万")
+                    If (Left(strYuan, 1) = "0" Or strWan = "0000") And strYuan <> "0000" Then
+                        Globals.ThisAddIn.Application.Selection.TypeText("零")
+                    End If
+                    If strYuan <> "0000" Then Globals.ThisAddIn.Application.Selection.Fields.Add(Globals.ThisAddIn.Application.Selection.Range, , "= " & strYuan & " \* CHINESENUM2")
                     Globals.ThisAddIn.Application.Selection.TypeText("元")
                 Else
 
@@ -393,7 +399,10 @@ Public Class MyRibbon
 
                         Globals.ThisAddIn.Application.Selection.Fields.Add(Globals.ThisAddIn.Application.Selection.Range, , "= " & strWan & " \* CHINESENUM2")
                         Globals.ThisAddIn.Application.Selection.TypeText("万")
-                        Globals.ThisAddIn.Application.Selection.Fields.Add(Globals.ThisAddIn.Application.Selection.Range, , "= " & strYuan & " \* CHINESENUM2")
+                        If Left(strYuan, 1) = "0" And strYuan <> "0000" Then
+                            Globals.ThisAddIn.Application.Selection.TypeText("零")
+                        End If
+                        If strYuan <> "0000" Then Globals.ThisAddIn.Application.Selection.Fields.Add(Globals.ThisAddIn.Application.Selection.Range, , "= " & strYuan & " \* CHINESENUM2")
                         Globals.ThisAddIn.Application.Selection.TypeText("元")
                     Else
                         Globals.ThisAddIn.Application.Selection.Fields.Add(Globals.ThisAddIn.Application.Selection.Range, , "= " & str2 & " \* CHINESENUM2")
