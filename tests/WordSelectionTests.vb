@@ -69,10 +69,10 @@ Public Class WordSelectionTests
         WordSession().Click("前后缀")
         Dim f = Shown("前后缀")
         C(f, "Text3").Text = "前" : C(f, "Text4").Text = "后" : C(f, "Text5").Text = "2" : C(f, "Text6").Text = "-"
-        Excel.Pickers.Answers.Enqueue(Files("qhz", "a.txt", "bcd.doc", "efg.txt"))
+        Excel.Pickers.Answers.Enqueue(Files("qhz", "bcd.doc", "a.txt", "efg.txt", "hi"))
         PressButton(f, "Button2")
-        Assert.Equal({"前a-后.txt", "前bc-d后.doc", "前ef-g后.txt"}, Names("qhz"))
-        Assert.Equal("完成！共处理了 3 个文件。", C(Shown("ATS"), "Label1").Text)
+        Assert.Equal({"前a-后.txt", "前bc-d后.doc", "前ef-g后.txt", "前hi-后"}, Names("qhz"))
+        Assert.Equal("完成！共处理了 4 个文件。", C(Shown("ATS"), "Label1").Text)
     End Sub
 
     <Fact>

@@ -127,8 +127,9 @@ Public Class 前后缀
                 FNRFHF = Split(fln1, ".")
 
                 FRZZ = FNRFHF(UBound(FNRFHF))
-                ' The stem is everything before the last dot, and FRZZ is the text after it.
-                FRST = Strings.Left(fln1, InStrRev(fln1, ".") - 1)
+                ' The stem is everything before the last dot, and FRZZ is the text after it; a name
+                ' without a dot is all stem and gets no dot and no FRZZ.
+                FRST = If(InStr(fln1, ".") > 0, Strings.Left(fln1, InStrRev(fln1, ".") - 1), fln1)
 
                 FRBR = Len(FRST)
 
@@ -145,7 +146,7 @@ Public Class 前后缀
 
                 ' Text4 goes after the stem and before the dot, so it acts as the suffix: folder,
                 ' Text3, head, Text6, tail, Text4, ".", extension.
-                wpd = lsP & fnqz & fnb & fnhz & fnbl & fnqz1 & "." & FRZZ
+                wpd = lsP & fnqz & fnb & fnhz & fnbl & fnqz1 & If(InStr(fln1, ".") > 0, "." & FRZZ, "")
 
                 ' Under On Error Resume Next, a failed rename, such as one onto an existing name,
                 ' is skipped and the loop goes on.
