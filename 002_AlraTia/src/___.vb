@@ -149,8 +149,10 @@ Public Class 前后缀
                 wpd = lsP & fnqz & fnb & fnhz & fnbl & fnqz1 & If(InStr(fln1, ".") > 0, "." & FRZZ, "")
 
                 ' Under On Error Resume Next, a failed rename, such as one onto an existing name,
-                ' is skipped and the loop goes on.
+                ' is skipped and not counted, and the loop goes on.
+                Err.Clear()
                 Rename(fln, wpd)
+                If Err.Number <> 0 Then ygtg = ygtg - 1
             End If
         Next
 
@@ -158,7 +160,7 @@ Public Class 前后缀
         If tsyy = "" Then
             Dim VV As ATS
             VV = New ATS
-            cgg = fjsl
+            cgg = ygtg
             CTP = "mm"
             VV.Show()
         End If
