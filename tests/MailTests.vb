@@ -90,6 +90,35 @@ Public Class MailTests
         f.Dispose()
     End Sub
 
+    ''' <summary>中收人 opened on group files as the save button writes them (one address each), the
+    ''' first group current, and no file of 全部 yet.</summary>
+    Private Shared Function Groups(ParamArray groupAndAddress() As String) As IxtaVex.中收人
+        ExcelSession()
+        Dim em = AppDomain.CurrentDomain.BaseDirectory & "em\", list = ""
+        IO.Directory.CreateDirectory(em)
+        For i = 0 To groupAndAddress.Length - 1 Step 2
+            IO.File.WriteAllText(em & groupAndAddress(i) & ".ini", groupAndAddress(i + 1) & " +syrinia+ 某 +syrinia+ 男 +syrinia+   +syrinia+ ", System.Text.Encoding.Default)
+            list &= groupAndAddress(i) & "="
+        Next
+        IO.File.Delete(em & "全部.ini")
+        Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\\PRIVITOR").SetValue("hbgmsjr", list & groupAndAddress(0))
+        Dim f As New IxtaVex.中收人
+        f.Show()
+        Return f
+    End Function
+
+    <Fact>
+    Public Sub 全部ListsEachRecipientOnceAfterASaveUnderIt()
+        Dim f = Groups("甲", "a@x.cn", "乙", "b@x.cn", "丙", "c@x.cn")
+        Dim combo = CType(C(f, "Combo1"), System.Windows.Forms.ComboBox)
+        combo.SelectedIndex = 0
+        Assert.NotEqual("", Answering(Sub() PressButton(f, "Command5")))
+        combo.SelectedIndex = 1
+        combo.SelectedIndex = 0
+        Assert.Equal({"a@x.cn", "b@x.cn", "c@x.cn"}, Items(f, "List1"))
+        f.Dispose()
+    End Sub
+
     <Fact>
     Public Sub TwoAttachmentsAddedOneRemovedAndTheCountGoesOnTheSendWindow()
         ExcelSession()

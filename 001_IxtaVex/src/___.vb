@@ -52,7 +52,7 @@ Public Class 中收人
                 Next
             Else
                 fzlzs = Combo1.Items.Count - 1
-                For i = 0 To fzlzs
+                For i = 1 To fzlzs
                     ffgs = AppDomain.CurrentDomain.BaseDirectory & "em\" & Combo1.Items(i) & ".ini"
                     ' Files are joined end to end. Each one ends with the separator, so the
                     ' records of the next file still start on a multiple of four.
