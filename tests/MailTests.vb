@@ -108,7 +108,9 @@ Public Class MailTests
     End Function
 
     <Fact>
-    Public Sub 全部ListsEachRecipientOnceAfterASaveUnderIt()
+    Public Sub 全部ListsEachRecipientOnceAfterASaveUnderItAndAFailedSaveSaysNoSuccess()
+        Dim ini = AppDomain.CurrentDomain.BaseDirectory & "em\丙.ini"
+        If IO.Directory.Exists(ini) Then IO.Directory.Delete(ini)
         Dim f = Groups("甲", "a@x.cn", "乙", "b@x.cn", "丙", "c@x.cn")
         Dim combo = CType(C(f, "Combo1"), System.Windows.Forms.ComboBox)
         combo.SelectedIndex = 0
@@ -116,6 +118,11 @@ Public Class MailTests
         combo.SelectedIndex = 1
         combo.SelectedIndex = 0
         Assert.Equal({"a@x.cn", "b@x.cn", "c@x.cn"}, Items(f, "List1"))
+        IO.File.Delete(ini)
+        IO.Directory.CreateDirectory(ini) ' 丙's file cannot be written
+        combo.SelectedIndex = 3
+        Assert.Equal("", Answering(Sub() PressButton(f, "Command5")))
+        IO.Directory.Delete(ini)
         f.Dispose()
     End Sub
 

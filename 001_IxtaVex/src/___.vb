@@ -192,7 +192,7 @@ Public Class 中收人
         Dim box As String
         box = AppDomain.CurrentDomain.BaseDirectory & "em\" & wjms & ".ini"
         My.Computer.FileSystem.WriteAllText(box, p, False)
-        MsgBox("本组数据___保存成功！")
+        If Err.Number = 0 Then MsgBox("本组数据___保存成功！")
     End Sub
 
     Private Sub Command6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Command6.Click
