@@ -14,8 +14,9 @@ Public Module Screens
     Public Function Shown(name As String) As System.Windows.Forms.Form
         Return Forms.Cast(Of System.Windows.Forms.Form).Last(Function(x) x.Name = name)
     End Function
-    ''' <summary>Runs the action; each modal window it opens is answered with the named button, or
-    ''' closed. Gives what they said (Label1, or the caption of a message box).</summary>
+    ''' <summary>Runs the action; each modal window it opens is answered with the button of that name
+    ''' (or, in a message box, of that text: Retry), or closed. Gives what they said (Label1, or the
+    ''' caption of a message box).</summary>
     Public Function Answering(act As Action, Optional button As String = Nothing) As String
         Dim said = ""
         Dim t As New System.Windows.Forms.Timer With {.Interval = 200}
@@ -23,7 +24,8 @@ Public Module Screens
                                For Each x In Forms.Cast(Of System.Windows.Forms.Form).Where(Function(y) y.Modal).ToList()
                                    Dim l = x.Controls.Find("Label1", True)
                                    said &= If(l.Length > 0, l(0).Text, x.Text) & ";"
-                                   If button IsNot Nothing AndAlso x.Controls.ContainsKey(button) Then PressButton(x, button) Else x.Close()
+                                   Dim b = x.Controls.Cast(Of System.Windows.Forms.Control).FirstOrDefault(Function(y) button IsNot Nothing AndAlso (y.Name = button OrElse y.Text = button))
+                                   If b IsNot Nothing Then CType(b, System.Windows.Forms.Button).PerformClick() Else x.Close()
                                Next
                            End Sub
         t.Start()
@@ -123,6 +125,18 @@ Public Class MailTests
         combo.SelectedIndex = 3
         Assert.Equal("", Answering(Sub() PressButton(f, "Command5")))
         IO.Directory.Delete(ini)
+        f.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub ExportWithNoFolderAsksAgainAndCopiesIntoTheFolderPickedThen()
+        Dim f = Groups("甲", "a@x.cn")
+        IO.Directory.CreateDirectory("/tmp/mailexport")
+        IO.File.Delete("/tmp/mailexport/甲syrinia.txt")
+        Excel.Pickers.Answers.Enqueue(Nothing)
+        Excel.Pickers.Answers.Enqueue("\tmp\mailexport")
+        Assert.Equal("提示;", Answering(Sub() PressButton(f, "Command10"), "Retry"))
+        Assert.True(IO.File.Exists("/tmp/mailexport/甲syrinia.txt"))
         f.Dispose()
     End Sub
 

@@ -101,6 +101,7 @@ Public Class 中收人
                 intButtonReturnValue = MsgBox("未选择保存位置，是否重新选择？", MsgBoxStyle.Critical + MsgBoxStyle.OkCancel + MsgBoxStyle.YesNo, "提示")
                 If intButtonReturnValue = MsgBoxResult.Retry Then
                     .Show
+                    qdlj = .SelectedItems(1) & "\"
                 Else
                     Exit Sub
                 End If
