@@ -350,8 +350,8 @@ Public Class 中收人
         ' GetOpenFilename returns the Boolean False when the dialog is cancelled, and a path
         ' string otherwise.
         If tn = "Boolean" Then
-            MsgBox("未选择文件，是否重新选择？", MsgBoxStyle.Critical + MsgBoxStyle.OkCancel + MsgBoxStyle.YesNo, "提示")
-            Exit Sub
+            If MsgBox("未选择文件，是否重新选择？", MsgBoxStyle.Critical + MsgBoxStyle.OkCancel + MsgBoxStyle.YesNo, "提示") <> MsgBoxResult.Retry Then Exit Sub
+            sfbc = Globals.ThisAddIn.Application.GetOpenFilename("文本文件,*.txt;*.ini,任意文件,*.*", , "选择要导入的文件", , False)
         End If
         wex = sfbc
         flagsr = My.Computer.FileSystem.ReadAllText(wex, System.Text.Encoding.Default)
