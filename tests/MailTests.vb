@@ -155,4 +155,21 @@ Public Class MailTests
         Assert.Equal("已添加 1个附件(点击增加/修改)", IxtaVex.Module1.分发.Controls("Button7").Text)
         IxtaVex.Module1.分发.Close()
     End Sub
+
+    <Fact>
+    Public Sub TheSendWindowsAttachmentsAreListedAgainAfterClosingWithoutConfirming()
+        ExcelSession()
+        IxtaVex.Module1.fjzs = 0
+        IxtaVex.Module1.arfjm(0) = "c.txt"
+        IxtaVex.Module1.arfj(0) = "\tmp\c.txt"
+        Dim f As New IxtaVex.中附件
+        f.Show()
+        f.Close()
+        f = New IxtaVex.中附件
+        f.Show()
+        Assert.Equal({"c.txt+                                 +\tmp\c.txt"}, Items(f, "List1"))
+        f.Close()
+        IxtaVex.Module1.arfjm(0) = ""
+        IxtaVex.Module1.fjzs = 0
+    End Sub
 End Class

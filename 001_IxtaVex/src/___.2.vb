@@ -11,9 +11,9 @@ Public Class 中附件
 
         Dim Ary As String, fjm As Object
 
-        ' A nonzero count means the list was confirmed before, so the saved display entries in
-        ' arfjx are reloaded. Otherwise entries are rebuilt from arfjm and arfj, which share the
-        ' same index.
+        ' A nonzero count means arfjx holds the display entries (kept on confirm, or below when they
+        ' were first rebuilt), so they are reloaded. Otherwise entries are rebuilt from arfjm and
+        ' arfj, which share the same index, and kept in arfjx at that index.
         If fjzs > 0 Then
             A = 0
             For Each fjm In arfjm
@@ -30,6 +30,7 @@ Public Class 中附件
                     ' the same way.
                     Ary = arfjm(A) & "+                                 +" & arfj(A)
                     List1.Items.Add(Ary)
+                    arfjx(A) = Ary
                 End If
                 A = A + 1
             Next
