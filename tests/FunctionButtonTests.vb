@@ -1,4 +1,7 @@
 Public Class FunctionButtonTests
+    ''' <summary>What Ribbon1's IF button writes, in either language.</summary>
+    Private Const IfFormula As String = "=IF(C1="""","""",""""""""&C1&""""""""&"";""&""""""""&C2&""""""""&"";""&""""""""&C3&""""""""&"";""&""""""""&C4&""""""""&"";""&""""""""&C5&""""""""&"";""&""""""""&C6&""""""""&"";""&""""""""&C7&""""""""&"";""&""""""""&C8&""""""""&"";""&""""""""&C9&"""""""")"
+
 
     ''' <summary>Answers the windows open now: the wizard and InputDialog get their text, then
     ''' 不再显示/是/确定/退出 is pressed. Wizard formulas and window types are logged.</summary>
@@ -45,7 +48,7 @@ Public Class FunctionButtonTests
     <InlineData("YWDYWP8W2QD74", "公式", "", "向导:=YWDYWP8W2QD74(""Y1"")|加载函数|向导:=ExcelF.CQRMEUPUITK2TV995(Y1,Y2,Y3:Y4,Y5,Y6,Y7)|General|公式")>
     <InlineData("OnSecondaryButtonClick", "", "x", "InputDialog|向导:=新版()|加载函数|General|#NAME?")>
     <InlineData("帮助文档", "", "", "FrmH|向导:=VlookS123()|0.00|#NAME?")>
-    <InlineData("D-Ray 函数/IF", "", "", "向导:=IF(C1="""","""",""""""""&C1&""""""""&"";""&""""""""&C2&""""""""&"";""&""""""""&C3&""""""""&"";""&""""""""&C4&""""""""&"";""&""""""""&C5&""""""""&"";""&""""""""&C6&""""""""&"";""&""""""""&C7&""""""""&"";""&""""""""&C8&""""""""&"";""&""""""""&C9&"""""""")|0.00|0.00")>
+    <InlineData("D-Ray 函数/IF", "", "", "向导:" & IfFormula & "|0.00|0.00")>
     <InlineData("MULTILINE", "", "", "向导:=TESTOMULTIPLO(A1:A14,1.4)|0.00|#NAME?")>
     <InlineData("记事本", "", "", "FrmH|向导:=eN2Pp6rx3V5D2Y6neiP19LBL()|0.00|#NAME?")>
     <InlineData("函数/IF", "", "", "向导:=IF($B7=0,"""",tqsj(C7,2))|General|0")>
@@ -58,7 +61,7 @@ Public Class FunctionButtonTests
     <InlineData("Disp3Dist11", "=Disp3Dist11(A2,A5)")>
     <InlineData("displayintervals", "=displayintervals(C3,C4,C6,C7,C10)")>
     <InlineData("MULTILINE", "=MULTILINE(A1:A14,1.4)")>
-    <InlineData("D-Ray 函数/IF", "=IF(C1="""","""",""""""""&C1&""""""""&"";""&""""""""&C2&""""""""&"";""&""""""""&C3&""""""""&"";""&""""""""&C4&""""""""&"";""&""""""""&C5&""""""""&"";""&""""""""&C6&""""""""&"";""&""""""""&C7&""""""""&"";""&""""""""&C8&""""""""&"";""&""""""""&C9&"""""""")")>
+    <InlineData("D-Ray 函数/IF", IfFormula)>
     Public Sub EnglishFunctionButtonsWriteFormulasThatExcelTakes(label As String, formula As String)
         IxtaVex.LanguageModule.SelectedLanguage = "English"
         Try
