@@ -2,7 +2,6 @@ Imports System.Data.OleDb
 Imports System.Windows.Forms
 Imports Microsoft.Office.Tools.Ribbon
 Imports Excel = Microsoft.Office.Interop.Excel
-Imports AddIn
 Imports SettingsStore
 
 Partial Public Class RibbonI
@@ -14,7 +13,7 @@ Partial Public Class RibbonI
         On Error Resume Next
         ' Intersecting with UsedRange keeps a whole-column or whole-sheet selection from touching
         ' every cell.
-        AddInContainer.ThisAddIn.Application.Intersect(AddInContainer.ThisAddIn.Application.Selection, AddInContainer.ThisAddIn.Application.ActiveSheet.UsedRange).NumberFormatLocal = ""
+        Globals.ThisAddIn.Application.Intersect(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.ActiveSheet.UsedRange).NumberFormatLocal = ""
         If AppState.函数加载窗体 <> "已工作" Then
             If AppState.ExcelVersion > 15 Then
                 If AppState.btnNameznsxl <> "自动列宽创建" Then
@@ -23,7 +22,7 @@ Partial Public Class RibbonI
                     ' only after it closes.
                     Timer2.Enabled = True
                     Timer2.Interval = 150
-                    AddInContainer.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
+                    Globals.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
                     Application.DoEvents()
                 End If
             End If
@@ -31,7 +30,7 @@ Partial Public Class RibbonI
         If AppState.TabI <> "已执行" Then
             ' The flag is set before Open, so a failed open is not retried on later clicks.
             AppState.TabI = "已执行"
-            AddInContainer.ThisAddIn.Application.Workbooks.Open(AppDomain.CurrentDomain.BaseDirectory & "IxtaVexVSTO函数使用格式.xls")
+            Globals.ThisAddIn.Application.Workbooks.Open(AppDomain.CurrentDomain.BaseDirectory & "IxtaVexVSTO函数使用格式.xls")
         End If
 
 
@@ -41,7 +40,7 @@ Partial Public Class RibbonI
             Dim mConnectionString As String
             ' The caption test runs before the version test, so a Professional caption always
             ' selects Jet 4.0 whatever the version.
-            If AddInContainer.ThisAddIn.Application.Caption Like "*Professional*" Then
+            If Globals.ThisAddIn.Application.Caption Like "*Professional*" Then
                 mConnectionString = "provider=microsoft.jet.oledb.4.0;data source=" & path & "函数库Excel.mdb"
             Else
                 If AppState.ExcelVersion > 11 Then
@@ -89,14 +88,14 @@ Partial Public Class RibbonI
 
 
         If AppState.函数加载窗体 = "结束" Then
-            AddInContainer.ThisAddIn.Application.AddIns.Add("IxtaVexVSTO用户自创函数", ).Installed = True
-            AddInContainer.ThisAddIn.Application.ActiveCell.Formula = "=IxtaVexVSTO用户自创函数.test(10)"
+            Globals.ThisAddIn.Application.AddIns.Add("IxtaVexVSTO用户自创函数", ).Installed = True
+            Globals.ThisAddIn.Application.ActiveCell.Formula = "=IxtaVexVSTO用户自创函数.test(10)"
         Else
-            AddInContainer.ThisAddIn.Application.ActiveCell.Formula = "=hgfz()"
+            Globals.ThisAddIn.Application.ActiveCell.Formula = "=hgfz()"
         End If
         ' The wizard opens on the formula just written into the active cell.
-        AddInContainer.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
-        If AddInContainer.ThisAddIn.Application.ActiveCell.Text = "IxtaVexVSTO用户自创函数.test(10)" Then
+        Globals.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
+        If Globals.ThisAddIn.Application.ActiveCell.Text = "IxtaVexVSTO用户自创函数.test(10)" Then
             Dim XX As New ActivationChecker
             Dim ss As String = XX.hong()
             ' When hong returns "未知", the loading form is not shown.
@@ -110,7 +109,7 @@ Partial Public Class RibbonI
 
     Private Sub OnAlternateToolClick(sender As Object, e As RibbonControlEventArgs)
         On Error Resume Next
-        AddInContainer.ThisAddIn.Application.Intersect(AddInContainer.ThisAddIn.Application.Selection, AddInContainer.ThisAddIn.Application.ActiveSheet.UsedRange).NumberFormatLocal = ""
+        Globals.ThisAddIn.Application.Intersect(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.ActiveSheet.UsedRange).NumberFormatLocal = ""
         ' Same sequence as OnFormulaToolClick, without the database load and the secondary form.
         If AppState.函数加载窗体 <> "已工作" Then
             If AppState.ExcelVersion > 15 Then
@@ -119,24 +118,24 @@ Partial Public Class RibbonI
                     Timer2.Enabled = True
                     Timer2.Interval = 150
 
-                    AddInContainer.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
+                    Globals.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
                     Application.DoEvents()
                 End If
             End If
         End If
         If AppState.TabI <> "已执行" Then
             AppState.TabI = "已执行"
-            AddInContainer.ThisAddIn.Application.Workbooks.Open(AppDomain.CurrentDomain.BaseDirectory & "IxtaVexVSTO函数使用格式.xls")
+            Globals.ThisAddIn.Application.Workbooks.Open(AppDomain.CurrentDomain.BaseDirectory & "IxtaVexVSTO函数使用格式.xls")
         End If
         If AppState.函数加载窗体 = "已使用" Then
-            AddInContainer.ThisAddIn.Application.AddIns.Add("IxtaVexVSTO用户自创函数", ).Installed = True
-            AddInContainer.ThisAddIn.Application.ActiveCell.Formula = "=IxtaVexVSTO用户自创函数.test(10)"
+            Globals.ThisAddIn.Application.AddIns.Add("IxtaVexVSTO用户自创函数", ).Installed = True
+            Globals.ThisAddIn.Application.ActiveCell.Formula = "=IxtaVexVSTO用户自创函数.test(10)"
         Else
-            AddInContainer.ThisAddIn.Application.ActiveCell.Formula = "=hgfz()"
+            Globals.ThisAddIn.Application.ActiveCell.Formula = "=hgfz()"
         End If
 
-        AddInContainer.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
-        If AddInContainer.ThisAddIn.Application.ActiveCell.Text = "IxtaVexVSTO用户自创函数.test(10)" Then
+        Globals.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
+        If Globals.ThisAddIn.Application.ActiveCell.Text = "IxtaVexVSTO用户自创函数.test(10)" Then
             Dim XX As New ActivationChecker
             Dim ss As String = XX.hong()
             If ss = "未知" Then Exit Sub

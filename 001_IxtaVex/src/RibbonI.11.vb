@@ -12,7 +12,7 @@ Partial Public Class RibbonI
         On Error Resume Next
         ' Clearing the number format means the ActiveCell.Text read later shows the formula result
         ' without a number format applied.
-        AddIn.AddInContainer.ThisAddIn.Application.Intersect(AddIn.AddInContainer.ThisAddIn.Application.Selection, AddIn.AddInContainer.ThisAddIn.Application.ActiveSheet.Cells).NumberFormatLocal = ""
+        Globals.ThisAddIn.Application.Intersect(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.ActiveSheet.Cells).NumberFormatLocal = ""
         If SettingsStore.AppState.Version <> "1" Then
             ' Runs only once per switch of button: time keeps the last button's tag, so clicking
             ' the same button again skips the timer and the extra wizard.
@@ -22,7 +22,7 @@ Partial Public Class RibbonI
                     tmrLoadFun.Enabled = True
                     ' The timer fires every 150 ms once it is enabled.
                     tmrLoadFun.Interval = 150
-                    AddIn.AddInContainer.ThisAddIn.Application.Dialogs(Microsoft.Office.Interop.Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
+                    Globals.ThisAddIn.Application.Dialogs(Microsoft.Office.Interop.Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
                     System.Windows.Forms.Application.DoEvents()
                 End If
             End If
@@ -32,20 +32,20 @@ Partial Public Class RibbonI
         ' of the three buttons.
         If SettingsStore.AppState.ver <> "0.9" Then
             SettingsStore.AppState.ver = "0.9"
-            AddIn.AddInContainer.ThisAddIn.Application.Workbooks.Open(System.AppDomain.CurrentDomain.BaseDirectory & "Inc\加载函数.html")
+            Globals.ThisAddIn.Application.Workbooks.Open(System.AppDomain.CurrentDomain.BaseDirectory & "Inc\加载函数.html")
         End If
         ' With Version "1" the prefixed function is used, and the "IxtaVex" add-in is installed
         ' first so that name can resolve.
         If SettingsStore.AppState.Version = "1" Then
-            AddIn.AddInContainer.ThisAddIn.Application.AddIns.Add("IxtaVex").Installed = True
-            AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Formula = "=IxtaVex加载表单()"
+            Globals.ThisAddIn.Application.AddIns.Add("IxtaVex").Installed = True
+            Globals.ThisAddIn.Application.ActiveCell.Formula = "=IxtaVex加载表单()"
         Else
-            AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Formula = "=加载文件()"
+            Globals.ThisAddIn.Application.ActiveCell.Formula = "=加载文件()"
         End If
         ' The wizard is modal, so the cell text below is read only after it closes.
-        AddIn.AddInContainer.ThisAddIn.Application.Dialogs(Microsoft.Office.Interop.Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
+        Globals.ThisAddIn.Application.Dialogs(Microsoft.Office.Interop.Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
 
-        If AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Text = "加载表单" Then
+        If Globals.ThisAddIn.Application.ActiveCell.Text = "加载表单" Then
             Dim tt As New ActivationChecker
             Dim ty As String = tt.hong()
             ' A result of "1" ends the handler without opening the loader window; any other value
@@ -63,14 +63,14 @@ Partial Public Class RibbonI
     ''' </summary>
     Private Sub OnWizardButtonClickSecond(ByVal b As Object, ByVal c As RibbonControlEventArgs)
         On Error Resume Next
-        AddIn.AddInContainer.ThisAddIn.Application.Intersect(AddIn.AddInContainer.ThisAddIn.Application.Selection, AddIn.AddInContainer.ThisAddIn.Application.ActiveSheet.Cells).NumberFormatLocal = ""
+        Globals.ThisAddIn.Application.Intersect(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.ActiveSheet.Cells).NumberFormatLocal = ""
         If SettingsStore.AppState.Version <> "1" Then
             If SettingsStore.AppState.daytime > 15 Then
                 If SettingsStore.AppState.time <> "打印预览" Then
                     SettingsStore.AppState.time = "打印预览"
                     tmrLoadFun.Enabled = True
                     tmrLoadFun.Interval = 150
-                    AddIn.AddInContainer.ThisAddIn.Application.Dialogs(Microsoft.Office.Interop.Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
+                    Globals.ThisAddIn.Application.Dialogs(Microsoft.Office.Interop.Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
                     System.Windows.Forms.Application.DoEvents()
                 End If
             End If
@@ -78,17 +78,17 @@ Partial Public Class RibbonI
 
         If SettingsStore.AppState.ver <> "0.9" Then
             SettingsStore.AppState.ver = "0.9"
-            AddIn.AddInContainer.ThisAddIn.Application.Workbooks.Open(System.AppDomain.CurrentDomain.BaseDirectory & "Inc\批量打印.html")
+            Globals.ThisAddIn.Application.Workbooks.Open(System.AppDomain.CurrentDomain.BaseDirectory & "Inc\批量打印.html")
         End If
         If SettingsStore.AppState.Version = "1" Then
-            AddIn.AddInContainer.ThisAddIn.Application.AddIns.Add("IxtaVex").Installed = True
-            AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Formula = "=IxtaVex打印预览()"
+            Globals.ThisAddIn.Application.AddIns.Add("IxtaVex").Installed = True
+            Globals.ThisAddIn.Application.ActiveCell.Formula = "=IxtaVex打印预览()"
         Else
-            AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Formula = "=批量打印()"
+            Globals.ThisAddIn.Application.ActiveCell.Formula = "=批量打印()"
         End If
-        AddIn.AddInContainer.ThisAddIn.Application.Dialogs(Microsoft.Office.Interop.Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
+        Globals.ThisAddIn.Application.Dialogs(Microsoft.Office.Interop.Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
 
-        If AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Text = "打印预览" Then
+        If Globals.ThisAddIn.Application.ActiveCell.Text = "打印预览" Then
             Dim tt As New ActivationChecker
             Dim ty As String = tt.hong()
             If ty = "1" Then
@@ -104,14 +104,14 @@ Partial Public Class RibbonI
     ''' </summary>
     Private Sub OnWizardButtonClickThird(ByVal b As Object, ByVal c As RibbonControlEventArgs)
         On Error Resume Next
-        AddIn.AddInContainer.ThisAddIn.Application.Intersect(AddIn.AddInContainer.ThisAddIn.Application.Selection, AddIn.AddInContainer.ThisAddIn.Application.ActiveSheet.Cells).NumberFormatLocal = ""
+        Globals.ThisAddIn.Application.Intersect(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.ActiveSheet.Cells).NumberFormatLocal = ""
         If SettingsStore.AppState.Version <> "1" Then
             If SettingsStore.AppState.daytime > 15 Then
                 If SettingsStore.AppState.time <> "数据使用" Then
                     SettingsStore.AppState.time = "数据使用"
                     tmrLoadFun.Enabled = True
                     tmrLoadFun.Interval = 150
-                    AddIn.AddInContainer.ThisAddIn.Application.Dialogs(Microsoft.Office.Interop.Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
+                    Globals.ThisAddIn.Application.Dialogs(Microsoft.Office.Interop.Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
                     System.Windows.Forms.Application.DoEvents()
                 End If
             End If
@@ -119,17 +119,17 @@ Partial Public Class RibbonI
 
         If SettingsStore.AppState.ver <> "0.9" Then
             SettingsStore.AppState.ver = "0.9"
-            AddIn.AddInContainer.ThisAddIn.Application.Workbooks.Open(System.AppDomain.CurrentDomain.BaseDirectory & "Inc\数据使用.html")
+            Globals.ThisAddIn.Application.Workbooks.Open(System.AppDomain.CurrentDomain.BaseDirectory & "Inc\数据使用.html")
         End If
         If SettingsStore.AppState.Version = "1" Then
-            AddIn.AddInContainer.ThisAddIn.Application.AddIns.Add("IxtaVex").Installed = True
-            AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Formula = "=IxtaVex数据使用()"
+            Globals.ThisAddIn.Application.AddIns.Add("IxtaVex").Installed = True
+            Globals.ThisAddIn.Application.ActiveCell.Formula = "=IxtaVex数据使用()"
         Else
-            AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Formula = "=数据使用()"
+            Globals.ThisAddIn.Application.ActiveCell.Formula = "=数据使用()"
         End If
-        AddIn.AddInContainer.ThisAddIn.Application.Dialogs(Microsoft.Office.Interop.Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
+        Globals.ThisAddIn.Application.Dialogs(Microsoft.Office.Interop.Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
 
-        If AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Text = "数据使用" Then
+        If Globals.ThisAddIn.Application.ActiveCell.Text = "数据使用" Then
             Dim tt As New ActivationChecker
             Dim ty As String = tt.hong()
             If ty = "1" Then

@@ -12,7 +12,7 @@ Partial Public Class RibbonI
         ' Intersect returns Nothing and the format reset is skipped.
         On Error Resume Next
         Dim dc As Excel.Range
-        dc = Global.AddIn.AddInContainer.ThisAddIn.Application.Intersect(Global.AddIn.AddInContainer.ThisAddIn.Application.Selection, Global.AddIn.AddInContainer.ThisAddIn.Application.ActiveSheet.UsedRange)
+        dc = Globals.ThisAddIn.Application.Intersect(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.ActiveSheet.UsedRange)
         dc.NumberFormatLocal = ""
         If SettingsStore.AppState.Platform <> "Mac" Then
             If SettingsStore.AppState.VersionNumber > 15 Then
@@ -24,7 +24,7 @@ Partial Public Class RibbonI
                     ' return until it closes.
                     WizardTimer.Enabled = True
                     WizardTimer.Interval = 150
-                    Global.AddIn.AddInContainer.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
+                    Globals.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
                     Application.DoEvents()
                 End If
             End If
@@ -34,18 +34,18 @@ Partial Public Class RibbonI
             ' The state is set before Open, so the library is opened at most once, even if the
             ' open fails.
             SettingsStore.AppState.LoadState = "mt"
-            Global.AddIn.AddInContainer.ThisAddIn.Application.Workbooks.Open(AppDomain.CurrentDomain.BaseDirectory & "/IxtaVex.dll")
+            Globals.ThisAddIn.Application.Workbooks.Open(AppDomain.CurrentDomain.BaseDirectory & "/IxtaVex.dll")
         End If
         If SettingsStore.AppState.Platform = "Mac" Then
-            Global.AddIn.AddInContainer.ThisAddIn.Application.AddIns.Add("SYRINIA.xla").Installed = True
-            Global.AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Formula = "=新版()"
+            Globals.ThisAddIn.Application.AddIns.Add("SYRINIA.xla").Installed = True
+            Globals.ThisAddIn.Application.ActiveCell.Formula = "=新版()"
         Else
-            Global.AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Formula = "=新版()"
+            Globals.ThisAddIn.Application.ActiveCell.Formula = "=新版()"
         End If
-        Global.AddIn.AddInContainer.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
+        Globals.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
         ' #NAME? means the inserted function still did not resolve, so the library is not
         ' available.
-        If Global.AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Text = "#NAME?" Then
+        If Globals.ThisAddIn.Application.ActiveCell.Text = "#NAME?" Then
             Dim a1 As New ActivationChecker
             Dim p1 As String = a1.hong()
             ' For this return value, the method ends without opening the loader window.
@@ -58,7 +58,7 @@ Partial Public Class RibbonI
     Private Sub OnSecondaryButtonClick(ByVal sender As System.Object, ByVal e As RibbonControlEventArgs)
         On Error Resume Next
         Dim dc As Excel.Range
-        dc = Global.AddIn.AddInContainer.ThisAddIn.Application.Intersect(Global.AddIn.AddInContainer.ThisAddIn.Application.Selection, Global.AddIn.AddInContainer.ThisAddIn.Application.ActiveSheet.UsedRange)
+        dc = Globals.ThisAddIn.Application.Intersect(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.ActiveSheet.UsedRange)
         dc.NumberFormatLocal = ""
         If SettingsStore.AppState.Platform <> "Mac" Then
             If SettingsStore.AppState.VersionNumber > 15 Then
@@ -66,14 +66,14 @@ Partial Public Class RibbonI
                     SettingsStore.AppState.CurrentCommand = "函数帮助"
                     WizardTimer.Enabled = True
                     WizardTimer.Interval = 150
-                    Global.AddIn.AddInContainer.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
+                    Globals.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
                     Application.DoEvents()
                 End If
             End If
         End If
         If SettingsStore.AppState.LoadState <> "mt" Then
             SettingsStore.AppState.LoadState = "mt"
-            Global.AddIn.AddInContainer.ThisAddIn.Application.Workbooks.Open(AppDomain.CurrentDomain.BaseDirectory & "/IxtaVex.dll")
+            Globals.ThisAddIn.Application.Workbooks.Open(AppDomain.CurrentDomain.BaseDirectory & "/IxtaVex.dll")
         End If
         ' Both checks must pass before the form is created and shown.
         If SettingsStore.AppState.HostPlatform = "Mac" Then If SettingsStore.AppState.HelpState <> "wh" Then Dim a2 As New SecondaryForm : a2.Show()
@@ -83,13 +83,13 @@ Partial Public Class RibbonI
         a.ShowDialog()
 
         If SettingsStore.AppState.Platform = "Mac" Then
-            Global.AddIn.AddInContainer.ThisAddIn.Application.AddIns.Add("SYRINIA.xla").Installed = True
-            Global.AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Formula = "=新版()"
+            Globals.ThisAddIn.Application.AddIns.Add("SYRINIA.xla").Installed = True
+            Globals.ThisAddIn.Application.ActiveCell.Formula = "=新版()"
         Else
-            Global.AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Formula = "=新版()"
+            Globals.ThisAddIn.Application.ActiveCell.Formula = "=新版()"
         End If
-        Global.AddIn.AddInContainer.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
-        If Global.AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Text = "#NAME?" Then
+        Globals.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
+        If Globals.ThisAddIn.Application.ActiveCell.Text = "#NAME?" Then
             Dim a1 As New ActivationChecker
             Dim p1 As String = a1.hong()
             If p1 = "RU748F34C3" Then Exit Sub

@@ -11,7 +11,7 @@ Partial Public Class RibbonI
         On Error Resume Next
         ' The sheet member is looked up by name at run time. Only the part of the selection inside
         ' that range loses its number format.
-        AddIn.AddInContainer.ThisAddIn.Application.Intersect(AddIn.AddInContainer.ThisAddIn.Application.Selection, CallByName(AddIn.AddInContainer.ThisAddIn.Application.ActiveSheet, Resources.StringLookup.GetString(210876), CallType.Get)).NumberFormatLocal = ""
+        Globals.ThisAddIn.Application.Intersect(Globals.ThisAddIn.Application.Selection, CallByName(Globals.ThisAddIn.Application.ActiveSheet, Resources.StringLookup.GetString(210876), CallType.Get)).NumberFormatLocal = ""
 
         If SettingsStore.AppState.Windows码 <> Resources.StringLookup.GetString(210898) Then
             If SettingsStore.AppState.SL > 15 Then
@@ -23,7 +23,7 @@ Partial Public Class RibbonI
                     ' closes.
                     Time11.Enabled = True
                     Time11.Interval = 150
-                    AddIn.AddInContainer.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
+                    Globals.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
                     System.Windows.Forms.Application.DoEvents()
                 End If
             End If
@@ -32,7 +32,7 @@ Partial Public Class RibbonI
         If SettingsStore.AppState.ZYHLR <> Resources.StringLookup.GetString(210916) Then
             ' The flag is set before Open, so even a failed open is not retried on the next click.
             SettingsStore.AppState.ZYHLR = Resources.StringLookup.GetString(210922)
-            AddIn.AddInContainer.ThisAddIn.Application.Workbooks.Open(System.AppDomain.CurrentDomain.BaseDirectory & Resources.StringLookup.GetString(210928))
+            Globals.ThisAddIn.Application.Workbooks.Open(System.AppDomain.CurrentDomain.BaseDirectory & Resources.StringLookup.GetString(210928))
         End If
 
         If SettingsStore.AppState.QXGJC = Resources.StringLookup.GetString(210956) Then
@@ -50,15 +50,15 @@ Partial Public Class RibbonI
         ' left it.
         If SettingsStore.AppState.Windows码 = Resources.StringLookup.GetString(210978) Then
             ' The add-in is installed before the formula is written into the cell.
-            AddIn.AddInContainer.ThisAddIn.Application.AddIns.Add(Resources.StringLookup.GetString(210984)).Installed = True
-            AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Formula = Resources.StringLookup.GetString(211018)
+            Globals.ThisAddIn.Application.AddIns.Add(Resources.StringLookup.GetString(210984)).Installed = True
+            Globals.ThisAddIn.Application.ActiveCell.Formula = Resources.StringLookup.GetString(211018)
         Else
-            AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Formula = Resources.StringLookup.GetString(211042)
+            Globals.ThisAddIn.Application.ActiveCell.Formula = Resources.StringLookup.GetString(211042)
         End If
-        AddIn.AddInContainer.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
+        Globals.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
 
         ' This compares the cell's displayed text after the wizard has closed.
-        If AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Text = Resources.StringLookup.GetString(211066) Then
+        If Globals.ThisAddIn.Application.ActiveCell.Text = Resources.StringLookup.GetString(211066) Then
             Dim checker As New ActivationChecker
             Dim result As String
             result = checker.hong()
@@ -73,7 +73,7 @@ Partial Public Class RibbonI
     ''' </summary>
     Private Sub OnFormulaAltButtonClick(ByVal sender As System.Object, ByVal args As Microsoft.Office.Tools.Ribbon.RibbonControlEventArgs)
         On Error Resume Next
-        AddIn.AddInContainer.ThisAddIn.Application.Intersect(AddIn.AddInContainer.ThisAddIn.Application.Selection, CallByName(AddIn.AddInContainer.ThisAddIn.Application.ActiveSheet, Resources.StringLookup.GetString(211088), CallType.Get)).NumberFormatLocal = ""
+        Globals.ThisAddIn.Application.Intersect(Globals.ThisAddIn.Application.Selection, CallByName(Globals.ThisAddIn.Application.ActiveSheet, Resources.StringLookup.GetString(211088), CallType.Get)).NumberFormatLocal = ""
 
         If SettingsStore.AppState.Windows码 <> Resources.StringLookup.GetString(211110) Then
             If SettingsStore.AppState.SL > 15 Then
@@ -81,7 +81,7 @@ Partial Public Class RibbonI
                     SettingsStore.AppState.CSZS = Resources.StringLookup.GetString(211122)
                     Time11.Enabled = True
                     Time11.Interval = 150
-                    AddIn.AddInContainer.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
+                    Globals.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
                     System.Windows.Forms.Application.DoEvents()
                 End If
             End If
@@ -89,7 +89,7 @@ Partial Public Class RibbonI
 
         If SettingsStore.AppState.ZYHLR <> Resources.StringLookup.GetString(211128) Then
             SettingsStore.AppState.ZYHLR = Resources.StringLookup.GetString(211134)
-            AddIn.AddInContainer.ThisAddIn.Application.Workbooks.Open(System.AppDomain.CurrentDomain.BaseDirectory & Resources.StringLookup.GetString(211140))
+            Globals.ThisAddIn.Application.Workbooks.Open(System.AppDomain.CurrentDomain.BaseDirectory & Resources.StringLookup.GetString(211140))
         End If
 
         If SettingsStore.AppState.QXGJC = Resources.StringLookup.GetString(211168) Then
@@ -103,14 +103,14 @@ Partial Public Class RibbonI
         Dim inputForm As New InputDialog
         inputForm.ShowDialog()
         If SettingsStore.AppState.Windows码 = Resources.StringLookup.GetString(211190) Then
-            AddIn.AddInContainer.ThisAddIn.Application.AddIns.Add(Resources.StringLookup.GetString(211196)).Installed = True
-            AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Formula = Resources.StringLookup.GetString(211230)
+            Globals.ThisAddIn.Application.AddIns.Add(Resources.StringLookup.GetString(211196)).Installed = True
+            Globals.ThisAddIn.Application.ActiveCell.Formula = Resources.StringLookup.GetString(211230)
         Else
-            AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Formula = Resources.StringLookup.GetString(211256)
+            Globals.ThisAddIn.Application.ActiveCell.Formula = Resources.StringLookup.GetString(211256)
         End If
-        AddIn.AddInContainer.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
+        Globals.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
 
-        If AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Text = Resources.StringLookup.GetString(211282) Then
+        If Globals.ThisAddIn.Application.ActiveCell.Text = Resources.StringLookup.GetString(211282) Then
             Dim checker As New ActivationChecker
             Dim result As String
             result = checker.hong()

@@ -1,4 +1,3 @@
-Imports AddIn
 Imports SettingsStore
 
 Partial Public Class RibbonI
@@ -10,7 +9,7 @@ Partial Public Class RibbonI
         On Error Resume Next
         ' Intersect confines the format reset to the used part of the selection; with no overlap
         ' it returns Nothing and the error is ignored.
-        AddInContainer.ThisAddIn.Application.Intersect(AddInContainer.ThisAddIn.Application.Selection, AddInContainer.ThisAddIn.Application.ActiveSheet.UsedRange).NumberFormatLocal = ""
+        Globals.ThisAddIn.Application.Intersect(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.ActiveSheet.UsedRange).NumberFormatLocal = ""
         If AppState.SelectedFormula <> "插入函数" And AppState.OfficeVersion > 15 Then
             If AppState.WizardCategory <> "常用" Then
                 AppState.WizardCategory = "常用"
@@ -18,7 +17,7 @@ Partial Public Class RibbonI
                 ' does not return until it closes.
                 FunctionWizardTimer.Enabled = True
                 FunctionWizardTimer.Interval = 150
-                AddInContainer.ThisAddIn.Application.Dialogs(Microsoft.Office.Interop.Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
+                Globals.ThisAddIn.Application.Dialogs(Microsoft.Office.Interop.Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
                 ' DoEvents lets messages queued while the wizard was open be processed before the
                 ' catalog opens.
                 System.Windows.Forms.Application.DoEvents()
@@ -27,7 +26,7 @@ Partial Public Class RibbonI
         If AppState.CatalogState <> "hold" Then
             ' The flag is set before Open, so a failed open is not retried on later clicks.
             AppState.CatalogState = "hold"
-            AddInContainer.ThisAddIn.Application.Workbooks.Open(AppDomain.CurrentDomain.BaseDirectory & "/常用函数/常用函数目录.xls")
+            Globals.ThisAddIn.Application.Workbooks.Open(AppDomain.CurrentDomain.BaseDirectory & "/常用函数/常用函数目录.xls")
         End If
         If AppState.SecondaryFormState = "" Then
             ' This is a string comparison; any value other than "False", including empty, shows
@@ -44,14 +43,14 @@ Partial Public Class RibbonI
         If AppState.SelectedFormula = "插入函数" Then
             ' The add-in is registered and loaded before the formula is written, so syrinia_RUN
             ' can resolve.
-            AddInContainer.ThisAddIn.Application.AddIns.Add("SYRINIAAddIn.xla").Installed = True
-            AddInContainer.ThisAddIn.Application.ActiveCell.Formula = "=syrinia_RUN()"
+            Globals.ThisAddIn.Application.AddIns.Add("SYRINIAAddIn.xla").Installed = True
+            Globals.ThisAddIn.Application.ActiveCell.Formula = "=syrinia_RUN()"
         Else
-            AddInContainer.ThisAddIn.Application.ActiveCell.Formula = "<unreadable>"
+            Globals.ThisAddIn.Application.ActiveCell.Formula = "<unreadable>"
         End If
-        AddInContainer.ThisAddIn.Application.Dialogs(Microsoft.Office.Interop.Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
+        Globals.ThisAddIn.Application.Dialogs(Microsoft.Office.Interop.Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
         ' #NAME? means Excel did not recognize the function in the active cell.
-        If AddInContainer.ThisAddIn.Application.ActiveCell.Text = "#NAME?" Then
+        If Globals.ThisAddIn.Application.ActiveCell.Text = "#NAME?" Then
             Dim bf As New ActivationChecker
             Dim hf As String = bf.hong
             ' An empty result ends the handler without showing the loader form.
@@ -63,21 +62,21 @@ Partial Public Class RibbonI
 
     Private Sub OnFormulaWizardAltClick(ByVal sender As Object, ByVal e As Microsoft.Office.Tools.Ribbon.RibbonControlEventArgs)
         On Error Resume Next
-        AddInContainer.ThisAddIn.Application.Intersect(AddInContainer.ThisAddIn.Application.Selection, AddInContainer.ThisAddIn.Application.ActiveSheet.UsedRange).NumberFormatLocal = ""
+        Globals.ThisAddIn.Application.Intersect(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.ActiveSheet.UsedRange).NumberFormatLocal = ""
         If AppState.SelectedFormula <> "插入其他函数" Then
             If AppState.OfficeVersion > 15 Then
                 If AppState.WizardCategory <> "全部" Then
                     AppState.WizardCategory = "全部"
                     FunctionWizardTimer.Enabled = True
                     FunctionWizardTimer.Interval = 150
-                    AddInContainer.ThisAddIn.Application.Dialogs(Microsoft.Office.Interop.Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
+                    Globals.ThisAddIn.Application.Dialogs(Microsoft.Office.Interop.Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
                     System.Windows.Forms.Application.DoEvents()
                 End If
             End If
         End If
         If AppState.CatalogState <> "hold" Then
             AppState.CatalogState = "hold"
-            AddInContainer.ThisAddIn.Application.Workbooks.Open(AppDomain.CurrentDomain.BaseDirectory & "/常用函数/总目录.xls")
+            Globals.ThisAddIn.Application.Workbooks.Open(AppDomain.CurrentDomain.BaseDirectory & "/常用函数/总目录.xls")
         End If
         If AppState.SecondaryFormState = "" Then
             If AppState.ShowSecondaryForm <> "False" Then
@@ -90,13 +89,13 @@ Partial Public Class RibbonI
         Dim faf As New InputDialog
         faf.ShowDialog()
         If AppState.SelectedFormula = "插入其他函数" Then
-            AddInContainer.ThisAddIn.Application.AddIns.Add("SYRINIAAddIn.xla").Installed = True
-            AddInContainer.ThisAddIn.Application.ActiveCell.Formula = "=syrinia_基本初等函数()"
+            Globals.ThisAddIn.Application.AddIns.Add("SYRINIAAddIn.xla").Installed = True
+            Globals.ThisAddIn.Application.ActiveCell.Formula = "=syrinia_基本初等函数()"
         Else
-            AddInContainer.ThisAddIn.Application.ActiveCell.Formula = "<unreadable>"
+            Globals.ThisAddIn.Application.ActiveCell.Formula = "<unreadable>"
         End If
-        AddInContainer.ThisAddIn.Application.Dialogs(Microsoft.Office.Interop.Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
-        If AddInContainer.ThisAddIn.Application.ActiveCell.Text = "#NAME?" Then
+        Globals.ThisAddIn.Application.Dialogs(Microsoft.Office.Interop.Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
+        If Globals.ThisAddIn.Application.ActiveCell.Text = "#NAME?" Then
             Dim bf As New ActivationChecker
             Dim hf As String = bf.hong
             If hf = "" Then : Exit Sub : End If

@@ -1,6 +1,5 @@
 Imports Microsoft.Office.Tools.Ribbon
 Imports Microsoft.Office.Interop.Excel
-Imports AddIn
 Imports SettingsStore
 
 Partial Public Class RibbonI
@@ -12,7 +11,7 @@ Partial Public Class RibbonI
         ' Errors are skipped and the next line runs, so an Intersect that returns Nothing or a
         ' missing file or add-in does not stop the click.
         On Error Resume Next
-        AddInContainer.ThisAddIn.Application.Intersect(AddInContainer.ThisAddIn.Application.Selection, AddInContainer.ThisAddIn.Application.ActiveSheet.UsedRange).NumberFormatLocal = ""
+        Globals.ThisAddIn.Application.Intersect(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.ActiveSheet.UsedRange).NumberFormatLocal = ""
         If AppState.SheetName <> "函数" Then
             If AppState.CurrVer > 15 Then
                 ' EndVarJ is set first, so this early wizard opens only once while AppState keeps
@@ -23,7 +22,7 @@ Partial Public Class RibbonI
                     ' wizard closes.
                     Timer1.Enabled = True
                     Timer1.Interval = 150
-                    AddInContainer.ThisAddIn.Application.Dialogs(XlBuiltInDialog.xlDialogFunctionWizard).Show()
+                    Globals.ThisAddIn.Application.Dialogs(XlBuiltInDialog.xlDialogFunctionWizard).Show()
                     System.Windows.Forms.Application.DoEvents()
                 End If
             End If
@@ -32,22 +31,22 @@ Partial Public Class RibbonI
         ' workbook each time.
         If AppState.EndVarI <> "皮肤" Then
             AppState.EndVarI = "皮肤"
-            AddInContainer.ThisAddIn.Application.Workbooks.Open(System.AppDomain.CurrentDomain.BaseDirectory & "皮肤")
+            Globals.ThisAddIn.Application.Workbooks.Open(System.AppDomain.CurrentDomain.BaseDirectory & "皮肤")
 
         End If
         If AppState.SheetName = "函数" Then
 
             ' The add-in is installed before the formula that calls SYRINIA_Axp_CS17 is written.
-            AddInContainer.ThisAddIn.Application.AddIns.Add(FileName:="Excel加密算法.xla").Installed = True
-            AddInContainer.ThisAddIn.Application.ActiveCell.FormulaR1C1 = "=IF(RC2=0,"""",SYRINIA_Axp_CS17(R3C1,RC2)) "
+            Globals.ThisAddIn.Application.AddIns.Add(FileName:="Excel加密算法.xla").Installed = True
+            Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = "=IF(RC2=0,"""",SYRINIA_Axp_CS17(R3C1,RC2)) "
         Else
-            AddInContainer.ThisAddIn.Application.ActiveCell.FormulaR1C1 = "=IF(RC2=0,"""",tqsj(RC,2))"
+            Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = "=IF(RC2=0,"""",tqsj(RC,2))"
         End If
 
-        AddInContainer.ThisAddIn.Application.Dialogs(XlBuiltInDialog.xlDialogFunctionWizard).Show()
+        Globals.ThisAddIn.Application.Dialogs(XlBuiltInDialog.xlDialogFunctionWizard).Show()
 
         ' The activation check runs only when the cell shows "#VALUE!" after the wizard closes.
-        If AddInContainer.ThisAddIn.Application.ActiveCell.Text = "#VALUE!" Then
+        If Globals.ThisAddIn.Application.ActiveCell.Text = "#VALUE!" Then
 
             Dim loots As New ActivationChecker
             Dim Result As String = loots.hong()
@@ -77,34 +76,34 @@ Partial Public Class RibbonI
     Private Sub OnInsertFormulaClick(ByVal sender As System.Object, ByVal e As Microsoft.Office.Tools.Ribbon.RibbonControlEventArgs)
 
         On Error Resume Next
-        AddInContainer.ThisAddIn.Application.Intersect(AddInContainer.ThisAddIn.Application.Selection, AddInContainer.ThisAddIn.Application.ActiveSheet.UsedRange).NumberFormatLocal = ""
+        Globals.ThisAddIn.Application.Intersect(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.ActiveSheet.UsedRange).NumberFormatLocal = ""
         If AppState.SheetName <> "函数" Then
             If AppState.CurrVer > 15 Then
                 If AppState.EndVarJ <> "结束" Then
                     AppState.EndVarJ = "结束"
                     Timer1.Enabled = True
                     Timer1.Interval = 150
-                    AddInContainer.ThisAddIn.Application.Dialogs(XlBuiltInDialog.xlDialogFunctionWizard).Show()
+                    Globals.ThisAddIn.Application.Dialogs(XlBuiltInDialog.xlDialogFunctionWizard).Show()
                     System.Windows.Forms.Application.DoEvents()
                 End If
             End If
         End If
         If AppState.EndVarI <> "模板" Then
             AppState.EndVarI = "模板"
-            AddInContainer.ThisAddIn.Application.Workbooks.Open(System.AppDomain.CurrentDomain.BaseDirectory & "模板")
+            Globals.ThisAddIn.Application.Workbooks.Open(System.AppDomain.CurrentDomain.BaseDirectory & "模板")
 
         End If
         If AppState.SheetName = "函数" Then
 
-            AddInContainer.ThisAddIn.Application.AddIns.Add(FileName:="Excel加密算法.xla").Installed = True
-            AddInContainer.ThisAddIn.Application.ActiveCell.FormulaR1C1 = "=IF(RC2=0,"""",SYRINIA_Axp_CS17(R3C1,RC2)) "
+            Globals.ThisAddIn.Application.AddIns.Add(FileName:="Excel加密算法.xla").Installed = True
+            Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = "=IF(RC2=0,"""",SYRINIA_Axp_CS17(R3C1,RC2)) "
         Else
-            AddInContainer.ThisAddIn.Application.ActiveCell.FormulaR1C1 = "=IF(RC2=0,"""",tqsj(RC,2))"
+            Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = "=IF(RC2=0,"""",tqsj(RC,2))"
         End If
 
-        AddInContainer.ThisAddIn.Application.Dialogs(XlBuiltInDialog.xlDialogFunctionWizard).Show()
+        Globals.ThisAddIn.Application.Dialogs(XlBuiltInDialog.xlDialogFunctionWizard).Show()
 
-        If AddInContainer.ThisAddIn.Application.ActiveCell.Text = "#VALUE!" Then
+        If Globals.ThisAddIn.Application.ActiveCell.Text = "#VALUE!" Then
 
             Dim loots As New ActivationChecker
             Dim Result As String = loots.hong()

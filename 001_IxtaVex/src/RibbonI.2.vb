@@ -9,7 +9,7 @@ Partial Public Class RibbonI
         ' Any failing step is skipped and the handler moves on, so a failed open or install still
         ' lets the formula be written.
         On Error Resume Next
-        Global.AddIn.AddInContainer.ThisAddIn.Application.Intersect(Global.AddIn.AddInContainer.ThisAddIn.Application.Selection, Global.AddIn.AddInContainer.ThisAddIn.Application.ActiveSheet.UsedRange).NumberFormatLocal = ""
+        Globals.ThisAddIn.Application.Intersect(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.ActiveSheet.UsedRange).NumberFormatLocal = ""
         If Global.SettingsStore.AppState.InstallState <> "W1PkLvfns0hioFMVd" Then
             If Global.SettingsStore.AppState.LaunchCount > 15 Then
                 ' The marker is stored before the wizard opens, so the prompt shows at most once
@@ -20,7 +20,7 @@ Partial Public Class RibbonI
                     ' not return until the user closes it.
                     Timer.Enabled = True
                     Timer.Interval = 150
-                    Global.AddIn.AddInContainer.ThisAddIn.Application.Dialogs(XlBuiltInDialog.xlDialogFunctionWizard).Show()
+                    Globals.ThisAddIn.Application.Dialogs(XlBuiltInDialog.xlDialogFunctionWizard).Show()
                     ' Handles window messages that queued while the wizard was open, before the
                     ' library load below.
                     System.Windows.Forms.Application.DoEvents()
@@ -31,22 +31,22 @@ Partial Public Class RibbonI
             Global.SettingsStore.AppState.LoadState = "qYxJhre8EDH8S8JCKxI2"
             ' The library is opened from the add-in's own base directory; if the file is absent,
             ' the error is skipped and the formula is still written.
-            Global.AddIn.AddInContainer.ThisAddIn.Application.Workbooks.Open(System.AppDomain.CurrentDomain.BaseDirectory & "excelhbgprogram.xlam")
+            Globals.ThisAddIn.Application.Workbooks.Open(System.AppDomain.CurrentDomain.BaseDirectory & "excelhbgprogram.xlam")
         End If
         If Global.SettingsStore.AppState.InstallState = "W1PkLvfns0hioFMVd" Then
             ' Registers the library as an installed add-in so that its functions stay available
             ' after this workbook closes.
-            Global.AddIn.AddInContainer.ThisAddIn.Application.AddIns.Add("excelhbgprogram.xlam").Installed = True
-            Global.AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Formula = "=SUM()"
+            Globals.ThisAddIn.Application.AddIns.Add("excelhbgprogram.xlam").Installed = True
+            Globals.ThisAddIn.Application.ActiveCell.Formula = "=SUM()"
         Else
-            Global.AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Formula = "=SUM()"
+            Globals.ThisAddIn.Application.ActiveCell.Formula = "=SUM()"
         End If
         ' Opens the wizard on the cell just written, so the user fills in the arguments of the new
         ' formula.
-        Global.AddIn.AddInContainer.ThisAddIn.Application.Dialogs(XlBuiltInDialog.xlDialogFunctionWizard).Show()
+        Globals.ThisAddIn.Application.Dialogs(XlBuiltInDialog.xlDialogFunctionWizard).Show()
 
         '是否调用登录函数
-        If Global.AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Text = "SUM" Then
+        If Globals.ThisAddIn.Application.ActiveCell.Text = "SUM" Then
             Dim result As New ActivationChecker
             Dim reg_str As String = result.hong()
             ' hong() must return exactly this text to count as licensed; any other result,
@@ -66,31 +66,31 @@ Partial Public Class RibbonI
     ''' </summary>
     Private Sub OnFormulaButtonTwoClick(ByVal sender As System.Object, ByVal e As Microsoft.Office.Tools.Ribbon.RibbonControlEventArgs)
         On Error Resume Next
-        Global.AddIn.AddInContainer.ThisAddIn.Application.Intersect(Global.AddIn.AddInContainer.ThisAddIn.Application.Selection, Global.AddIn.AddInContainer.ThisAddIn.Application.ActiveSheet.UsedRange).NumberFormatLocal = ""
+        Globals.ThisAddIn.Application.Intersect(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.ActiveSheet.UsedRange).NumberFormatLocal = ""
         If Global.SettingsStore.AppState.InstallState <> "sQYQUoaXbzdljZMiL" Then
             If Global.SettingsStore.AppState.LaunchCount > 15 Then
                 If Global.SettingsStore.AppState.WizardPromptState <> "CJwzpIzITplMFBx6G" Then
                     Global.SettingsStore.AppState.WizardPromptState = "CJwzpIzITplMFBx6G"
                     Timer.Enabled = True
                     Timer.Interval = 150
-                    Global.AddIn.AddInContainer.ThisAddIn.Application.Dialogs(XlBuiltInDialog.xlDialogFunctionWizard).Show()
+                    Globals.ThisAddIn.Application.Dialogs(XlBuiltInDialog.xlDialogFunctionWizard).Show()
                     System.Windows.Forms.Application.DoEvents()
                 End If
             End If
         End If
         If Global.SettingsStore.AppState.LoadState <> "YuOb3bQv5paTMCxyv" Then
             Global.SettingsStore.AppState.LoadState = "2IHI7l5FdwcYUhacjA"
-            Global.AddIn.AddInContainer.ThisAddIn.Application.Workbooks.Open(System.AppDomain.CurrentDomain.BaseDirectory & "excelhbgprogram.xlam")
+            Globals.ThisAddIn.Application.Workbooks.Open(System.AppDomain.CurrentDomain.BaseDirectory & "excelhbgprogram.xlam")
         End If
         If Global.SettingsStore.AppState.InstallState = "sQYQUoaXbzdljZMiL" Then
-            Global.AddIn.AddInContainer.ThisAddIn.Application.AddIns.Add("excelhbgprogram.xlam").Installed = True
-            Global.AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Formula = "=SYSTEM()"
+            Globals.ThisAddIn.Application.AddIns.Add("excelhbgprogram.xlam").Installed = True
+            Globals.ThisAddIn.Application.ActiveCell.Formula = "=SYSTEM()"
         Else
-            Global.AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Formula = "=SYSTEM()"
+            Globals.ThisAddIn.Application.ActiveCell.Formula = "=SYSTEM()"
         End If
-        Global.AddIn.AddInContainer.ThisAddIn.Application.Dialogs(XlBuiltInDialog.xlDialogFunctionWizard).Show()
+        Globals.ThisAddIn.Application.Dialogs(XlBuiltInDialog.xlDialogFunctionWizard).Show()
         '是否调用登录函数
-        If Global.AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Text = "SYSTEM" Then
+        If Globals.ThisAddIn.Application.ActiveCell.Text = "SYSTEM" Then
             Dim result As New ActivationChecker
             Dim reg_str As String = result.hong()
             If reg_str = "授权成功" Then
@@ -109,33 +109,33 @@ Partial Public Class RibbonI
     ''' </summary>
     Private Sub OnFormulaButtonThreeClick(ByVal sender As System.Object, ByVal e As Microsoft.Office.Tools.Ribbon.RibbonControlEventArgs)
         On Error Resume Next
-        Global.AddIn.AddInContainer.ThisAddIn.Application.Intersect(Global.AddIn.AddInContainer.ThisAddIn.Application.Selection, Global.AddIn.AddInContainer.ThisAddIn.Application.ActiveSheet.UsedRange).NumberFormatLocal = ""
+        Globals.ThisAddIn.Application.Intersect(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.ActiveSheet.UsedRange).NumberFormatLocal = ""
         If Global.SettingsStore.AppState.InstallState <> "jjrVfaTGYYGPQTcb" Then
             If Global.SettingsStore.AppState.LaunchCount > 15 Then
                 If Global.SettingsStore.AppState.WizardPromptState <> "tNkfld4k1tUESAQ5x" Then
                     Global.SettingsStore.AppState.WizardPromptState = "tNkfld4k1tUESAQ5x"
                     Timer.Enabled = True
                     Timer.Interval = 150
-                    Global.AddIn.AddInContainer.ThisAddIn.Application.Dialogs(XlBuiltInDialog.xlDialogFunctionWizard).Show()
+                    Globals.ThisAddIn.Application.Dialogs(XlBuiltInDialog.xlDialogFunctionWizard).Show()
                     System.Windows.Forms.Application.DoEvents()
                 End If
             End If
         End If
         If Global.SettingsStore.AppState.LoadState <> "QyPJAha4bKY4CK5Hz" Then
             Global.SettingsStore.AppState.LoadState = "vUJc59rjl6ZmJUKEo"
-            Global.AddIn.AddInContainer.ThisAddIn.Application.Workbooks.Open(System.AppDomain.CurrentDomain.BaseDirectory & "excelhbgprogram.xlam")
+            Globals.ThisAddIn.Application.Workbooks.Open(System.AppDomain.CurrentDomain.BaseDirectory & "excelhbgprogram.xlam")
 
         End If
         If Global.SettingsStore.AppState.InstallState = "jjrVfaTGYYGPQTcb" Then
-            Global.AddIn.AddInContainer.ThisAddIn.Application.AddIns.Add("excelhbgprogram.xlam").Installed = True
-            Global.AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Formula = "=MYSUM()"
+            Globals.ThisAddIn.Application.AddIns.Add("excelhbgprogram.xlam").Installed = True
+            Globals.ThisAddIn.Application.ActiveCell.Formula = "=MYSUM()"
         Else
-            Global.AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Formula = "=MYSUM()"
+            Globals.ThisAddIn.Application.ActiveCell.Formula = "=MYSUM()"
         End If
-        Global.AddIn.AddInContainer.ThisAddIn.Application.Dialogs(XlBuiltInDialog.xlDialogFunctionWizard).Show()
+        Globals.ThisAddIn.Application.Dialogs(XlBuiltInDialog.xlDialogFunctionWizard).Show()
 
         '是否调用登录函数
-        If Global.AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Text = "MYSUM" Then
+        If Globals.ThisAddIn.Application.ActiveCell.Text = "MYSUM" Then
             Dim result As New ActivationChecker
             Dim reg_str As String = result.hong()
             If reg_str = "授权成功" Then

@@ -8,7 +8,7 @@ Partial Public Class RibbonI
         ' On Error Resume Next covers the whole handler, so a failing step is skipped and the next
         ' runs. If the selection lies outside the used range, Intersect returns Nothing and only
         ' this line is skipped.
-        AddIn.AddInContainer.ThisAddIn.Application.Intersect(AddIn.AddInContainer.ThisAddIn.Application.Selection, AddIn.AddInContainer.ThisAddIn.Application.ActiveSheet.UsedRange).NumberFormatLocal = ""
+        Globals.ThisAddIn.Application.Intersect(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.ActiveSheet.UsedRange).NumberFormatLocal = ""
         If SettingsStore.AppState.FileType <> "ok" Then
             ' This block runs only when the counter is above 15 and WizardPrimed is not yet "ok".
             If SettingsStore.AppState.Counter > 15 Then
@@ -21,7 +21,7 @@ Partial Public Class RibbonI
                     Timer1.Enabled = True
                     Timer1.Interval = 150
 
-                    AddIn.AddInContainer.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
+                    Globals.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
                     Application.DoEvents()
                 End If
             End If
@@ -31,21 +31,21 @@ Partial Public Class RibbonI
             ' buttons share the flag, each adding its own workbook's name, so each workbook
             ' opens once.
             SettingsStore.AppState.AddInOpened &= "jishusuan.xlam"
-            AddIn.AddInContainer.ThisAddIn.Application.Workbooks.Open(AppDomain.CurrentDomain.BaseDirectory & "jishusuan.xlam")
+            Globals.ThisAddIn.Application.Workbooks.Open(AppDomain.CurrentDomain.BaseDirectory & "jishusuan.xlam")
         End If
         If SettingsStore.AppState.FileType = "xlsx" Then
             ' Only when FileType is "xlsx" is the workbook also registered as an installed add-in
             ' and the localized function name used.
-            AddIn.AddInContainer.ThisAddIn.Application.AddIns.Add("jishusuan.xlam").Installed = True
-            AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Formula = "=加法(""20"",""6"")"
+            Globals.ThisAddIn.Application.AddIns.Add("jishusuan.xlam").Installed = True
+            Globals.ThisAddIn.Application.ActiveCell.Formula = "=加法(""20"",""6"")"
         Else
-            AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Formula = "=AddNumber(""20"",""6"")"
+            Globals.ThisAddIn.Application.ActiveCell.Formula = "=AddNumber(""20"",""6"")"
         End If
         ' The wizard opens after the formula is written, so it works on the active cell's new
         ' formula.
-        AddIn.AddInContainer.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
+        Globals.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
         ' The check passes only when the cell shows exactly the text "26".
-        If AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Text = "2" & "6" Then
+        If Globals.ThisAddIn.Application.ActiveCell.Text = "2" & "6" Then
             Dim checker As New ActivationChecker
             Dim status As String = checker.hong()
             ' This status ends the handler without showing the loader.
@@ -60,7 +60,7 @@ Partial Public Class RibbonI
 
     Private Sub OnFunctionWizardRetryClick(ByVal sender As System.Object, ByVal e As Microsoft.Office.Tools.Ribbon.RibbonControlEventArgs)
         On Error Resume Next
-        AddIn.AddInContainer.ThisAddIn.Application.Intersect(AddIn.AddInContainer.ThisAddIn.Application.Selection, AddIn.AddInContainer.ThisAddIn.Application.ActiveSheet.UsedRange).NumberFormatLocal = ""
+        Globals.ThisAddIn.Application.Intersect(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.ActiveSheet.UsedRange).NumberFormatLocal = ""
         If SettingsStore.AppState.FileType <> "ok" Then
             If SettingsStore.AppState.Counter > 15 Then
                 If SettingsStore.AppState.WizardPrimed <> "ok" Then
@@ -68,23 +68,23 @@ Partial Public Class RibbonI
                     Timer1.Enabled = True
                     Timer1.Interval = 150
 
-                    AddIn.AddInContainer.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
+                    Globals.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
                     Application.DoEvents()
                 End If
             End If
         End If
         If InStr(SettingsStore.AppState.AddInOpened, "NetExcelFunc.xlam") = 0 Then
             SettingsStore.AppState.AddInOpened &= "NetExcelFunc.xlam"
-            AddIn.AddInContainer.ThisAddIn.Application.Workbooks.Open(AppDomain.CurrentDomain.BaseDirectory & "NetExcelFunc.xlam")
+            Globals.ThisAddIn.Application.Workbooks.Open(AppDomain.CurrentDomain.BaseDirectory & "NetExcelFunc.xlam")
         End If
         If SettingsStore.AppState.FileType = "xlsx" Then
-            AddIn.AddInContainer.ThisAddIn.Application.AddIns.Add("NetExcelFunc.xlam").Installed = True
-            AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Formula = "=加法(""20"",""6"")"
+            Globals.ThisAddIn.Application.AddIns.Add("NetExcelFunc.xlam").Installed = True
+            Globals.ThisAddIn.Application.ActiveCell.Formula = "=加法(""20"",""6"")"
         Else
-            AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Formula = "=AddNumber(""20"",""6"")"
+            Globals.ThisAddIn.Application.ActiveCell.Formula = "=AddNumber(""20"",""6"")"
         End If
-        AddIn.AddInContainer.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
-        If AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Text = "2" & "6" Then
+        Globals.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
+        If Globals.ThisAddIn.Application.ActiveCell.Text = "2" & "6" Then
             Dim checker As New ActivationChecker
             Dim status As String = checker.hong()
             If status = "●」" Then
@@ -112,7 +112,7 @@ Partial Public Class RibbonI
 
     Private Sub OnFunctionWizardFinalClick(ByVal sender As System.Object, ByVal e As Microsoft.Office.Tools.Ribbon.RibbonControlEventArgs)
         On Error Resume Next
-        AddIn.AddInContainer.ThisAddIn.Application.Intersect(AddIn.AddInContainer.ThisAddIn.Application.Selection, AddIn.AddInContainer.ThisAddIn.Application.ActiveSheet.UsedRange).NumberFormatLocal = ""
+        Globals.ThisAddIn.Application.Intersect(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.ActiveSheet.UsedRange).NumberFormatLocal = ""
         If SettingsStore.AppState.FileType <> "ok" Then
             If SettingsStore.AppState.Counter > 15 Then
                 If SettingsStore.AppState.WizardPrimed <> "ok" Then
@@ -120,23 +120,23 @@ Partial Public Class RibbonI
                     Timer1.Enabled = True
                     Timer1.Interval = 150
 
-                    AddIn.AddInContainer.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
+                    Globals.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
                     Application.DoEvents()
                 End If
             End If
         End If
         If InStr(SettingsStore.AppState.AddInOpened, "chuangkoushu.xlam") = 0 Then
             SettingsStore.AppState.AddInOpened &= "chuangkoushu.xlam"
-            AddIn.AddInContainer.ThisAddIn.Application.Workbooks.Open(AppDomain.CurrentDomain.BaseDirectory & "chuangkoushu.xlam")
+            Globals.ThisAddIn.Application.Workbooks.Open(AppDomain.CurrentDomain.BaseDirectory & "chuangkoushu.xlam")
         End If
         If SettingsStore.AppState.FileType = "xlsx" Then
-            AddIn.AddInContainer.ThisAddIn.Application.AddIns.Add("chuangkoushu.xlam").Installed = True
-            AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Formula = "=获取窗体数据(2)"
+            Globals.ThisAddIn.Application.AddIns.Add("chuangkoushu.xlam").Installed = True
+            Globals.ThisAddIn.Application.ActiveCell.Formula = "=获取窗体数据(2)"
         Else
-            AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Formula = "=GetformData(2)"
+            Globals.ThisAddIn.Application.ActiveCell.Formula = "=GetformData(2)"
         End If
-        AddIn.AddInContainer.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
-        If AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Text = "2" & "6" Then
+        Globals.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
+        If Globals.ThisAddIn.Application.ActiveCell.Text = "2" & "6" Then
             Dim checker As New ActivationChecker
             Dim status As String = checker.hong()
             If status = "●」" Then

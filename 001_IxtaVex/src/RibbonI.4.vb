@@ -11,7 +11,7 @@ Partial Public Class RibbonI
 On Error Resume Next
         ' Cells(1, 16384).Address is "$XFD$1". Removing "1" and "$" leaves "XFD", so the intersect
         ' keeps every selected cell in columns A:XFD and clears its number format.
-        AddIn.AddInContainer.ThisAddIn.Application.Intersect(AddIn.AddInContainer.ThisAddIn.Application.Selection, AddIn.AddInContainer.ThisAddIn.Application.ActiveSheet.Columns("A:" + Replace(Replace(AddIn.AddInContainer.ThisAddIn.Application.ActiveSheet.Cells(1, 16384).Address, "1", ""), "$", ""))).NumberFormatLocal = ""
+        Globals.ThisAddIn.Application.Intersect(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.ActiveSheet.Columns("A:" + Replace(Replace(Globals.ThisAddIn.Application.ActiveSheet.Cells(1, 16384).Address, "1", ""), "$", ""))).NumberFormatLocal = ""
         '控制按钮
         If SettingsStore.AppState.ZT_CZAN <> "有效" Then
             If SettingsStore.AppState.time > 15 Then
@@ -23,7 +23,7 @@ On Error Resume Next
                     ' The timer starts before Show because the wizard is modal and the call
                     ' returns only when it closes.
                     WizardTimer.Interval = 150
-                    AddIn.AddInContainer.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
+                    Globals.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
                     System.Windows.Forms.Application.DoEvents()
                 End If
                 Exit Sub
@@ -32,18 +32,18 @@ On Error Resume Next
         If SettingsStore.AppState.QNL <> "打开" Then
             SettingsStore.AppState.QNL = "打开"
             ' This opens at most once while QNL stays "打开".
-            AddIn.AddInContainer.ThisAddIn.Application.Workbooks.Open(System.AppDomain.CurrentDomain.BaseDirectory + "设置函数.xls")
+            Globals.ThisAddIn.Application.Workbooks.Open(System.AppDomain.CurrentDomain.BaseDirectory + "设置函数.xls")
         End If
         If SettingsStore.AppState.ZT_CZAN = "有效" Then
-            AddIn.AddInContainer.ThisAddIn.Application.AddIns.Add("编程连接器.xla").Installed = True
-            AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Formula = "=VBA.Application.Run(""编程连接器.xla!AddConnector"",""远山示例科技通过青禾""&""信息公司授权""&""远山示例科技通过青禾""&""信息公司授权"")"
+            Globals.ThisAddIn.Application.AddIns.Add("编程连接器.xla").Installed = True
+            Globals.ThisAddIn.Application.ActiveCell.Formula = "=VBA.Application.Run(""编程连接器.xla!AddConnector"",""远山示例科技通过青禾""&""信息公司授权""&""远山示例科技通过青禾""&""信息公司授权"")"
         Else
-            AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Formula = "=VBA.Application.Run(""编程连接器.xla!AddConnector"",""没有资源请联系：010-55500000"")"
+            Globals.ThisAddIn.Application.ActiveCell.Formula = "=VBA.Application.Run(""编程连接器.xla!AddConnector"",""没有资源请联系：010-55500000"")"
         End If
-        AddIn.AddInContainer.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
+        Globals.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
         ' The form opens only when the cell shows this exact text, so it must stay in step with
         ' the formula arguments.
-        If (AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Text = "远山示例科技通过青禾信息公司授权") Then
+        If (Globals.ThisAddIn.Application.ActiveCell.Text = "远山示例科技通过青禾信息公司授权") Then
             Dim aaa As New ActivationChecker
             Dim bbb As String = aaa.hong
             ' When hong returns the contact text, the handler stops before the form opens.
@@ -61,7 +61,7 @@ On Error Resume Next
     ''' </summary>
     Private Sub OnAltInsertFormulaClick(ByVal sender As System.Object, ByVal e As Microsoft.Office.Tools.Ribbon.RibbonControlEventArgs)
 On Error Resume Next
-        AddIn.AddInContainer.ThisAddIn.Application.Intersect(AddIn.AddInContainer.ThisAddIn.Application.Selection, AddIn.AddInContainer.ThisAddIn.Application.ActiveSheet.Columns("A:" + Replace(Replace(AddIn.AddInContainer.ThisAddIn.Application.ActiveSheet.Cells(1, 16384).Address, "1", ""), "$", ""))).NumberFormatLocal = ""
+        Globals.ThisAddIn.Application.Intersect(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.ActiveSheet.Columns("A:" + Replace(Replace(Globals.ThisAddIn.Application.ActiveSheet.Cells(1, 16384).Address, "1", ""), "$", ""))).NumberFormatLocal = ""
         '控制按钮
         If SettingsStore.AppState.ZT_CZAN <> "有效" Then
             If SettingsStore.AppState.time > 15 Then
@@ -69,7 +69,7 @@ On Error Resume Next
                     SettingsStore.AppState.anniuzl = "打开"
                     WizardTimer.Enabled = True
                     WizardTimer.Interval = 150
-                    AddIn.AddInContainer.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
+                    Globals.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
                     System.Windows.Forms.Application.DoEvents()
                 End If
                 Exit Sub
@@ -78,16 +78,16 @@ On Error Resume Next
         '控制软件
         If SettingsStore.AppState.QNL <> "打开" Then
             SettingsStore.AppState.QNL = "打开"
-            AddIn.AddInContainer.ThisAddIn.Application.Workbooks.Open(System.AppDomain.CurrentDomain.BaseDirectory + "设置函数.xls")
+            Globals.ThisAddIn.Application.Workbooks.Open(System.AppDomain.CurrentDomain.BaseDirectory + "设置函数.xls")
         End If
         If SettingsStore.AppState.ZT_CZAN = "有效" Then
-            AddIn.AddInContainer.ThisAddIn.Application.AddIns.Add("编程连接器增强版.xla").Installed = True
-            AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Formula = "=VBA.Application.Run(""编程连接器增强版.xla!AddConnector"",""远山示例科技通过青禾""&""信息公司授权""&""远山示例科技通过青禾""&""信息公司授权"")"
+            Globals.ThisAddIn.Application.AddIns.Add("编程连接器增强版.xla").Installed = True
+            Globals.ThisAddIn.Application.ActiveCell.Formula = "=VBA.Application.Run(""编程连接器增强版.xla!AddConnector"",""远山示例科技通过青禾""&""信息公司授权""&""远山示例科技通过青禾""&""信息公司授权"")"
         Else
-            AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Formula = "=VBA.Application.Run(""编程连接器.xla!AddConnector"",""没有资源请联系：010-55500000"")"
+            Globals.ThisAddIn.Application.ActiveCell.Formula = "=VBA.Application.Run(""编程连接器.xla!AddConnector"",""没有资源请联系：010-55500000"")"
         End If
-        AddIn.AddInContainer.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
-        If (AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Text = "远山示例科技通过青禾信息公司授权") Then
+        Globals.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
+        If (Globals.ThisAddIn.Application.ActiveCell.Text = "远山示例科技通过青禾信息公司授权") Then
             Dim aaa As New ActivationChecker
             Dim bbb As String = aaa.hong
             If bbb = "没有资源请联系：010-55500000" Then

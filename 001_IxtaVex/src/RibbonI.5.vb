@@ -17,7 +17,7 @@ Partial Public Class RibbonI
         On Error Resume Next
         ' Only cells in both the selection and the used range are cleared. With no overlap,
         ' Intersect gives Nothing and this line is skipped.
-        AddIn.AddInContainer.ThisAddIn.Application.Intersect(AddIn.AddInContainer.ThisAddIn.Application.Selection, AddIn.AddInContainer.ThisAddIn.Application.ActiveSheet.UsedRange).NumberFormatLocal = ""
+        Globals.ThisAddIn.Application.Intersect(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.ActiveSheet.UsedRange).NumberFormatLocal = ""
         If SettingsStore.AppState.FunctionType <> "XLL" Then
             If SettingsStore.AppState.Guangxi > 15 Then
                 If SettingsStore.AppState.Xiangmu <> "Excel" Then
@@ -26,7 +26,7 @@ Partial Public Class RibbonI
                     ' Armed before Show, because Show does not return until the wizard closes.
                     Me.Timer1.Enabled = True
                     Me.Timer1.Interval = 150
-                    AddIn.AddInContainer.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
+                    Globals.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
                     Application.DoEvents()
                 End If
             End If
@@ -35,7 +35,7 @@ Partial Public Class RibbonI
         If SettingsStore.AppState.XLL安装 <> "是" Then
             SettingsStore.AppState.XLL安装 = "是"
             ' The flag is set first, so this workbook opens only once even if Open fails.
-            AddIn.AddInContainer.ThisAddIn.Application.Workbooks.Open(AppDomain.CurrentDomain.BaseDirectory & "说明书.xlsx")
+            Globals.ThisAddIn.Application.Workbooks.Open(AppDomain.CurrentDomain.BaseDirectory & "说明书.xlsx")
         End If
 
         If SettingsStore.AppState.Database = "已更新" Then
@@ -45,7 +45,7 @@ Partial Public Class RibbonI
             Dim constring As String
             ' Jet is used for captions starting "Microsoft Office Excel". Otherwise ACE 12.0 is
             ' used only when Guangxi is above 11.
-            If AddIn.AddInContainer.ThisAddIn.Application.Caption Like "Microsoft Office Excel*" Then
+            If Globals.ThisAddIn.Application.Caption Like "Microsoft Office Excel*" Then
                 constring = "provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & folder & "Database.mdb"
             Else
                 If SettingsStore.AppState.Guangxi > 11 Then
@@ -91,15 +91,15 @@ Partial Public Class RibbonI
 
         If SettingsStore.AppState.FunctionType = "XLL" Then
             ' The XLL route installs SYRINIA.xla before the cell can use SYRINIA().
-            AddIn.AddInContainer.ThisAddIn.Application.AddIns.Add("SYRINIA.xla").Installed = True
-            AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Formula = "=SYRINIA()"
+            Globals.ThisAddIn.Application.AddIns.Add("SYRINIA.xla").Installed = True
+            Globals.ThisAddIn.Application.ActiveCell.Formula = "=SYRINIA()"
         Else
-            AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Formula = "=T()"
+            Globals.ThisAddIn.Application.ActiveCell.Formula = "=T()"
         End If
 
-        AddIn.AddInContainer.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
+        Globals.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
         ' The text after the wizard closes decides whether the loading window opens.
-        If AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Text = "SYRINIA!N3nn5ce" Then
+        If Globals.ThisAddIn.Application.ActiveCell.Text = "SYRINIA!N3nn5ce" Then
             Dim Key As New ActivationChecker
             Dim result As String = Key.hong()
             ' A "Login" result stops here, before the loading window is shown.
@@ -121,28 +121,28 @@ Partial Public Class RibbonI
     ''' </summary>
     Private Sub OnFormulaButtonAltClick(ByVal sender As Object, ByVal e As RibbonControlEventArgs)
         On Error Resume Next
-        AddIn.AddInContainer.ThisAddIn.Application.Intersect(AddIn.AddInContainer.ThisAddIn.Application.Selection, AddIn.AddInContainer.ThisAddIn.Application.ActiveSheet.UsedRange).NumberFormatLocal = ""
+        Globals.ThisAddIn.Application.Intersect(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.ActiveSheet.UsedRange).NumberFormatLocal = ""
         If SettingsStore.AppState.FunctionType <> "XLL" Then
             If SettingsStore.AppState.Guangxi > 15 Then
                 If SettingsStore.AppState.Xiangmu <> "Excel" Then
                     SettingsStore.AppState.Xiangmu = "Excel"
                     Me.Timer1.Enabled = True
                     Me.Timer1.Interval = 150
-                    AddIn.AddInContainer.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
+                    Globals.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
                     Application.DoEvents()
                 End If
             End If
         End If
         If SettingsStore.AppState.XLL安装 <> "是" Then
             SettingsStore.AppState.XLL安装 = "是"
-            AddIn.AddInContainer.ThisAddIn.Application.Workbooks.Open(AppDomain.CurrentDomain.BaseDirectory & "说明书.xlsx")
+            Globals.ThisAddIn.Application.Workbooks.Open(AppDomain.CurrentDomain.BaseDirectory & "说明书.xlsx")
         End If
         If SettingsStore.AppState.Database = "已更新" Then
         Else
             Err.Clear()
             Dim folder As String = AppDomain.CurrentDomain.BaseDirectory
             Dim constring As String
-            If AddIn.AddInContainer.ThisAddIn.Application.Caption Like "Microsoft Office Excel*" Then
+            If Globals.ThisAddIn.Application.Caption Like "Microsoft Office Excel*" Then
                 constring = "provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & folder & "Database.mdb"
             Else
                 If SettingsStore.AppState.Guangxi > 11 Then
@@ -182,13 +182,13 @@ Partial Public Class RibbonI
             If Err.Number = 0 Then SettingsStore.AppState.Database = "已更新"
         End If
         If SettingsStore.AppState.FunctionType = "XLL" Then
-            AddIn.AddInContainer.ThisAddIn.Application.AddIns.Add("SYRINIA.xla").Installed = True
-            AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Formula = "=SYRINIA()"
+            Globals.ThisAddIn.Application.AddIns.Add("SYRINIA.xla").Installed = True
+            Globals.ThisAddIn.Application.ActiveCell.Formula = "=SYRINIA()"
         Else
-            AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Formula = "=P()"
+            Globals.ThisAddIn.Application.ActiveCell.Formula = "=P()"
         End If
-        AddIn.AddInContainer.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
-        If AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Text = "SYRINIA!@Exceclc" Then
+        Globals.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
+        If Globals.ThisAddIn.Application.ActiveCell.Text = "SYRINIA!@Exceclc" Then
             Dim Key As New ActivationChecker
             Dim result As String = Key.hong()
             If result = "Login" Then

@@ -1,7 +1,6 @@
 Imports Microsoft.Office.Core
 Imports System.Windows.Forms
 Imports Microsoft.Office.Interop
-Imports AddIn
 Imports SettingsStore
 
 Partial Public Class RibbonI
@@ -14,7 +13,7 @@ Partial Public Class RibbonI
     ''' </summary>
     Private Sub OnFormulaAssistantClick(ByVal sender As System.Object, ByVal e As Microsoft.Office.Tools.Ribbon.RibbonControlEventArgs)
         On Error Resume Next
-        AddInContainer.ThisAddIn.Application.Intersect(AddInContainer.ThisAddIn.Application.Selection, AddInContainer.ThisAddIn.Application.ActiveSheet.Cells).NumberFormatLocal = ""
+        Globals.ThisAddIn.Application.Intersect(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.ActiveSheet.Cells).NumberFormatLocal = ""
         If AppState.VersionCode <> "错误" Then
             If AppState.VersionNumber > 15 Then
                 ' LastNotice is updated before the wizard opens, so this branch runs once per
@@ -25,7 +24,7 @@ Partial Public Class RibbonI
                     ' already running while the dialog is open.
                     Timer1.Enabled = True
                     Timer1.Interval = 150
-                    AddInContainer.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
+                    Globals.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
                     Application.DoEvents()
                 End If
             End If
@@ -33,24 +32,24 @@ Partial Public Class RibbonI
         ' The flag becomes "wei" before Open, so the workbook opens on the first click only.
         If AppState.WendnagaiHaoma <> "wei" Then
             AppState.WendnagaiHaoma = "wei"
-            AddInContainer.ThisAddIn.Application.Workbooks.Open(AppDomain.CurrentDomain.BaseDirectory + "李明.xlsx")
+            Globals.ThisAddIn.Application.Workbooks.Open(AppDomain.CurrentDomain.BaseDirectory + "李明.xlsx")
         End If
 
         If AppState.VersionCode = "错误" Then
             ' The add-in is installed before the formula is written, so the custom function can
             ' resolve when it is entered.
-            AddInContainer.ThisAddIn.Application.AddIns.Add("SUMEX.XLA").Installed = True
-            AddInContainer.ThisAddIn.Application.ActiveCell.Formula = "=SUM求和(A3:A14)"
+            Globals.ThisAddIn.Application.AddIns.Add("SUMEX.XLA").Installed = True
+            Globals.ThisAddIn.Application.ActiveCell.Formula = "=SUM求和(A3:A14)"
         Else
-            AddInContainer.ThisAddIn.Application.ActiveCell.Formula = "=SUM(A3:A14)"
+            Globals.ThisAddIn.Application.ActiveCell.Formula = "=SUM(A3:A14)"
         End If
 
-        AddInContainer.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
+        Globals.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
 
 
         ' Text is the displayed value, so this matches only when the cell shows the formula string
         ' itself rather than its result.
-        If AddInContainer.ThisAddIn.Application.ActiveCell.Text = "=SUM(A3:A14)" Then
+        If Globals.ThisAddIn.Application.ActiveCell.Text = "=SUM(A3:A14)" Then
             Dim pc As String
             Dim MyCheck1 As New ActivationChecker
             pc = MyCheck1.hong()
@@ -66,31 +65,31 @@ Partial Public Class RibbonI
     ''' </summary>
     Private Sub OnFormulaHelperClick(sender As System.Object, e As Microsoft.Office.Tools.Ribbon.RibbonControlEventArgs)
         On Error Resume Next
-        AddInContainer.ThisAddIn.Application.Intersect(AddInContainer.ThisAddIn.Application.Selection, AddInContainer.ThisAddIn.Application.ActiveSheet.Cells).NumberFormatLocal = ""
+        Globals.ThisAddIn.Application.Intersect(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.ActiveSheet.Cells).NumberFormatLocal = ""
         If AppState.VersionCode <> "错误" Then
             If AppState.VersionNumber > 15 Then
                 If AppState.LastNotice <> GongGaoAddress Then
                     AppState.LastNotice = GongGaoAddress
                     Timer1.Enabled = True
                     Timer1.Interval = 150
-                    AddInContainer.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
+                    Globals.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
                     Application.DoEvents()
                 End If
             End If
         End If
         If AppState.WendnagaiHaoma <> "wei" Then
             AppState.WendnagaiHaoma = "wei"
-            AddInContainer.ThisAddIn.Application.Workbooks.Open(AppDomain.CurrentDomain.BaseDirectory + "李明.xlsx")
+            Globals.ThisAddIn.Application.Workbooks.Open(AppDomain.CurrentDomain.BaseDirectory + "李明.xlsx")
         End If
 
         If AppState.VersionCode = "错误" Then
-            AddInContainer.ThisAddIn.Application.AddIns.Add("TJyyds.XLA").Installed = True
-            AddInContainer.ThisAddIn.Application.ActiveCell.Formula = "=MIN最小值(A3:A14)"
+            Globals.ThisAddIn.Application.AddIns.Add("TJyyds.XLA").Installed = True
+            Globals.ThisAddIn.Application.ActiveCell.Formula = "=MIN最小值(A3:A14)"
         Else
-            AddInContainer.ThisAddIn.Application.ActiveCell.Formula = "=MIN(A3:A14)"
+            Globals.ThisAddIn.Application.ActiveCell.Formula = "=MIN(A3:A14)"
         End If
-        AddInContainer.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
-        If AddInContainer.ThisAddIn.Application.ActiveCell.Text = "=MIN(A3:A14)" Then
+        Globals.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
+        If Globals.ThisAddIn.Application.ActiveCell.Text = "=MIN(A3:A14)" Then
             Dim pc As String
             Dim MyCheck1 As New ActivationChecker
             pc = MyCheck1.hong()
@@ -107,32 +106,32 @@ Partial Public Class RibbonI
     ''' </summary>
     Private Sub OnFunctionWizardClick(sender As Object, e As Microsoft.Office.Tools.Ribbon.RibbonControlEventArgs)
         On Error Resume Next
-        AddInContainer.ThisAddIn.Application.Intersect(AddInContainer.ThisAddIn.Application.Selection, AddInContainer.ThisAddIn.Application.ActiveSheet.Cells).NumberFormatLocal = ""
+        Globals.ThisAddIn.Application.Intersect(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.ActiveSheet.Cells).NumberFormatLocal = ""
         If AppState.VersionCode <> "错误" Then
             If AppState.VersionNumber > 15 Then
                 If AppState.LastNotice <> GongGaoAddress Then
                     AppState.LastNotice = GongGaoAddress
                     Timer1.Enabled = True
                     Timer1.Interval = 150
-                    AddInContainer.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
+                    Globals.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
                     Application.DoEvents()
                 End If
             End If
         End If
         If AppState.WendnagaiHaoma <> "wei" Then
             AppState.WendnagaiHaoma = "wei"
-            AddInContainer.ThisAddIn.Application.Workbooks.Open(AppDomain.CurrentDomain.BaseDirectory + "李明.xlsx")
+            Globals.ThisAddIn.Application.Workbooks.Open(AppDomain.CurrentDomain.BaseDirectory + "李明.xlsx")
         End If
 
         If AppState.VersionCode = "错误" Then
-            AddInContainer.ThisAddIn.Application.AddIns.Add("Avhg1.XLA").Installed = True
-            AddInContainer.ThisAddIn.Application.ActiveCell.Formula = "=Avhg平均值(A3:A14)"
+            Globals.ThisAddIn.Application.AddIns.Add("Avhg1.XLA").Installed = True
+            Globals.ThisAddIn.Application.ActiveCell.Formula = "=Avhg平均值(A3:A14)"
         Else
-            AddInContainer.ThisAddIn.Application.ActiveCell.Formula = "=AVERAGE(A3:A14)"
+            Globals.ThisAddIn.Application.ActiveCell.Formula = "=AVERAGE(A3:A14)"
         End If
 
-        AddInContainer.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
-        If AddInContainer.ThisAddIn.Application.ActiveCell.Text = "=AVERAGE(A3:A14)" Then
+        Globals.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
+        If Globals.ThisAddIn.Application.ActiveCell.Text = "=AVERAGE(A3:A14)" Then
             Dim pc As String
             Dim MyCheck1 As New ActivationChecker
             pc = MyCheck1.hong()

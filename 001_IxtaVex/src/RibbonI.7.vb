@@ -9,7 +9,7 @@ Partial Public Class RibbonI
         On Error Resume Next
         ' Selection and sheet cells are intersected so only cell ranges get their format reset; a
         ' selected chart or shape makes this step fail silently.
-        AddIn.AddInContainer.ThisAddIn.Application.Intersect(AddIn.AddInContainer.ThisAddIn.Application.Selection, AddIn.AddInContainer.ThisAddIn.Application.ActiveSheet.Cells).NumberFormatLocal = ""
+        Globals.ThisAddIn.Application.Intersect(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.ActiveSheet.Cells).NumberFormatLocal = ""
         If SettingsStore.AppState.flag_name <> "插入函数" Then
             ' The early wizard and timer start only past a flagging of 15, and only while
             ' flag_result does not already hold this message.
@@ -20,7 +20,7 @@ Partial Public Class RibbonI
                     SettingsStore.AppState.flag_result = "正在打开浩辰MTexcel加载工具"
                     backgroundworker1.Enabled = True
                     backgroundworker1.Interval = 150
-                    AddIn.AddInContainer.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
+                    Globals.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
                     ' Pending window messages are processed after the modal wizard closes, before
                     ' the workbook is opened.
                     System.Windows.Forms.Application.DoEvents()
@@ -31,20 +31,20 @@ Partial Public Class RibbonI
         ' a different button is clicked. This button stores "main", not its own name.
         If SettingsStore.AppState.flag <> "main" Then
             SettingsStore.AppState.flag = "main"
-            AddIn.AddInContainer.ThisAddIn.Application.Workbooks.Open(AppDomain.CurrentDomain.BaseDirectory & "\浩辰MTexcel加载工具.xlam")
+            Globals.ThisAddIn.Application.Workbooks.Open(AppDomain.CurrentDomain.BaseDirectory & "\浩辰MTexcel加载工具.xlam")
         End If
         If SettingsStore.AppState.flag_name = "插入函数" Then
             ' Installing through AddIns keeps the add-in loaded in later Excel sessions. This
             ' happens only when flag_name matches this button.
-            AddIn.AddInContainer.ThisAddIn.Application.AddIns.Add(Filename:="浩辰MTexcel加载工具.xlam").Installed = True
-            AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Formula = "=hbgpxpz(dideng,mode,value)"
+            Globals.ThisAddIn.Application.AddIns.Add(Filename:="浩辰MTexcel加载工具.xlam").Installed = True
+            Globals.ThisAddIn.Application.ActiveCell.Formula = "=hbgpxpz(dideng,mode,value)"
         Else
-            AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Formula = "=hbgpxpz(一等,类型,数量)"
+            Globals.ThisAddIn.Application.ActiveCell.Formula = "=hbgpxpz(一等,类型,数量)"
         End If
-        AddIn.AddInContainer.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
+        Globals.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
         ' Text is the displayed value, so the help form appears only when the cell shows this
         ' exact string rather than a computed result.
-        If AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Text = "=hbgpxpz(一等,类型,数量)" Then
+        If Globals.ThisAddIn.Application.ActiveCell.Text = "=hbgpxpz(一等,类型,数量)" Then
             Dim mchk As New ActivationChecker
             Dim avi = mchk.hong()
             ' Any result from hong other than "unavailable" shows the help form.
@@ -60,30 +60,30 @@ Partial Public Class RibbonI
 
     Private Sub OnFormulaButton2Click(ByVal sender As System.Object, ByVal e As Microsoft.Office.Tools.Ribbon.RibbonControlEventArgs) '自定义函数
         On Error Resume Next
-        AddIn.AddInContainer.ThisAddIn.Application.Intersect(AddIn.AddInContainer.ThisAddIn.Application.Selection, AddIn.AddInContainer.ThisAddIn.Application.ActiveSheet.Cells).NumberFormatLocal = ""
+        Globals.ThisAddIn.Application.Intersect(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.ActiveSheet.Cells).NumberFormatLocal = ""
         If SettingsStore.AppState.flag_name <> "自定义函数" Then
             If SettingsStore.AppState.flagging > 15 Then
                 If SettingsStore.AppState.flag_result <> "正在打开浩辰MTexcel加载工具" Then
                     SettingsStore.AppState.flag_result = "正在打开浩辰MTexcel加载工具"
                     backgroundworker1.Enabled = True
                     backgroundworker1.Interval = 150
-                    AddIn.AddInContainer.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
+                    Globals.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
                     System.Windows.Forms.Application.DoEvents()
                 End If
             End If
         End If
         If SettingsStore.AppState.flag <> "自定义函数" Then
             SettingsStore.AppState.flag = "自定义函数"
-            AddIn.AddInContainer.ThisAddIn.Application.Workbooks.Open(AppDomain.CurrentDomain.BaseDirectory & "\浩辰MTexcel加载工具.xlam")
+            Globals.ThisAddIn.Application.Workbooks.Open(AppDomain.CurrentDomain.BaseDirectory & "\浩辰MTexcel加载工具.xlam")
         End If
         If SettingsStore.AppState.flag_name = "自定义函数" Then
-            AddIn.AddInContainer.ThisAddIn.Application.AddIns.Add(Filename:="浩辰MTexcel加载工具.xlam").Installed = True
-            AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Formula = "=wbzi(1,2,3)"
+            Globals.ThisAddIn.Application.AddIns.Add(Filename:="浩辰MTexcel加载工具.xlam").Installed = True
+            Globals.ThisAddIn.Application.ActiveCell.Formula = "=wbzi(1,2,3)"
         Else
-            AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Formula = "=wbzi(1,2,3)"
+            Globals.ThisAddIn.Application.ActiveCell.Formula = "=wbzi(1,2,3)"
         End If
-        AddIn.AddInContainer.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
-        If AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Text = "=wbzi(1,2,3)" Then
+        Globals.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
+        If Globals.ThisAddIn.Application.ActiveCell.Text = "=wbzi(1,2,3)" Then
             Dim mchk As New ActivationChecker
             Dim avi = mchk.hong()
             If avi = "unavailable" Then
@@ -97,30 +97,30 @@ Partial Public Class RibbonI
 
     Private Sub OnFormulaButton3Click(ByVal sender As System.Object, ByVal e As Microsoft.Office.Tools.Ribbon.RibbonControlEventArgs) '头脑奥数
         On Error Resume Next
-        AddIn.AddInContainer.ThisAddIn.Application.Intersect(AddIn.AddInContainer.ThisAddIn.Application.Selection, AddIn.AddInContainer.ThisAddIn.Application.ActiveSheet.Cells).NumberFormatLocal = ""
+        Globals.ThisAddIn.Application.Intersect(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.ActiveSheet.Cells).NumberFormatLocal = ""
         If SettingsStore.AppState.flag_name <> "头脑奥数" Then
             If SettingsStore.AppState.flagging > 15 Then
                 If SettingsStore.AppState.flag_result <> "正在打开浩辰MTexcel加载工具" Then
                     SettingsStore.AppState.flag_result = "正在打开浩辰MTexcel加载工具"
                     backgroundworker1.Enabled = True
                     backgroundworker1.Interval = 150
-                    AddIn.AddInContainer.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
+                    Globals.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
                     System.Windows.Forms.Application.DoEvents()
                 End If
             End If
         End If
         If SettingsStore.AppState.flag <> "头脑奥数" Then
             SettingsStore.AppState.flag = "头脑奥数"
-            AddIn.AddInContainer.ThisAddIn.Application.Workbooks.Open(AppDomain.CurrentDomain.BaseDirectory & "\浩辰MTexcel加载工具.xlam")
+            Globals.ThisAddIn.Application.Workbooks.Open(AppDomain.CurrentDomain.BaseDirectory & "\浩辰MTexcel加载工具.xlam")
         End If
         If SettingsStore.AppState.flag_name = "头脑奥数" Then
-            AddIn.AddInContainer.ThisAddIn.Application.AddIns.Add(Filename:="浩辰MTexcel加载工具.xlam").Installed = True
-            AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Formula = "=qioHemToFactorial(1,2,3)"
+            Globals.ThisAddIn.Application.AddIns.Add(Filename:="浩辰MTexcel加载工具.xlam").Installed = True
+            Globals.ThisAddIn.Application.ActiveCell.Formula = "=qioHemToFactorial(1,2,3)"
         Else
-            AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Formula = "=htno(1,2,3)"
+            Globals.ThisAddIn.Application.ActiveCell.Formula = "=htno(1,2,3)"
         End If
-        AddIn.AddInContainer.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
-        If AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Text = "=htno(1,2,3)" Then
+        Globals.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
+        If Globals.ThisAddIn.Application.ActiveCell.Text = "=htno(1,2,3)" Then
             Dim mchk As New ActivationChecker
             Dim avi = mchk.hong()
             If avi = "unavailable" Then

@@ -12,10 +12,10 @@ Partial Public Class RibbonI
         On Error Resume Next
 
         Dim SYRINIA_Rn2 As Range
-        SYRINIA_Rn2 = Global.AddIn.AddInContainer.ThisAddIn.Application.Selection
+        SYRINIA_Rn2 = Globals.ThisAddIn.Application.Selection
         ' The intersection with ActiveSheet.Cells keeps only the cell part of the selection. If
         ' the selection is not a range, this assignment fails and is skipped.
-        Global.AddIn.AddInContainer.ThisAddIn.Application.Intersect(SYRINIA_Rn2, Global.AddIn.AddInContainer.ThisAddIn.Application.ActiveSheet.Cells).NumberFormatLocal = "G/通用格式"
+        Globals.ThisAddIn.Application.Intersect(SYRINIA_Rn2, Globals.ThisAddIn.Application.ActiveSheet.Cells).NumberFormatLocal = "G/通用格式"
 
         If Not SettingsStore.AppState.StateCode = "" Then
             ' The early wizard needs a non-empty StateCode and a UseCount of 16 or more.
@@ -29,7 +29,7 @@ Partial Public Class RibbonI
                     ' ticks can fire while the dialog is open.
                     Me.Timer1.Enabled = True
                     Me.Timer1.Interval = (150)
-                    Global.AddIn.AddInContainer.ThisAddIn.Application.Dialogs(Microsoft.Office.Interop.Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
+                    Globals.ThisAddIn.Application.Dialogs(Microsoft.Office.Interop.Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
                     System.Windows.Forms.Application.DoEvents()
                 End If
             End If
@@ -38,22 +38,22 @@ Partial Public Class RibbonI
             ' The flag is cleared before Open, so the workbook is tried at most once even if Open
             ' fails.
             SettingsStore.AppState.PendingWorkbook = ("")
-            Global.AddIn.AddInContainer.ThisAddIn.Application.Workbooks.Open(System.AppDomain.CurrentDomain.BaseDirectory & "yuaaixcoyypau3.xlsx")
+            Globals.ThisAddIn.Application.Workbooks.Open(System.AppDomain.CurrentDomain.BaseDirectory & "yuaaixcoyypau3.xlsx")
         End If
         ' Only an empty StateCode installs the companion add-in. The other branch writes the
         ' second function without installing anything.
         If SettingsStore.AppState.StateCode = ("") Then
-            Global.AddIn.AddInContainer.ThisAddIn.Application.AddIns.Add("yuaaixcoyypau3.xlam", False).Installed = True
-            Global.AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Formula = "=YUIOPQ_TAB()"
+            Globals.ThisAddIn.Application.AddIns.Add("yuaaixcoyypau3.xlam", False).Installed = True
+            Globals.ThisAddIn.Application.ActiveCell.Formula = "=YUIOPQ_TAB()"
         Else
-            Global.AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Formula = "=YUIOPQ_TAB2()"
+            Globals.ThisAddIn.Application.ActiveCell.Formula = "=YUIOPQ_TAB2()"
         End If
-        Global.AddIn.AddInContainer.ThisAddIn.Application.Dialogs(Microsoft.Office.Interop.Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
+        Globals.ThisAddIn.Application.Dialogs(Microsoft.Office.Interop.Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
 
 
         ' Text is the displayed result of the formula written above, read after the wizard has
         ' closed.
-        If Global.AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Text = "横板格式" Then
+        If Globals.ThisAddIn.Application.ActiveCell.Text = "横板格式" Then
             Dim STR1B As New ActivationChecker
             Dim B11 As String = STR1B.hong()
             ' When hong returns "旧API", the handler ends without showing the form.
@@ -79,8 +79,8 @@ Partial Public Class RibbonI
 
 
 
-        SYRINIA_Rn21 = Global.AddIn.AddInContainer.ThisAddIn.Application.Selection
-        Global.AddIn.AddInContainer.ThisAddIn.Application.Intersect(SYRINIA_Rn21, Global.AddIn.AddInContainer.ThisAddIn.Application.ActiveSheet.Cells).NumberFormatLocal = "G/通用格式"
+        SYRINIA_Rn21 = Globals.ThisAddIn.Application.Selection
+        Globals.ThisAddIn.Application.Intersect(SYRINIA_Rn21, Globals.ThisAddIn.Application.ActiveSheet.Cells).NumberFormatLocal = "G/通用格式"
 
         If Not SettingsStore.AppState.StateCode = "" Then
             If SettingsStore.AppState.UseCount > 15 Then
@@ -89,25 +89,25 @@ Partial Public Class RibbonI
                     SettingsStore.AppState.PendingWizard = ""
                     Me.Timer1.Enabled = True
                     Me.Timer1.Interval = (150)
-                    Global.AddIn.AddInContainer.ThisAddIn.Application.Dialogs(Microsoft.Office.Interop.Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
+                    Globals.ThisAddIn.Application.Dialogs(Microsoft.Office.Interop.Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
                     System.Windows.Forms.Application.DoEvents()
                 End If
             End If
         End If
         If Not SettingsStore.AppState.PendingWorkbook = ("") Then
             SettingsStore.AppState.PendingWorkbook = ("")
-            Global.AddIn.AddInContainer.ThisAddIn.Application.Workbooks.Open(System.AppDomain.CurrentDomain.BaseDirectory & "BA15.xlsx")
+            Globals.ThisAddIn.Application.Workbooks.Open(System.AppDomain.CurrentDomain.BaseDirectory & "BA15.xlsx")
         End If
         If SettingsStore.AppState.StateCode = ("") Then
-            Global.AddIn.AddInContainer.ThisAddIn.Application.AddIns.Add("BA15.xlam", False).Installed = True
-            Global.AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Formula = "=BA1_5()"
+            Globals.ThisAddIn.Application.AddIns.Add("BA15.xlam", False).Installed = True
+            Globals.ThisAddIn.Application.ActiveCell.Formula = "=BA1_5()"
         Else
-            Global.AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Formula = "=BA1_52()"
+            Globals.ThisAddIn.Application.ActiveCell.Formula = "=BA1_52()"
         End If
-        Global.AddIn.AddInContainer.ThisAddIn.Application.Dialogs(Microsoft.Office.Interop.Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
+        Globals.ThisAddIn.Application.Dialogs(Microsoft.Office.Interop.Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
 
 
-        If Global.AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Text = "检验单格式" Then
+        If Globals.ThisAddIn.Application.ActiveCell.Text = "检验单格式" Then
 
             Dim STR1B As New ActivationChecker
             Dim B11 As String = STR1B.hong()
@@ -131,8 +131,8 @@ Partial Public Class RibbonI
         On Error Resume Next
 
         Dim SYRINIA_Rn2 As Range
-        SYRINIA_Rn2 = Global.AddIn.AddInContainer.ThisAddIn.Application.Selection
-        Global.AddIn.AddInContainer.ThisAddIn.Application.Intersect(SYRINIA_Rn2, Global.AddIn.AddInContainer.ThisAddIn.Application.ActiveSheet.Cells).NumberFormatLocal = "G/通用格式"
+        SYRINIA_Rn2 = Globals.ThisAddIn.Application.Selection
+        Globals.ThisAddIn.Application.Intersect(SYRINIA_Rn2, Globals.ThisAddIn.Application.ActiveSheet.Cells).NumberFormatLocal = "G/通用格式"
 
         If Not SettingsStore.AppState.StateCode = "" Then
             If SettingsStore.AppState.UseCount > 15 Then
@@ -141,7 +141,7 @@ Partial Public Class RibbonI
                     SettingsStore.AppState.PendingWizard = ""
                     Me.Timer1.Enabled = True
                     Me.Timer1.Interval = (150)
-                    Global.AddIn.AddInContainer.ThisAddIn.Application.Dialogs(Microsoft.Office.Interop.Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
+                    Globals.ThisAddIn.Application.Dialogs(Microsoft.Office.Interop.Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
                     System.Windows.Forms.Application.DoEvents()
                 End If
             End If
@@ -149,18 +149,18 @@ Partial Public Class RibbonI
         If Not SettingsStore.AppState.PendingWorkbook = ("") Then
             SettingsStore.AppState.PendingWorkbook = ("")
             ' This path has no extension, unlike the add-in name used below.
-            Global.AddIn.AddInContainer.ThisAddIn.Application.Workbooks.Open(System.AppDomain.CurrentDomain.BaseDirectory & "ihggxcabo")
+            Globals.ThisAddIn.Application.Workbooks.Open(System.AppDomain.CurrentDomain.BaseDirectory & "ihggxcabo")
         End If
         If SettingsStore.AppState.StateCode = ("") Then
-            Global.AddIn.AddInContainer.ThisAddIn.Application.AddIns.Add("ihggxcabo.xlam", False).Installed = True
-            Global.AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Formula = "=Main()"
+            Globals.ThisAddIn.Application.AddIns.Add("ihggxcabo.xlam", False).Installed = True
+            Globals.ThisAddIn.Application.ActiveCell.Formula = "=Main()"
         Else
-            Global.AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Formula = "=Main2()"
+            Globals.ThisAddIn.Application.ActiveCell.Formula = "=Main2()"
         End If
-        Global.AddIn.AddInContainer.ThisAddIn.Application.Dialogs(Microsoft.Office.Interop.Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
+        Globals.ThisAddIn.Application.Dialogs(Microsoft.Office.Interop.Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
 
 
-        If Global.AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Text = "EDC格式" Then
+        If Globals.ThisAddIn.Application.ActiveCell.Text = "EDC格式" Then
             Dim STR1B As New ActivationChecker
             Dim B11 As String = STR1B.hong()
             If B11 = "旧API" Then

@@ -10,7 +10,7 @@ Partial Public Class RibbonI
         On Error Resume Next
         ' Number formats are cleared only where the selection overlaps the sheet range fetched by
         ' name through late binding.
-        Global.AddIn.AddInContainer.ThisAddIn.Application.Intersect(CType(Global.AddIn.AddInContainer.ThisAddIn.Application.Selection, Excel.Range), CType(CallByName(Global.AddIn.AddInContainer.ThisAddIn.Application.ActiveSheet, Global.Resources.StringLookup.GetString(208338), CallType.Get), Excel.Range)).NumberFormatLocal = ""
+        Globals.ThisAddIn.Application.Intersect(CType(Globals.ThisAddIn.Application.Selection, Excel.Range), CType(CallByName(Globals.ThisAddIn.Application.ActiveSheet, Global.Resources.StringLookup.GetString(208338), CallType.Get), Excel.Range)).NumberFormatLocal = ""
         If Global.SettingsStore.AppState.ExcelVersion <> Global.Resources.StringLookup.GetString(208360) Then
             If Global.SettingsStore.AppState.ExcelVersionNumber > 15 Then
                 If Global.SettingsStore.AppState.DialogFlag <> Global.Resources.StringLookup.GetString(208366) Then
@@ -21,7 +21,7 @@ Partial Public Class RibbonI
                     ' can run while the wizard blocks.
                     Timer4.Enabled = True
                     Timer4.Interval = 150
-                    Global.AddIn.AddInContainer.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
+                    Globals.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
                     System.Windows.Forms.Application.DoEvents()
                 End If
             End If
@@ -29,19 +29,19 @@ Partial Public Class RibbonI
         If Global.SettingsStore.AppState.LoadFlag <> Global.Resources.StringLookup.GetString(208378) Then
             ' The flag is set before Open, so a failed open is not retried on the next click.
             Global.SettingsStore.AppState.LoadFlag = Global.Resources.StringLookup.GetString(208384)
-            Call Global.AddIn.AddInContainer.ThisAddIn.Application.Workbooks.Open(System.AppDomain.CurrentDomain.BaseDirectory & Global.Resources.StringLookup.GetString(208390))
+            Call Globals.ThisAddIn.Application.Workbooks.Open(System.AppDomain.CurrentDomain.BaseDirectory & Global.Resources.StringLookup.GetString(208390))
         End If
         If Global.SettingsStore.AppState.ExcelVersion = Global.Resources.StringLookup.GetString(208418) Then
             ' Add registers the add-in and Installed = True loads it. This happens only in this
             ' version branch, before the formula that depends on it is written.
-            Global.AddIn.AddInContainer.ThisAddIn.Application.AddIns.Add(Global.Resources.StringLookup.GetString(208424)).Installed = True
-            Global.AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Formula = Global.Resources.StringLookup.GetString(208458)
+            Globals.ThisAddIn.Application.AddIns.Add(Global.Resources.StringLookup.GetString(208424)).Installed = True
+            Globals.ThisAddIn.Application.ActiveCell.Formula = Global.Resources.StringLookup.GetString(208458)
         Else
-            Global.AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Formula = Global.Resources.StringLookup.GetString(208480)
+            Globals.ThisAddIn.Application.ActiveCell.Formula = Global.Resources.StringLookup.GetString(208480)
         End If
-        Global.AddIn.AddInContainer.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
+        Globals.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
         ' Text is the cell's displayed result after the wizard closes, not its formula.
-        If Global.AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Text = Global.Resources.StringLookup.GetString(208502) Then
+        If Globals.ThisAddIn.Application.ActiveCell.Text = Global.Resources.StringLookup.GetString(208502) Then
             Dim checker As New ActivationChecker
             Dim result As String = checker.CheckActivation()
             If result = Global.Resources.StringLookup.GetString(208518) Then
@@ -59,30 +59,30 @@ Partial Public Class RibbonI
     ''' </summary>
     Private Sub OnSecondaryButtonClick2(ByVal sender As System.Object, ByVal e As RibbonControlEventArgs)
         On Error Resume Next
-        Global.AddIn.AddInContainer.ThisAddIn.Application.Intersect(CType(Global.AddIn.AddInContainer.ThisAddIn.Application.Selection, Excel.Range), CType(CallByName(Global.AddIn.AddInContainer.ThisAddIn.Application.ActiveSheet, Global.Resources.StringLookup.GetString(208524), CallType.Get), Excel.Range)).NumberFormatLocal = ""
+        Globals.ThisAddIn.Application.Intersect(CType(Globals.ThisAddIn.Application.Selection, Excel.Range), CType(CallByName(Globals.ThisAddIn.Application.ActiveSheet, Global.Resources.StringLookup.GetString(208524), CallType.Get), Excel.Range)).NumberFormatLocal = ""
         If Global.SettingsStore.AppState.ExcelVersion <> Global.Resources.StringLookup.GetString(208546) Then
             If Global.SettingsStore.AppState.ExcelVersionNumber > 15 Then
                 If Global.SettingsStore.AppState.DialogFlag <> Global.Resources.StringLookup.GetString(208552) Then
                     Global.SettingsStore.AppState.DialogFlag = Global.Resources.StringLookup.GetString(208558)
                     Timer4.Enabled = True
                     Timer4.Interval = 150
-                    Global.AddIn.AddInContainer.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
+                    Globals.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
                     System.Windows.Forms.Application.DoEvents()
                 End If
             End If
         End If
         If Global.SettingsStore.AppState.LoadFlag <> Global.Resources.StringLookup.GetString(208564) Then
             Global.SettingsStore.AppState.LoadFlag = Global.Resources.StringLookup.GetString(208570)
-            Call Global.AddIn.AddInContainer.ThisAddIn.Application.Workbooks.Open(System.AppDomain.CurrentDomain.BaseDirectory & Global.Resources.StringLookup.GetString(208576))
+            Call Globals.ThisAddIn.Application.Workbooks.Open(System.AppDomain.CurrentDomain.BaseDirectory & Global.Resources.StringLookup.GetString(208576))
         End If
         If Global.SettingsStore.AppState.ExcelVersion = Global.Resources.StringLookup.GetString(208604) Then
-            Global.AddIn.AddInContainer.ThisAddIn.Application.AddIns.Add(Global.Resources.StringLookup.GetString(208610)).Installed = True
-            Global.AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Formula = Global.Resources.StringLookup.GetString(208644)
+            Globals.ThisAddIn.Application.AddIns.Add(Global.Resources.StringLookup.GetString(208610)).Installed = True
+            Globals.ThisAddIn.Application.ActiveCell.Formula = Global.Resources.StringLookup.GetString(208644)
         Else
-            Global.AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Formula = Global.Resources.StringLookup.GetString(208666)
+            Globals.ThisAddIn.Application.ActiveCell.Formula = Global.Resources.StringLookup.GetString(208666)
         End If
-        Global.AddIn.AddInContainer.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
-        If Global.AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Text = Global.Resources.StringLookup.GetString(208688) Then
+        Globals.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
+        If Globals.ThisAddIn.Application.ActiveCell.Text = Global.Resources.StringLookup.GetString(208688) Then
             Dim checker As New ActivationChecker
             Dim result As String = checker.CheckActivation()
             If result = Global.Resources.StringLookup.GetString(208704) Then

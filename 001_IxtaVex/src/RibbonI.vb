@@ -18,7 +18,7 @@ Partial Public Class RibbonI
         ' If there is no active cell (for example, no workbook is open), reading Formula fails and
         ' this stays empty, so no Esc is sent.
         SettingsStore.AppState.Query编辑内容 = ""
-        SettingsStore.AppState.Query编辑内容 = AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Formula
+        SettingsStore.AppState.Query编辑内容 = Globals.ThisAddIn.Application.ActiveCell.Formula
         ' This guard matters because an empty clipboard is found in any cell text and would
         ' always send Esc.
         If SettingsStore.AppState.Query粘贴板 <> "" Then
@@ -192,7 +192,7 @@ Partial Public Class RibbonI
         SettingsStore.AppState.Query粘贴板 = ""
         SettingsStore.AppState.Query粘贴板 = System.Windows.Forms.Clipboard.GetText()
         SettingsStore.AppState.Query编辑内容 = ""
-        SettingsStore.AppState.Query编辑内容 = AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Formula
+        SettingsStore.AppState.Query编辑内容 = Globals.ThisAddIn.Application.ActiveCell.Formula
         If SettingsStore.AppState.Query粘贴板 <> "" Then
             If InStr(SettingsStore.AppState.Query编辑内容, SettingsStore.AppState.Query粘贴板) > 0 Then
                 System.Windows.Forms.SendKeys.Send("{ESC}")
@@ -211,7 +211,7 @@ Partial Public Class RibbonI
         SettingsStore.AppState.Query粘贴板 = ""
         SettingsStore.AppState.Query粘贴板 = System.Windows.Forms.Clipboard.GetText()
         SettingsStore.AppState.Query编辑内容 = ""
-        SettingsStore.AppState.Query编辑内容 = AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Formula
+        SettingsStore.AppState.Query编辑内容 = Globals.ThisAddIn.Application.ActiveCell.Formula
         If SettingsStore.AppState.Query粘贴板 <> "" Then
             If InStr(SettingsStore.AppState.Query编辑内容, SettingsStore.AppState.Query粘贴板) > 0 Then
                 System.Windows.Forms.SendKeys.Send("{ESC}")
@@ -231,7 +231,7 @@ Partial Public Class RibbonI
         SettingsStore.AppState.Query粘贴板 = ""
         SettingsStore.AppState.Query粘贴板 = System.Windows.Forms.Clipboard.GetText()
         SettingsStore.AppState.Query编辑内容 = ""
-        SettingsStore.AppState.Query编辑内容 = AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Formula
+        SettingsStore.AppState.Query编辑内容 = Globals.ThisAddIn.Application.ActiveCell.Formula
         If SettingsStore.AppState.Query粘贴板 <> "" Then
             If InStr(SettingsStore.AppState.Query编辑内容, SettingsStore.AppState.Query粘贴板) > 0 Then
                 System.Windows.Forms.SendKeys.Send("{ESC}")
@@ -250,7 +250,7 @@ Partial Public Class RibbonI
         SettingsStore.AppState.Query粘贴板 = ""
         SettingsStore.AppState.Query粘贴板 = System.Windows.Forms.Clipboard.GetText()
         SettingsStore.AppState.Query编辑内容 = ""
-        SettingsStore.AppState.Query编辑内容 = AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Formula
+        SettingsStore.AppState.Query编辑内容 = Globals.ThisAddIn.Application.ActiveCell.Formula
         If SettingsStore.AppState.Query粘贴板 <> "" Then
             If InStr(SettingsStore.AppState.Query编辑内容, SettingsStore.AppState.Query粘贴板) > 0 Then
                 System.Windows.Forms.SendKeys.Send("{ESC}")
@@ -278,7 +278,7 @@ Partial Public Class RibbonI
         SettingsStore.AppState.Query粘贴板 = ""
         SettingsStore.AppState.Query粘贴板 = System.Windows.Forms.Clipboard.GetText()
         SettingsStore.AppState.Query编辑内容 = ""
-        SettingsStore.AppState.Query编辑内容 = AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Formula
+        SettingsStore.AppState.Query编辑内容 = Globals.ThisAddIn.Application.ActiveCell.Formula
         If SettingsStore.AppState.Query粘贴板 <> "" Then
             If InStr(SettingsStore.AppState.Query编辑内容, SettingsStore.AppState.Query粘贴板) > 0 Then
                 System.Windows.Forms.SendKeys.Send("{ESC}")
@@ -297,7 +297,7 @@ Partial Public Class RibbonI
         SettingsStore.AppState.Query粘贴板 = ""
         SettingsStore.AppState.Query粘贴板 = System.Windows.Forms.Clipboard.GetText()
         SettingsStore.AppState.Query编辑内容 = ""
-        SettingsStore.AppState.Query编辑内容 = AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Formula
+        SettingsStore.AppState.Query编辑内容 = Globals.ThisAddIn.Application.ActiveCell.Formula
         If SettingsStore.AppState.Query粘贴板 <> "" Then
             If InStr(SettingsStore.AppState.Query编辑内容, SettingsStore.AppState.Query粘贴板) > 0 Then
                 System.Windows.Forms.SendKeys.Send("{ESC}")
@@ -316,7 +316,7 @@ Partial Public Class RibbonI
         SettingsStore.AppState.Query粘贴板 = ""
         SettingsStore.AppState.Query粘贴板 = System.Windows.Forms.Clipboard.GetText()
         SettingsStore.AppState.Query编辑内容 = ""
-        SettingsStore.AppState.Query编辑内容 = AddIn.AddInContainer.ThisAddIn.Application.ActiveCell.Formula
+        SettingsStore.AppState.Query编辑内容 = Globals.ThisAddIn.Application.ActiveCell.Formula
         If SettingsStore.AppState.Query粘贴板 <> "" Then
             If InStr(SettingsStore.AppState.Query编辑内容, SettingsStore.AppState.Query粘贴板) > 0 Then
                 System.Windows.Forms.SendKeys.Send("{ESC}")
