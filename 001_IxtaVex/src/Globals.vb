@@ -28,7 +28,7 @@ Partial Friend NotInheritable Class ThisRibbonCollection
         MyBase.New(factory)
     End Sub
 
-    Friend ReadOnly Property Ribbon2 As Ribbon1
+    Friend ReadOnly Property Ribbon1 As Ribbon1
         Get
             Return Me.GetRibbon(Of Ribbon1)()
         End Get

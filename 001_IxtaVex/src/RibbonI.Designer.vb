@@ -27,7 +27,7 @@ End Class
 Partial Class ThisRibbonCollection
 
     <System.Diagnostics.DebuggerNonUserCode()> _
-    Friend ReadOnly Property Ribbon1() As RibbonI
+    Friend ReadOnly Property RibbonI() As RibbonI
         Get
             Return Me.GetRibbon(Of RibbonI)()
         End Get

@@ -22,6 +22,6 @@ Partial Public NotInheritable Class ThisAddIn
     End Sub
 
     Protected Overrides Function CreateRibbonObjects() As Microsoft.Office.Tools.Ribbon.RibbonBase()
-        Return New Microsoft.Office.Tools.Ribbon.RibbonBase() {Globals.Ribbons.Ribbon1, Globals.Ribbons.Ribbon2}
+        Return New Microsoft.Office.Tools.Ribbon.RibbonBase() {Globals.Ribbons.RibbonI, Globals.Ribbons.Ribbon1}
     End Function
 End Class

@@ -17,7 +17,7 @@ Public Class 综合设置
         On Error Resume Next
         gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.c7tev2mpB4 = If(右侧.Checked, "'右侧'", "'左侧'")
         gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.qnaepvM2Sd = If(显示工作表.Checked, "True", "False")
-        Globals.Ribbons.Ribbon2.保存导航设置()
+        Globals.Ribbons.Ribbon1.保存导航设置()
         Me.Close()
     End Sub
 
