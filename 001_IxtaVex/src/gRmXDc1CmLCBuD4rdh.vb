@@ -1,7 +1,7 @@
 Namespace gRmXDc1CmLCBuD4rdh
 
     ''' <summary>
-    ''' State of the navigation pane and of the help buttons of Ribbon1.2: the side the pane docks
+    ''' State of the navigation pane and of the help buttons of Ribbon1: the side the pane docks
     ''' on, whether sheets are listed, the pane of each workbook and the one shared pane.
     ''' </summary>
     Public Module QZHpoNLbr2KlVpkVIj

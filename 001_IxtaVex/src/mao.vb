@@ -1,6 +1,6 @@
 ''' <summary>
-''' State of the function-insert buttons of RibbonI.3.2: the wizard fill mode, the host version
-''' and what the loader answered.
+''' State of RibbonI's function-insert buttons that use IxtaVex.xlam: the wizard fill mode,
+''' the host version and what the loader answered.
 ''' </summary>
 Public Module mao
     Public FormulaMode, WizardFillMode, FunctionsLoaded, LoadResult As String
