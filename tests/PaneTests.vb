@@ -1,7 +1,7 @@
 Public Class PaneTests
 
     Private Shared Function Pane() As Microsoft.Office.Tools.CustomTaskPane
-        Return IxtaVex.gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.wvh3rJiFFh()
+        Return IxtaVex.gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.SharedPane()
     End Function
 
     ''' <summary>Opens 综合设置 from its button and answers it: the pane's side and whether sheets are listed.</summary>

@@ -23,7 +23,7 @@ Public Class PaneControl
         On Error Resume Next
         If 工作簿.SelectedItem Is Nothing Then Exit Sub
         Globals.ThisAddIn.Application.Workbooks(工作簿.SelectedItem).Activate()
-        If gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.qnaepvM2Sd = "True" Then FillSheet()
+        If gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.ListSheets = "True" Then FillSheet()
     End Sub
 
     Private Sub 工作表_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 工作表.SelectedIndexChanged

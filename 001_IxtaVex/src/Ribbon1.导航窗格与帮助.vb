@@ -19,7 +19,7 @@ Partial Public Class Ribbon1
             End If
         End If
         ' FrmH is shown modally, so EHlhKTfQgs is read only after that dialog closes.
-        gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.KmUhEOmdTl = "插入函数(公式)"
+        gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.PendingAction = "插入函数(公式)"
         Dim a As New FrmH
         a.ShowDialog()
         If gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.EHlhKTfQgs = "插入函数(公式)" Then
@@ -48,7 +48,7 @@ Partial Public Class Ribbon1
                 提示窗体.Show()
             End If
         End If
-        gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.KmUhEOmdTl = "插入函数(公式)"
+        gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.PendingAction = "插入函数(公式)"
         Dim a As New FrmH
         a.ShowDialog()
         If gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.EHlhKTfQgs = "插入函数(公式)" Then
@@ -73,7 +73,7 @@ Partial Public Class Ribbon1
                 提示窗体.Show()
             End If
         End If
-        gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.KmUhEOmdTl = "插入函数(公式)"
+        gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.PendingAction = "插入函数(公式)"
         Dim a As New FrmH
         a.ShowDialog()
         If gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.EHlhKTfQgs = "插入函数(公式)" Then
@@ -131,7 +131,7 @@ Partial Public Class Ribbon1
         End If
         ' The saved value is one comma-joined string, for example
         ' "开启,试用版者:X,试用版代号:Y,Sheet信息及位置:'右侧'".
-        Dim 设置值 As String = gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.uuNewewF8P & ",试用版者:" & gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.ngiehIbRIf & ",试用版代号:" & gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.Mk4etnAytp & ",Sheet信息及位置:" & gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.c7tev2mpB4
+        Dim 设置值 As String = gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.PaneState & ",试用版者:" & gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.ngiehIbRIf & ",试用版代号:" & gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.Mk4etnAytp & ",Sheet信息及位置:" & gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.PaneSide
         设置键.SetValue("session", 设置值)
         设置键.Close()
     End Sub
@@ -142,25 +142,25 @@ Partial Public Class Ribbon1
 
         Dim 工作簿名 As String = ""
 
-        ' Above 14 and outside the "试用版" mode, each workbook gets its own pane, kept in aJtesy7ZKb
+        ' Above 14 and outside the "试用版" mode, each workbook gets its own pane, kept in WorkbookPanes
         ' under the workbook name. Otherwise one shared pane, TaskPane, serves every workbook.
         If gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.kv4wFYC5JT > 14 And gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.EHlhKTfQgs <> "试用版" Then
 
             If ToggleButton1.Checked = False Then
 
-                gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.FsVedvGxEt = "关闭"
+                gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.PaneClosed = "关闭"
 
-                gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.uuNewewF8P = "关闭"
+                gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.PaneState = "关闭"
 
                 工作簿名 = Globals.ThisAddIn.Application.ActiveWorkbook.Name
 
                 Dim 已有窗格 As Microsoft.Office.Tools.CustomTaskPane = Nothing
                 ' Hiding loops over every open workbook, not just the active one, so no pane stays
-                ' visible anywhere. Workbooks without an entry in aJtesy7ZKb are skipped.
+                ' visible anywhere. Workbooks without an entry in WorkbookPanes are skipped.
                 For Each thisAppExcel1 As Object In Globals.ThisAddIn.Application.Workbooks
                     工作簿名 = thisAppExcel1.Name
-                    If gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.aJtesy7ZKb.ContainsKey(工作簿名) Then
-                        If gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.aJtesy7ZKb.TryGetValue(工作簿名, 已有窗格) Then
+                    If gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.WorkbookPanes.ContainsKey(工作簿名) Then
+                        If gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.WorkbookPanes.TryGetValue(工作簿名, 已有窗格) Then
                             已有窗格.Visible = False
                         End If
                     End If
@@ -175,14 +175,14 @@ Partial Public Class Ribbon1
                 ' is replaced by that pane's own control before FillBook runs.
                 Dim 窗格控件 As New PaneControl
 
-                If gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.aJtesy7ZKb.ContainsKey(工作簿名) Then
-                    If gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.aJtesy7ZKb.TryGetValue(工作簿名, 任务窗格) Then
+                If gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.WorkbookPanes.ContainsKey(工作簿名) Then
+                    If gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.WorkbookPanes.TryGetValue(工作簿名, 任务窗格) Then
                         任务窗格.Visible = True
                         窗格控件 = 任务窗格.Control
                         窗格控件.FillBook()
-                        ' FillSheet runs only when qnaepvM2Sd is the exact string "True" and
+                        ' FillSheet runs only when ListSheets is the exact string "True" and
                         ' Mk4etnAytp is no longer the placeholder "请填试用版代号".
-                        If gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.qnaepvM2Sd = "True" Then
+                        If gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.ListSheets = "True" Then
                             If gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.Mk4etnAytp <> "请填试用版代号" Then
                                 窗格控件.FillSheet()
                             End If
@@ -193,7 +193,7 @@ Partial Public Class Ribbon1
                     任务窗格 = Globals.ThisAddIn.CustomTaskPanes.Add(窗格控件, "SYRINIA")
                     ' The stored side includes its single quotes. Any other value, including
                     ' empty, docks the pane on the left.
-                    If gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.c7tev2mpB4 = "'右侧'" Then
+                    If gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.PaneSide = "'右侧'" Then
                         任务窗格.DockPosition = Microsoft.Office.Core.MsoCTPDockPosition.msoCTPDockPositionRight
                     Else
                         任务窗格.DockPosition = Microsoft.Office.Core.MsoCTPDockPosition.msoCTPDockPositionLeft
@@ -201,9 +201,9 @@ Partial Public Class Ribbon1
                     任务窗格.Visible = True
                     ' Registering the pane under the workbook name means later clicks reuse this
                     ' pane instead of adding another.
-                    gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.aJtesy7ZKb.Add(工作簿名, 任务窗格)
+                    gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.WorkbookPanes.Add(工作簿名, 任务窗格)
                     窗格控件.FillBook()
-                    If gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.qnaepvM2Sd = "True" Then
+                    If gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.ListSheets = "True" Then
                         If gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.Mk4etnAytp <> "请填试用版代号" Then
                             窗格控件.FillSheet()
                         End If
@@ -211,48 +211,48 @@ Partial Public Class Ribbon1
                     End If
                 End If
 
-                gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.FsVedvGxEt = ""
-                ' uuNewewF8P is the first field written to the registry by 保存导航设置, so it must be
+                gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.PaneClosed = ""
+                ' PaneState is the first field written to the registry by 保存导航设置, so it must be
                 ' set before that call.
-                gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.uuNewewF8P = "开启"
+                gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.PaneState = "开启"
             End If
         Else
 
-            ' xr8e8OyJJT works as a once-only flag, so the shared pane is created on the first
+            ' SharedPaneAdded works as a once-only flag, so the shared pane is created on the first
             ' click and reused afterwards.
-            If gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.xr8e8OyJJT <> "View工具_运行软件的时候就激活" Then
-                gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.xr8e8OyJJT = "View工具_运行软件的时候就激活"
+            If gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.SharedPaneAdded <> "View工具_运行软件的时候就激活" Then
+                gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.SharedPaneAdded = "View工具_运行软件的时候就激活"
 
-                gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.y9330m5nFC(Globals.ThisAddIn.CustomTaskPanes.Add(gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.Yp4eI3UnDK, "SYRINIA"))
+                gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.SetSharedPane(Globals.ThisAddIn.CustomTaskPanes.Add(gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.SharedPaneControl, "SYRINIA"))
             End If
 
             ' The pane's visibility follows the toggle state directly. The branch below then
             ' records that state.
             Globals.ThisAddIn.TaskPane.Visible = ToggleButton1.Checked
             If Globals.ThisAddIn.TaskPane.Visible = False Then
-                gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.FsVedvGxEt = "关闭"
+                gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.PaneClosed = "关闭"
 
-                gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.uuNewewF8P = "关闭"
+                gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.PaneState = "关闭"
 
             Else
-                If gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.c7tev2mpB4 = "'右侧'" Then
-                    gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.wvh3rJiFFh().DockPosition = Microsoft.Office.Core.MsoCTPDockPosition.msoCTPDockPositionRight
+                If gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.PaneSide = "'右侧'" Then
+                    gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.SharedPane().DockPosition = Microsoft.Office.Core.MsoCTPDockPosition.msoCTPDockPositionRight
                 Else
-                    gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.wvh3rJiFFh().DockPosition = Microsoft.Office.Core.MsoCTPDockPosition.msoCTPDockPositionLeft
+                    gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.SharedPane().DockPosition = Microsoft.Office.Core.MsoCTPDockPosition.msoCTPDockPositionLeft
                 End If
-                gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.wvh3rJiFFh().Visible = True
-                gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.Yp4eI3UnDK.FillBook()
+                gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.SharedPane().Visible = True
+                gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.SharedPaneControl.FillBook()
 
 
-                If gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.qnaepvM2Sd = "True" Then
+                If gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.ListSheets = "True" Then
                     If gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.Mk4etnAytp <> "请填试用版代号" Then
-                        gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.Yp4eI3UnDK.FillSheet()
+                        gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.SharedPaneControl.FillSheet()
                     End If
 
                 End If
 
-                gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.FsVedvGxEt = ""
-                gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.uuNewewF8P = "开启"
+                gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.PaneClosed = ""
+                gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.PaneState = "开启"
 
 
             End If
