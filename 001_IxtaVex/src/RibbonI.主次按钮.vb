@@ -10,7 +10,7 @@ Partial Public Class RibbonI
         On Error Resume Next
         ' Number formats are cleared only where the selection overlaps the sheet range fetched by
         ' name through late binding.
-        Globals.ThisAddIn.Application.Intersect(CType(Globals.ThisAddIn.Application.Selection, Excel.Range), CType(CallByName(Globals.ThisAddIn.Application.ActiveSheet, Global.Resources.StringLookup.GetString(208338), CallType.Get), Excel.Range)).NumberFormatLocal = ""
+        Globals.ThisAddIn.Application.Intersect(Globals.ThisAddIn.Application.Selection, CallByName(Globals.ThisAddIn.Application.ActiveSheet, Global.Resources.StringLookup.GetString(208338), CallType.Get)).NumberFormatLocal = ""
         If Global.SettingsStore.AppState.ExcelVersion <> Global.Resources.StringLookup.GetString(208360) Then
             If Global.SettingsStore.AppState.ExcelVersionNumber > 15 Then
                 If Global.SettingsStore.AppState.DialogFlag <> Global.Resources.StringLookup.GetString(208366) Then
@@ -59,7 +59,7 @@ Partial Public Class RibbonI
     ''' </summary>
     Private Sub OnSecondaryButtonClick2(ByVal sender As System.Object, ByVal e As RibbonControlEventArgs)
         On Error Resume Next
-        Globals.ThisAddIn.Application.Intersect(CType(Globals.ThisAddIn.Application.Selection, Excel.Range), CType(CallByName(Globals.ThisAddIn.Application.ActiveSheet, Global.Resources.StringLookup.GetString(208524), CallType.Get), Excel.Range)).NumberFormatLocal = ""
+        Globals.ThisAddIn.Application.Intersect(Globals.ThisAddIn.Application.Selection, CallByName(Globals.ThisAddIn.Application.ActiveSheet, Global.Resources.StringLookup.GetString(208524), CallType.Get)).NumberFormatLocal = ""
         If Global.SettingsStore.AppState.ExcelVersion <> Global.Resources.StringLookup.GetString(208546) Then
             If Global.SettingsStore.AppState.ExcelVersionNumber > 15 Then
                 If Global.SettingsStore.AppState.DialogFlag <> Global.Resources.StringLookup.GetString(208552) Then
