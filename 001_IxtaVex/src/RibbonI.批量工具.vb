@@ -56,7 +56,7 @@ Partial Public Class RibbonI
 
     Private Sub 公式转为数值_Click(sender As Object, e As RibbonControlEventArgs)
         On Error Resume Next
-        Globals.ThisAddIn.Application.Selection.SpecialCells(12).Select()
+        Globals.ThisAddIn.Application.Selection.SpecialCells(Microsoft.Office.Interop.Excel.XlCellType.xlCellTypeVisible).Select()
         For Each c In Globals.ThisAddIn.Application.Selection
             If c.HasFormula Then c.Value = c.Value
         Next

@@ -32,7 +32,7 @@ Public Class 中收人
                 path = My.Computer.FileSystem.ReadAllText(ffgs, System.Text.Encoding.Default)
                 ' Carriage returns are dropped so that line breaks in a file do not end up inside
                 ' fields.
-                path = Replace(path, Chr(13), "")
+                path = Replace(path, vbCr, "")
                 ' Each recipient is four fields: address, name, gender and custom. Every field,
                 ' the last one included, is followed by " +syrinia+ ", so the split leaves one
                 ' empty tail element. Two recipients give nine elements (UBound 8), and the loop
@@ -58,7 +58,7 @@ Public Class 中收人
                     ' records of the next file still start on a multiple of four.
                     path = path & My.Computer.FileSystem.ReadAllText(ffgs, System.Text.Encoding.Default)
                 Next
-                path = Replace(path, Chr(13), "")
+                path = Replace(path, vbCr, "")
                 ffgss = Split(path, " +syrinia+ ")
                 List1.Items.Clear()
                 List2.Items.Clear()
@@ -433,7 +433,7 @@ Public Class 中收人
         wb = Combo1.Text
         path = AppDomain.CurrentDomain.BaseDirectory & "em\" & wb & ".ini"
         path1 = My.Computer.FileSystem.ReadAllText(path, System.Text.Encoding.Default)
-        path1 = Replace(path1, Chr(13), "")
+        path1 = Replace(path1, vbCr, "")
         ffgss = Split(path1, " +syrinia+ ")
         For n = 0 To UBound(ffgss) - 1 Step 4
             If ffgss(n) <> "" Then
@@ -578,7 +578,7 @@ Public Class 中收人
         wb = Combo1.Text
         path = AppDomain.CurrentDomain.BaseDirectory & "em\" & wb & ".ini"
         path1 = My.Computer.FileSystem.ReadAllText(path, System.Text.Encoding.Default)
-        path1 = Replace(path1, Chr(13), "")
+        path1 = Replace(path1, vbCr, "")
         ffgss = Split(path1, " +syrinia+ ")
         For n = 0 To UBound(ffgss) - 1 Step 4
             If ffgss(n) <> "" Then

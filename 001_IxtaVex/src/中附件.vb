@@ -54,7 +54,7 @@ Public Class 中附件
         ' when multi-select succeeds.
         If TypeName(sf1) = "Boolean" Then
 
-            If MsgBox("未添加任何附加，是否重新添加？", vbYesNo + vbOKCancel + vbCritical, "提示") = vbRetry Then
+            If MsgBox("未添加任何附加，是否重新添加？", vbRetryCancel + vbCritical, "提示") = vbRetry Then
                 sf1 = Globals.ThisAddIn.Application.GetOpenFilename("任意文件,*.*", , "选择要添加的附件", , True)
             Else
                 Exit Sub

@@ -281,7 +281,7 @@ Public Class MyRibbon
         ' Paragraph marks, line feeds and the space a word selection takes along are removed so
         ' that a selection ending at a paragraph neither counts towards the length nor reaches the field code.
         str = Replace(str, vbCr, "")
-        str = Trim(Replace(str, Chr(10), ""))
+        str = Trim(Replace(str, vbLf, ""))
         Dim data As Object
         data = str
         longLen = Len(str)

@@ -4,8 +4,8 @@ Public Class 删除指定页
     End Sub
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
-        ' Pages end at page breaks, Chr(12).
-        Dim d = Globals.ThisAddIn.Application.ActiveDocument, p = Split(d.Content.Text, Chr(12)), n = Val(Text1.Text), s = 0
+        ' Pages end at page breaks (form feeds).
+        Dim d = Globals.ThisAddIn.Application.ActiveDocument, p = Split(d.Content.Text, vbFormFeed), n = Val(Text1.Text), s = 0
         If Not IsNumeric(Text1.Text) OrElse n < 1 OrElse n > p.Length Then
             MsgBox("请输入1到" & p.Length & "之间的页码！")
             Exit Sub

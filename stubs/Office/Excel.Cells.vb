@@ -116,9 +116,9 @@ Namespace Interop.Excel
             End Set
         End Property
 
-        ''' <summary>Only xlCellTypeVisible (12): the cells outside hidden rows and columns.</summary>
+        ''' <summary>Only xlCellTypeVisible: the cells outside hidden rows and columns.</summary>
         Public Function SpecialCells(Type As Object, Optional Value As Object = Nothing) As Range
-            If CInt(Type) <> 12 Then Throw New NotSupportedException("SpecialCells " & CStr(Type))
+            If CInt(Type) <> XlCellType.xlCellTypeVisible Then Throw New NotSupportedException("SpecialCells " & CStr(Type))
             If CBool(EntireRow.Hidden) OrElse CBool(EntireColumn.Hidden) Then Throw New InvalidOperationException("没有找到单元格")
             Return New Range(_sheet, Row, Column, LastRow, LastColumn) With {.VisibleOnly = True}
         End Function

@@ -18,6 +18,10 @@ Namespace Interop.Excel
         xlR1C1 = -4150
     End Enum
 
+    Public Enum XlCellType
+        xlCellTypeVisible = 12
+    End Enum
+
     ''' <summary>One cell's content and format.</summary>
     Public Class Cell
         Public Value As Object
