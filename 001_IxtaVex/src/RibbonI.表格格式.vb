@@ -28,21 +28,21 @@ Partial Public Class RibbonI
                     ' The timer is enabled before the modal wizard blocks this handler, so its
                     ' ticks can fire while the dialog is open.
                     Me.Timer1.Enabled = True
-                    Me.Timer1.Interval = (150)
+                    Me.Timer1.Interval = 150
                     Globals.ThisAddIn.Application.Dialogs(Microsoft.Office.Interop.Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
                     System.Windows.Forms.Application.DoEvents()
                 End If
             End If
         End If
-        If Not SettingsStore.AppState.PendingWorkbook = ("") Then
+        If Not SettingsStore.AppState.PendingWorkbook = "" Then
             ' The flag is cleared before Open, so the workbook is tried at most once even if Open
             ' fails.
-            SettingsStore.AppState.PendingWorkbook = ("")
+            SettingsStore.AppState.PendingWorkbook = ""
             Globals.ThisAddIn.Application.Workbooks.Open(System.AppDomain.CurrentDomain.BaseDirectory & "yuaaixcoyypau3.xlsx")
         End If
         ' Only an empty StateCode installs the companion add-in. The other branch writes the
         ' second function without installing anything.
-        If SettingsStore.AppState.StateCode = ("") Then
+        If SettingsStore.AppState.StateCode = "" Then
             Globals.ThisAddIn.Application.AddIns.Add("yuaaixcoyypau3.xlam", False).Installed = True
             Globals.ThisAddIn.Application.ActiveCell.Formula = "=YUIOPQ_TAB()"
         Else
@@ -88,17 +88,17 @@ Partial Public Class RibbonI
                 If Not SettingsStore.AppState.PendingWizard = "" Then
                     SettingsStore.AppState.PendingWizard = ""
                     Me.Timer1.Enabled = True
-                    Me.Timer1.Interval = (150)
+                    Me.Timer1.Interval = 150
                     Globals.ThisAddIn.Application.Dialogs(Microsoft.Office.Interop.Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
                     System.Windows.Forms.Application.DoEvents()
                 End If
             End If
         End If
-        If Not SettingsStore.AppState.PendingWorkbook = ("") Then
-            SettingsStore.AppState.PendingWorkbook = ("")
+        If Not SettingsStore.AppState.PendingWorkbook = "" Then
+            SettingsStore.AppState.PendingWorkbook = ""
             Globals.ThisAddIn.Application.Workbooks.Open(System.AppDomain.CurrentDomain.BaseDirectory & "BA15.xlsx")
         End If
-        If SettingsStore.AppState.StateCode = ("") Then
+        If SettingsStore.AppState.StateCode = "" Then
             Globals.ThisAddIn.Application.AddIns.Add("BA15.xlam", False).Installed = True
             Globals.ThisAddIn.Application.ActiveCell.Formula = "=BA1_5()"
         Else
@@ -140,18 +140,18 @@ Partial Public Class RibbonI
                 If Not SettingsStore.AppState.PendingWizard = "" Then
                     SettingsStore.AppState.PendingWizard = ""
                     Me.Timer1.Enabled = True
-                    Me.Timer1.Interval = (150)
+                    Me.Timer1.Interval = 150
                     Globals.ThisAddIn.Application.Dialogs(Microsoft.Office.Interop.Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
                     System.Windows.Forms.Application.DoEvents()
                 End If
             End If
         End If
-        If Not SettingsStore.AppState.PendingWorkbook = ("") Then
-            SettingsStore.AppState.PendingWorkbook = ("")
+        If Not SettingsStore.AppState.PendingWorkbook = "" Then
+            SettingsStore.AppState.PendingWorkbook = ""
             ' This path has no extension, unlike the add-in name used below.
             Globals.ThisAddIn.Application.Workbooks.Open(System.AppDomain.CurrentDomain.BaseDirectory & "ihggxcabo")
         End If
-        If SettingsStore.AppState.StateCode = ("") Then
+        If SettingsStore.AppState.StateCode = "" Then
             Globals.ThisAddIn.Application.AddIns.Add("ihggxcabo.xlam", False).Installed = True
             Globals.ThisAddIn.Application.ActiveCell.Formula = "=Main()"
         Else
