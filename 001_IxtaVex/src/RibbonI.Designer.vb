@@ -226,7 +226,7 @@ Partial Class RibbonI
         Me.Time11 = New System.Windows.Forms.Timer(Me.components)
         Me.EULARMTime = New System.Windows.Forms.Timer(Me.components)
         Me.tmrLoadFun = New System.Windows.Forms.Timer(Me.components)
-        Me.backgroundworker1 = New System.Windows.Forms.Timer(Me.components)
+        Me.MTWizardTimer = New System.Windows.Forms.Timer(Me.components)
         Me.Timer = New System.Windows.Forms.Timer(Me.components)
         Me.Name = "RibbonI"
         Me.RibbonType = "Microsoft.Excel.Workbook"
@@ -241,6 +241,6 @@ Partial Class RibbonI
     Friend WithEvents Time11 As System.Windows.Forms.Timer
     Friend WithEvents EULARMTime As System.Windows.Forms.Timer
     Friend WithEvents tmrLoadFun As System.Windows.Forms.Timer
-    Friend WithEvents backgroundworker1 As System.Windows.Forms.Timer
+    Friend WithEvents MTWizardTimer As System.Windows.Forms.Timer
     Friend WithEvents Timer As System.Windows.Forms.Timer
 End Class

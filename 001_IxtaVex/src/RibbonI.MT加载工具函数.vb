@@ -16,10 +16,10 @@ Partial Public Class RibbonI
             If SettingsStore.AppState.flagging > 15 Then
                 If SettingsStore.AppState.flag_result <> "正在打开浩辰MTexcel加载工具" Then
                     ' flag_result is set before the wizard opens, so a repeat click does not
-                    ' restart backgroundworker1 or show the wizard twice.
+                    ' restart MTWizardTimer or show the wizard twice.
                     SettingsStore.AppState.flag_result = "正在打开浩辰MTexcel加载工具"
-                    backgroundworker1.Enabled = True
-                    backgroundworker1.Interval = 150
+                    MTWizardTimer.Enabled = True
+                    MTWizardTimer.Interval = 150
                     Globals.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
                     ' Pending window messages are processed after the modal wizard closes, before
                     ' the workbook is opened.
@@ -65,8 +65,8 @@ Partial Public Class RibbonI
             If SettingsStore.AppState.flagging > 15 Then
                 If SettingsStore.AppState.flag_result <> "正在打开浩辰MTexcel加载工具" Then
                     SettingsStore.AppState.flag_result = "正在打开浩辰MTexcel加载工具"
-                    backgroundworker1.Enabled = True
-                    backgroundworker1.Interval = 150
+                    MTWizardTimer.Enabled = True
+                    MTWizardTimer.Interval = 150
                     Globals.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
                     System.Windows.Forms.Application.DoEvents()
                 End If
@@ -102,8 +102,8 @@ Partial Public Class RibbonI
             If SettingsStore.AppState.flagging > 15 Then
                 If SettingsStore.AppState.flag_result <> "正在打开浩辰MTexcel加载工具" Then
                     SettingsStore.AppState.flag_result = "正在打开浩辰MTexcel加载工具"
-                    backgroundworker1.Enabled = True
-                    backgroundworker1.Interval = 150
+                    MTWizardTimer.Enabled = True
+                    MTWizardTimer.Interval = 150
                     Globals.ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
                     System.Windows.Forms.Application.DoEvents()
                 End If
