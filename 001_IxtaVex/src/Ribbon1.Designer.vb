@@ -18,7 +18,7 @@ Partial Class Ribbon1
         AddButton(group, "Disp3Dist11", AddressOf Me.gpsDistanceFunction)
         AddButton(group, "displayintervals", AddressOf Me.sliceRangeIntoIntervals)
         AddButton(group, "extractSentence", AddressOf Me.fiveLetterSentences)
-        AddButton(group, "IF", AddressOf Me.Name1)
+        AddButton(group, "IF", AddressOf Me.quoteAndConcatenateCells)
         AddButton(group, "MULTILINE", AddressOf Me.sends_these_messages)
         AddButton(group, "deleteCharacters", AddressOf Me.delete_the_last_n_characters)
         AddButton(group, "sortraisepower", AddressOf Me.sort_and_power)

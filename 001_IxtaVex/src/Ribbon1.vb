@@ -73,7 +73,7 @@ Partial Public Class Ribbon1
         Globals.ThisAddIn.Application.Dialogs(Microsoft.Office.Interop.Excel.XlBuiltInDialog.xlDialogFunctionWizard).Show()
     End Sub
 
-    Private Sub Name1(ByVal b As Object, ByVal c As Microsoft.Office.Tools.Ribbon.RibbonControlEventArgs)
+    Private Sub quoteAndConcatenateCells(ByVal b As Object, ByVal c As Microsoft.Office.Tools.Ribbon.RibbonControlEventArgs)
         On Error Resume Next
         If (LanguageModule.SelectedLanguage = "English") Then
             Globals.ThisAddIn.Application.AddIns.Add("D –Ray Selects and concatenates cells by enclosing them in quotation marks.xla").Installed = True
