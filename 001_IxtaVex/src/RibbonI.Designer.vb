@@ -80,7 +80,7 @@ Partial Class RibbonI
         AddButton(group, "前后缀", AddressOf Me.ShowPrefixSuffixTool)
         AddButton(group, "替换", AddressOf Me.ShowReplaceTool)
         group = AddGroup(Me.Tab1, "特殊")
-        AddButton(group, "TA4图", AddressOf Me.ShowChartTool)
+        AddButton(group, "TA4图", AddressOf Me.ShowA4PageTool)
         AddButton(group, "比例缩放", AddressOf Me.ShowScaleTool)
         AddButton(group, "单元格行高", AddressOf Me.ShowCellRowHeightTool)
         AddButton(group, "填满单元格", AddressOf Me.ShowFillCellsTool)

@@ -331,7 +331,7 @@ Partial Public Class RibbonI
 
 #Region "特殊"
     '×特殊||TA4图
-    Private Sub ShowChartTool(ByVal b As System.Object, ByVal c As Microsoft.Office.Tools.Ribbon.RibbonControlEventArgs)
+    Private Sub ShowA4PageTool(ByVal b As System.Object, ByVal c As Microsoft.Office.Tools.Ribbon.RibbonControlEventArgs)
         On Error Resume Next
         Dim FORM As New TA4图()
         FORM.Show()
