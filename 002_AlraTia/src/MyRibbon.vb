@@ -237,19 +237,19 @@ Public Class MyRibbon
     End Sub
     Public Sub 勾(ByVal control As Microsoft.Office.Core.IRibbonControl)
         On Error Resume Next
-        ' The selection is cleared first. ModifyEnclosure with style 1 and enclosure type 1 then
-        ' draws the mark inside a square, pairing with the □ typed by 空.
+        ' The selection is cleared first. ModifyEnclosure then draws the mark inside a small
+        ' square, pairing with the □ typed by 空.
         Globals.ThisAddIn.Application.Selection.Text = ""
-        Globals.ThisAddIn.Application.Selection.Range.ModifyEnclosure(1, 1, "√")
+        Globals.ThisAddIn.Application.Selection.Range.ModifyEnclosure(Microsoft.Office.Interop.Word.WdEncloseStyle.wdEncloseStyleSmall, Microsoft.Office.Interop.Word.WdEnclosureType.wdEnclosureSquare, "√")
     End Sub
     Public Sub 叉(ByVal control As Microsoft.Office.Core.IRibbonControl)
         On Error Resume Next
         Globals.ThisAddIn.Application.Selection.Text = ""
-        Globals.ThisAddIn.Application.Selection.Range.ModifyEnclosure(1, 1, "×")
+        Globals.ThisAddIn.Application.Selection.Range.ModifyEnclosure(Microsoft.Office.Interop.Word.WdEncloseStyle.wdEncloseStyleSmall, Microsoft.Office.Interop.Word.WdEnclosureType.wdEnclosureSquare, "×")
     End Sub
     Public Sub 黏贴值(ByVal control As Microsoft.Office.Core.IRibbonControl)
-        ' DataType 2 pastes the clipboard as unformatted text and drops its source formatting.
-        Globals.ThisAddIn.Application.Selection.PasteSpecial(, False, 1, False, 2)
+        ' wdPasteText pastes the clipboard as unformatted text and drops its source formatting.
+        Globals.ThisAddIn.Application.Selection.PasteSpecial(, False, Microsoft.Office.Interop.Word.WdOLEPlacement.wdFloatOverText, False, Microsoft.Office.Interop.Word.WdPasteDataType.wdPasteText)
     End Sub
     Public Sub 更新值(ByVal control As Microsoft.Office.Core.IRibbonControl)
         On Error Resume Next
@@ -290,7 +290,7 @@ Public Class MyRibbon
         If longLen > 1 Then
             ' Collapses the selection to its end so the typed text follows the number instead of
             ' replacing it.
-            Globals.ThisAddIn.Application.Selection.MoveRight(1, 1)
+            Globals.ThisAddIn.Application.Selection.MoveRight(Microsoft.Office.Interop.Word.WdUnits.wdCharacter, 1)
             Globals.ThisAddIn.Application.Selection.TypeText("（")
 
             If str Like "*.*" Then

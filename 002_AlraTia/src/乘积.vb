@@ -13,7 +13,7 @@ Public Class 乘积
             MsgBox("请先选中数字！")
             Exit Sub
         End If
-        s.MoveRight(1, 1)
+        s.MoveRight(Microsoft.Office.Interop.Word.WdUnits.wdCharacter, 1)
         s.TypeText("=" & t)
         Me.Close()
     End Sub

@@ -4,6 +4,26 @@
 
 Namespace Interop.Word
 
+    Public Enum WdUnits
+        wdCharacter = 1
+    End Enum
+
+    Public Enum WdEncloseStyle
+        wdEncloseStyleSmall = 1
+    End Enum
+
+    Public Enum WdEnclosureType
+        wdEnclosureSquare = 1
+    End Enum
+
+    Public Enum WdOLEPlacement
+        wdFloatOverText = 1
+    End Enum
+
+    Public Enum WdPasteDataType
+        wdPasteText = 2
+    End Enum
+
     Public Class Application
         Private ReadOnly _documents As Documents
 
@@ -228,7 +248,7 @@ Namespace Interop.Word
             Start = 0
             [End] = Doc.Text.Length
         End Sub
-        ''' <summary>Unit 1 is a character; Extend 1 keeps the start.</summary>
+        ''' <summary>Moves by characters (wdCharacter); Extend 1 keeps the start.</summary>
         Public Function MoveRight(Optional Unit As Object = 1, Optional Count As Object = 1, Optional Extend As Object = 0) As Integer
             Dim n = CInt(If(Count, 1))
             If CInt(If(Extend, 0)) = 1 Then
@@ -239,7 +259,7 @@ Namespace Interop.Word
             End If
             Return n
         End Function
-        ''' <summary>Pastes the clipboard's text (DataType 2 is plain text).</summary>
+        ''' <summary>Pastes the clipboard's text, as wdPasteText does.</summary>
         Public Sub PasteSpecial(Optional IconIndex As Object = Nothing, Optional Link As Object = Nothing, Optional Placement As Object = Nothing, Optional DisplayAsIcon As Object = Nothing, Optional DataType As Object = Nothing)
             TypeText(System.Windows.Forms.Clipboard.GetText())
         End Sub
