@@ -39,7 +39,7 @@ Public Class MailTests
     <Fact>
     Public Sub AGroupMadeFilledAndSavedIsLoadedOnTheNextStart()
         ExcelSession()
-        Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\\PRIVITOR").DeleteValue("hbgmsjr", False)
+        Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\PRIVITOR").DeleteValue("hbgmsjr", False)
         Dim ini = AppDomain.CurrentDomain.BaseDirectory & "em\测试组.ini"
         If IO.File.Exists(ini) Then IO.File.Delete(ini)
         Dim f As New IxtaVex.中收人
@@ -103,7 +103,7 @@ Public Class MailTests
             list &= groupAndAddress(i) & "="
         Next
         IO.File.Delete(em & "全部.ini")
-        Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\\PRIVITOR").SetValue("hbgmsjr", list & groupAndAddress(0))
+        Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\PRIVITOR").SetValue("hbgmsjr", list & groupAndAddress(0))
         Dim f As New IxtaVex.中收人
         f.Show()
         Return f

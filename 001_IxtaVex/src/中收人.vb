@@ -98,7 +98,7 @@ Public Class 中收人
             If .SelectedItems(1) = "" Then
                 Dim intButtonReturnValue As Integer
 
-                intButtonReturnValue = MsgBox("未选择保存位置，是否重新选择？", MsgBoxStyle.Critical + MsgBoxStyle.OkCancel + MsgBoxStyle.YesNo, "提示")
+                intButtonReturnValue = MsgBox("未选择保存位置，是否重新选择？", MsgBoxStyle.Critical + MsgBoxStyle.RetryCancel, "提示")
                 If intButtonReturnValue = MsgBoxResult.Retry Then
                     .Show
                     qdlj = .SelectedItems(1) & "\"
@@ -177,10 +177,10 @@ Public Class 中收人
         Dim fzms As String
         fzms = path + wjms
         Dim registry As Microsoft.Win32.RegistryKey = My.Computer.Registry.CurrentUser
-        Dim ffgs As Microsoft.Win32.RegistryKey = registry.OpenSubKey("Software\\PRIVITOR", True)
+        Dim ffgs As Microsoft.Win32.RegistryKey = registry.OpenSubKey("Software\PRIVITOR", True)
 
         If (ffgs Is Nothing) Then
-            ffgs = registry.CreateSubKey("Software\\PRIVITOR")
+            ffgs = registry.CreateSubKey("Software\PRIVITOR")
         End If
         ffgs.SetValue("hbgmsjr", fzms)
         jl = List1.Items.Count - 1
@@ -296,10 +296,10 @@ Public Class 中收人
         Dim fzms As String
         fzms = path + wjms
         Dim registry As Microsoft.Win32.RegistryKey = My.Computer.Registry.CurrentUser
-        Dim ffgs As Microsoft.Win32.RegistryKey = registry.OpenSubKey("Software\\PRIVITOR", True)
+        Dim ffgs As Microsoft.Win32.RegistryKey = registry.OpenSubKey("Software\PRIVITOR", True)
 
         If (ffgs Is Nothing) Then
-            ffgs = registry.CreateSubKey("Software\\PRIVITOR")
+            ffgs = registry.CreateSubKey("Software\PRIVITOR")
         End If
         ' Only the group list and the current group are stored here. The recipient file is written
         ' by the save button.
@@ -350,7 +350,7 @@ Public Class 中收人
         ' GetOpenFilename returns the Boolean False when the dialog is cancelled, and a path
         ' string otherwise.
         If tn = "Boolean" Then
-            If MsgBox("未选择文件，是否重新选择？", MsgBoxStyle.Critical + MsgBoxStyle.OkCancel + MsgBoxStyle.YesNo, "提示") <> MsgBoxResult.Retry Then Exit Sub
+            If MsgBox("未选择文件，是否重新选择？", MsgBoxStyle.Critical + MsgBoxStyle.RetryCancel, "提示") <> MsgBoxResult.Retry Then Exit Sub
             sfbc = Globals.ThisAddIn.Application.GetOpenFilename("文本文件,*.txt;*.ini,任意文件,*.*", , "选择要导入的文件", , False)
         End If
         wex = sfbc
@@ -412,7 +412,7 @@ Public Class 中收人
         compd = "N"
         Combo1.Items.Add("全部")
         Dim registry As Microsoft.Win32.RegistryKey = My.Computer.Registry.CurrentUser
-        Dim ffgsm As Microsoft.Win32.RegistryKey = registry.OpenSubKey("Software\\PRIVITOR")
+        Dim ffgsm As Microsoft.Win32.RegistryKey = registry.OpenSubKey("Software\PRIVITOR")
         fzms = ffgsm.GetValue("hbgmsjr")
         fzlms = fzms
         Dim gfpfzs() As String
@@ -559,7 +559,7 @@ Public Class 中收人
         compd = "N"
         Combo1.Items.Add("全部")
         Dim registry As Microsoft.Win32.RegistryKey = My.Computer.Registry.CurrentUser
-        Dim ffgsm As Microsoft.Win32.RegistryKey = registry.OpenSubKey("Software\\PRIVITOR")
+        Dim ffgsm As Microsoft.Win32.RegistryKey = registry.OpenSubKey("Software\PRIVITOR")
         fzms = ffgsm.GetValue("hbgmsjr")
         fzlms = fzms
         Dim gfpfzs() As String
