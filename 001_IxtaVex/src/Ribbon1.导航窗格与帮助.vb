@@ -157,8 +157,8 @@ Partial Public Class Ribbon1
                 Dim 已有窗格 As Microsoft.Office.Tools.CustomTaskPane = Nothing
                 ' Hiding loops over every open workbook, not just the active one, so no pane stays
                 ' visible anywhere. Workbooks without an entry in WorkbookPanes are skipped.
-                For Each thisAppExcel1 As Object In Globals.ThisAddIn.Application.Workbooks
-                    工作簿名 = thisAppExcel1.Name
+                For Each 工作簿 As Object In Globals.ThisAddIn.Application.Workbooks
+                    工作簿名 = 工作簿.Name
                     If gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.WorkbookPanes.ContainsKey(工作簿名) Then
                         If gRmXDc1CmLCBuD4rdh.QZHpoNLbr2KlVpkVIj.WorkbookPanes.TryGetValue(工作簿名, 已有窗格) Then
                             已有窗格.Visible = False

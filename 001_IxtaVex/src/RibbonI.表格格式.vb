@@ -11,11 +11,9 @@ Partial Public Class RibbonI
         ' skips only that statement, and the remaining steps still run.
         On Error Resume Next
 
-        Dim SYRINIA_Rn2 As Range
-        SYRINIA_Rn2 = Globals.ThisAddIn.Application.Selection
         ' The intersection with ActiveSheet.Cells keeps only the cell part of the selection. If
-        ' the selection is not a range, this assignment fails and is skipped.
-        Globals.ThisAddIn.Application.Intersect(SYRINIA_Rn2, Globals.ThisAddIn.Application.ActiveSheet.Cells).NumberFormatLocal = "G/通用格式"
+        ' the selection is not a range, Intersect fails and the line is skipped.
+        Globals.ThisAddIn.Application.Intersect(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.ActiveSheet.Cells).NumberFormatLocal = "G/通用格式"
 
         If Not SettingsStore.AppState.StateCode = "" Then
             ' The early wizard needs a non-empty StateCode and a UseCount of 16 or more.
@@ -75,12 +73,8 @@ Partial Public Class RibbonI
     Private Sub InsertFormulaAltClick(ByVal sender As System.Object, ByVal e As Microsoft.Office.Tools.Ribbon.RibbonControlEventArgs)
         On Error Resume Next
 
-        Dim SYRINIA_Rn21 As Range
 
-
-
-        SYRINIA_Rn21 = Globals.ThisAddIn.Application.Selection
-        Globals.ThisAddIn.Application.Intersect(SYRINIA_Rn21, Globals.ThisAddIn.Application.ActiveSheet.Cells).NumberFormatLocal = "G/通用格式"
+        Globals.ThisAddIn.Application.Intersect(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.ActiveSheet.Cells).NumberFormatLocal = "G/通用格式"
 
         If Not SettingsStore.AppState.StateCode = "" Then
             If SettingsStore.AppState.UseCount > 15 Then
@@ -130,9 +124,7 @@ Partial Public Class RibbonI
     Private Sub InsertFormulaExtraClick(ByVal sender As System.Object, ByVal e As Microsoft.Office.Tools.Ribbon.RibbonControlEventArgs)
         On Error Resume Next
 
-        Dim SYRINIA_Rn2 As Range
-        SYRINIA_Rn2 = Globals.ThisAddIn.Application.Selection
-        Globals.ThisAddIn.Application.Intersect(SYRINIA_Rn2, Globals.ThisAddIn.Application.ActiveSheet.Cells).NumberFormatLocal = "G/通用格式"
+        Globals.ThisAddIn.Application.Intersect(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.ActiveSheet.Cells).NumberFormatLocal = "G/通用格式"
 
         If Not SettingsStore.AppState.StateCode = "" Then
             If SettingsStore.AppState.UseCount > 15 Then
