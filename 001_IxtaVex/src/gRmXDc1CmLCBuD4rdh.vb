@@ -10,7 +10,7 @@ Namespace gRmXDc1CmLCBuD4rdh
         Public mU3ipDoR7c, qiu34JTSSK As String
         ''' <summary>The pane's side, "'右侧'" or "'左侧'", and "True" when sheets are listed.</summary>
         Public PaneSide, ListSheets As String
-        ''' <summary>The pane's state "开启"/"关闭", and "关闭" while it is closed.</summary>
+        ''' <summary>The pane's state "开启"/"关闭"; PaneClosed is "关闭" while it is closed, else empty.</summary>
         Public PaneState, PaneClosed As String
         ''' <summary>Set once the shared pane has been added.</summary>
         Public SharedPaneAdded As String
